@@ -1,0 +1,53 @@
+Partial Class frmCONFIG_ESPECIAIS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lstCLASSIFICACOES As System.Windows.Forms.ListBox
+    Friend WithEvents btnREMOVER As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnINCLUIR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents pnlINCLUIR_CLASSIF As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents btnINCLUIR_CLASSIF_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents btnINCLUIR_CLASSIF_OK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents cboCLASSIFICACAO_INCLUIR As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents pnlCLASSIF_CONFIGS As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents pnlCOR_FUNDO As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents btnSEL_COR_FUNDO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents chkBLOQUEIA_FILTRO5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBLOQUEIA_FILTRO3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBLOQUEIA_FILTRO4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBLOQUEIA_FILTRO2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBLOQUEIA_FILTRO1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkATIVAR_ESTACIONAMENTO As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlRENOMEAR_CAMPOS As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents txtNOME_PESSOAS_MATRICULA As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtNOME_PESSOAS_N_IDENTIFICADOR As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents lnkLIB_EQUIP As System.Windows.Forms.LinkLabel
+    Friend WithEvents chkSUGESTAO_COPIAR_N_FOLHA As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSUGESTAO_N_DIGITOS As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents chkSUGESTAO_N_DIGITOS As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSSL As System.Windows.Forms.CheckBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents txtPORTA_SMTP As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtNOME_PESSOAS_N_PROVISORIO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents chkGRAVAR_AVISO_PESSOAS_BLOQ_EXTRAS As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlDICA As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents lblDICA As System.Windows.Forms.Label
+    Friend WithEvents lnkCONFIGURAR_AVISOS_VENCIMENTO As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlCONFIG_AVISOS_VENCIMENTO As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents chkEXIBIR_AVISO_VENCIMENTO_ANTES As System.Windows.Forms.CheckBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents Label62 As Label
+    Friend WithEvents txtAVISO_VENCIMENTO_ANTES_DIAS As ControlsNet.secTEXT
+    Friend WithEvents txtAVISO_VENCIMENTO_ANTES_MSG_ESPECIFICA As ControlsNet.secTEXT
+    Friend WithEvents chkAVISO_VENCIMENTO_ANTES_MSG_ESPECIFICA As CheckBox
+    Friend WithEvents chkNAO_EXIBIR_AVISO_VENCIMENTO_DEPENDENTES As CheckBox
+    Friend WithEvents Label64 As Label
+    Friend WithEvents txtAVISO_VENCIMENTO_TOLERANCIA_MSG_ESPECIFICA As ControlsNet.secTEXT
+    Friend WithEvents chkAVISO_VENCIMENTO_TOLERANCIA_MSG_ESPECIFICA As CheckBox
+End Class

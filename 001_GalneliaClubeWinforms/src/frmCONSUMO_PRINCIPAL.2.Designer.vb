@@ -1,0 +1,65 @@
+Partial Class frmCONSUMO_PRINCIPAL
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlPRINCIPAL As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblGALNELIA As System.Windows.Forms.Label
+    Friend WithEvents imgLOGO As System.Windows.Forms.PictureBox
+    Friend WithEvents ApplicationTitle As System.Windows.Forms.Label
+    Friend WithEvents btnSAIR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnOPCOES As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnRELATORIOS As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnLIMPAR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnLOCALIZAR_BIO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnLOCALIZAR As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents cboBUSCA_TIPO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtBUSCA_NUMERO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtCLASSIFICACAO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtNOME As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblN_FOLHA As System.Windows.Forms.Label
+    Friend WithEvents txtN_FOLHA As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents lblN_IDENTIFICADOR As System.Windows.Forms.Label
+    Friend WithEvents txtN_IDENTIFICADOR As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cboTIPO_FOTO As Galnelia.ControlsNet.secCOMBOBOX
+    Friend WithEvents imgFOTO As System.Windows.Forms.PictureBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPRODUTO_CODIGO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtPRODUTO_VALOR As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtPRODUTO_DESCRICAO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents btnPESQUISA_PRODUTO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtTOTAL As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtQUANTIDADE As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents btnFECHAR_VENDA As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnADICIONAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnREMOVER_PRODUTO As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents dgvITENS As System.Windows.Forms.DataGridView
+    Friend WithEvents pnlANI As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents pnlPROC_DIGITAL As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents prgPROC_DIG As System.Windows.Forms.ProgressBar
+    Friend WithEvents lblPROC_DIG_MSG As System.Windows.Forms.Label
+    Friend WithEvents btnPROC_BIO_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents lblTOTAL As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents imgMensagemAviso As System.Windows.Forms.PictureBox
+    Friend WithEvents lnkMENSAGENS As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblSEPARADOR As System.Windows.Forms.Label
+    Friend WithEvents lnkALT_USER As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblUSUARIO_NOME As System.Windows.Forms.Label
+
+End Class

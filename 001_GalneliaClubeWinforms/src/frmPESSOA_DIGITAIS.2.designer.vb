@@ -1,0 +1,62 @@
+Partial Class frmPESSOA_DIGITAIS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents dgvGRADE As System.Windows.Forms.DataGridView
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnINCLUIR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnALTERAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnEXCLUIR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnCOM_ABRIR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents lblNOME As System.Windows.Forms.Label
+    Friend WithEvents pnlDIGITAL As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents txtCODIGO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtDEDO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents btnDIG_OK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnDIG_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents chkPANICO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMASTER As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdABRIR_IMAGEM As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents cmbIMAGENS As System.Windows.Forms.ComboBox
+    Friend WithEvents lnkCAPTURAR As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnlCAPTURA As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents cmdCAP_OK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents cmdCAP_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents imgDIG_PRINC As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdCAPTURAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblQUALIDADE As System.Windows.Forms.Label
+    Friend WithEvents pnlDIG_CAPS As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btnAPAGAR_ULTIMA As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents btnAPAGAR_TODAS As Galnelia.ControlsNet.secFLATBOTAO
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents pnlEXCLUIR As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents btnEXC_OK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnEXC_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents optEXC_ULTIMO As System.Windows.Forms.RadioButton
+    Friend WithEvents optEXC_TODAS As System.Windows.Forms.RadioButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pnlVER_DIGITAL As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents cmdPIC_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents picVER_DIGITAL As System.Windows.Forms.PictureBox
+    Friend WithEvents pnlUSUARIOS As System.Windows.Forms.Panel
+    Friend WithEvents txtALTERADO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents txtINCLUIDO As Galnelia.ControlsNet.secTEXT
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents pnlAVISO As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents lblAVISO As System.Windows.Forms.Label
+    Friend WithEvents pnlCOMUNICAR As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents cmbEQUIPAMENTO As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnCOM_OK As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnCOM_FECHAR As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents optCOM_ATUALIZAR As System.Windows.Forms.RadioButton
+    Friend WithEvents optCOM_EXCLUIR As System.Windows.Forms.RadioButton
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents pnlPROCESSANDO As Galnelia.ControlsNet.secPANEL
+
+End Class

@@ -1,0 +1,7 @@
+Imports Galnelia.ControlsNet
+
+Partial Public Class frmPRINCIPAL
+  Inherits System.Windows.Forms.Form
+
+
+End Class
