@@ -1,0 +1,5 @@
+' Botão comum das telas.
+Public Class secBOTAO
+    Inherits Button
+
+End Class

@@ -1,0 +1,5 @@
+' Caixa de seleção das telas.
+Public Class secCOMBOBOX
+    Inherits ComboBox
+
+End Class

@@ -1,0 +1,5 @@
+' Caixa de texto com máscara das telas.
+Public Class secMASKED
+    Inherits MaskedTextBox
+
+End Class

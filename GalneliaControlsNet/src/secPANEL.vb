@@ -1,0 +1,5 @@
+' Painel das telas.
+Public Class secPANEL
+    Inherits Panel
+
+End Class

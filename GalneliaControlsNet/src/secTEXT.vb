@@ -1,0 +1,5 @@
+' Caixa de texto das telas.
+Public Class secTEXT
+    Inherits TextBox
+
+End Class
