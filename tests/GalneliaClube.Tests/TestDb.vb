@@ -14,7 +14,7 @@ Public Module TestDb
         Dim sessao As New Sessao With {
             .TipoBancoDeDados = TiposBancoDeDados.PostgreSQL,
             .ConexaoBancoDeDados = StringConexao,
-            .CaminhoApp = AppDomain.CurrentDomain.BaseDirectory,
+            .CaminhoApp = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & IO.Path.DirectorySeparatorChar,
             .NomeSistema = "Testes"}
         Dim usuario As New Usuarios.stuUSUARIOS
         Call New Usuarios(sessao).LocalizarUsuario(1, usuario)
