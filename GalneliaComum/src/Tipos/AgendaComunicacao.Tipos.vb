@@ -1,0 +1,10 @@
+Partial Public Class AgendaComunicacao
+
+    Public Structure stuAVISOTAREFA
+        Public ID As Integer
+        Public Lido As Boolean
+        Public ResultadoExecucao As String
+        Public UltimaAtualizacao As Date
+    End Structure
+
+End Class

@@ -1,0 +1,11 @@
+Partial Public Class EstadosCivis
+
+    Public Structure stuESTADOCIVIL
+        Public Descricao As String
+    End Structure
+
+    Public Enum ResultadoGravacaoEstCivil
+        Sucesso
+    End Enum
+
+End Class

@@ -1,0 +1,6 @@
+Partial Public Class Turmas
+
+    Public Class stuTURMA
+    End Class
+
+End Class
