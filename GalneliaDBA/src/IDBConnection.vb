@@ -27,4 +27,10 @@ Public Interface IDBConnection
     Sub Insere_Where(ByVal Campo As String, ByVal Valor As Object, Optional ByVal Tipo As TiposCampos? = Nothing, Optional ByVal Operador As String = "=")
     ''' <summary>Runs the command started by Inicia_* and returns the rows it affected.</summary>
     Function Atualiza() As Integer
+
+    ''' <summary>
+    ''' An adapter over a SELECT of one table with a key: Fill reads the rows, Update writes the rows
+    ''' added, changed or deleted in the DataTable with parameterised commands.
+    ''' </summary>
+    Function RetornaAdaptador(ByVal SQL As String) As System.Data.Common.DbDataAdapter
 End Interface

@@ -146,6 +146,20 @@ Public MustInherit Class clsBANCO
         End Using
     End Function
 
+    ''' <summary>The provider's command builder makes the commands; a key column alone finds the row.</summary>
+    Public Function RetornaAdaptador(ByVal SQL As String) As DbDataAdapter Implements IDBConnection.RetornaAdaptador
+        Dim cn As DbConnection = Fabrica.CreateConnection()
+        cn.ConnectionString = mStringConexao
+        Dim adaptador As DbDataAdapter = Fabrica.CreateDataAdapter()
+        adaptador.SelectCommand = cn.CreateCommand()
+        adaptador.SelectCommand.CommandText = SQL
+
+        Dim construtor As DbCommandBuilder = Fabrica.CreateCommandBuilder()
+        construtor.ConflictOption = ConflictOption.OverwriteChanges
+        construtor.DataAdapter = adaptador
+        Return adaptador
+    End Function
+
     Private Sub Inicia(ByVal Comando As String, ByVal Tabela As String)
         mComando = Comando
         mTabela = Tabela
