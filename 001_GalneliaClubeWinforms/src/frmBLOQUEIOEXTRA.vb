@@ -1,0 +1,8 @@
+''' <summary>Register of table bloqueios_extras (FORMS.md rule 3).</summary>
+Public Class frmBLOQUEIOEXTRA
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("bloqueios_extras", "Bloqueios Extras")
+    End Sub
+End Class

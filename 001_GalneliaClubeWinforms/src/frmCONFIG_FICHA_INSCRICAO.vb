@@ -1,0 +1,8 @@
+''' <summary>The registration form's RTF template, kept in configs under FichaInscricaoRTF (FORMS.md rule 3).</summary>
+Public Class frmCONFIG_FICHA_INSCRICAO
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("configs", "Ficha de Inscrição", "select * from configs where nome = 'FichaInscricaoRTF'")
+    End Sub
+End Class

@@ -1,0 +1,8 @@
+''' <summary>Register of table contas_correntes (FORMS.md rule 3).</summary>
+Public Class frmCONTAS_CORRENTES
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("contas_correntes", "Contas Correntes")
+    End Sub
+End Class

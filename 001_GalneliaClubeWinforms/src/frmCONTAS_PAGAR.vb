@@ -1,0 +1,8 @@
+''' <summary>Register of table contas_pagar (FORMS.md rule 3).</summary>
+Public Class frmCONTAS_PAGAR
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("contas_pagar", "Contas a Pagar")
+    End Sub
+End Class

@@ -1,0 +1,8 @@
+''' <summary>Register of table empresas (FORMS.md rule 3).</summary>
+Public Class frmEMPRESA
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("empresas", "Empresas", "select id, nome, cnpj, inscricao, endereco, bairro, cidade, uf, cep, telefone, fax, responsavel, obs from empresas order by id")
+    End Sub
+End Class

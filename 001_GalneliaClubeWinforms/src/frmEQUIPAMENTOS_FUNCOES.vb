@@ -1,0 +1,8 @@
+''' <summary>Register of table equipamentos_funcoes (FORMS.md rule 3).</summary>
+Public Class frmEQUIPAMENTOS_FUNCOES
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("equipamentos_funcoes", "Funções dos Equipamentos")
+    End Sub
+End Class

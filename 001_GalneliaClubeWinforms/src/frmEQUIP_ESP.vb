@@ -1,0 +1,8 @@
+''' <summary>Register of table equipamentos_especiais (FORMS.md rule 3).</summary>
+Public Class frmEQUIP_ESP
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("equipamentos_especiais", "Equipamentos Especiais")
+    End Sub
+End Class

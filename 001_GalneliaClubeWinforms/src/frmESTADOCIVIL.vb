@@ -1,0 +1,8 @@
+''' <summary>Register of table estado_civil (FORMS.md rule 3).</summary>
+Public Class frmESTADOCIVIL
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("estado_civil", "Estados Civis")
+    End Sub
+End Class

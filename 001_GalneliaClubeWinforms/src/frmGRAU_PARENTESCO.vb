@@ -1,0 +1,8 @@
+''' <summary>Register of table grau_parentesco (FORMS.md rule 3).</summary>
+Public Class frmGRAU_PARENTESCO
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("grau_parentesco", "Graus de Parentescos")
+    End Sub
+End Class

@@ -1,0 +1,8 @@
+''' <summary>Register of table mensagens_especificas (FORMS.md rule 3).</summary>
+Public Class frmMENSAGENS_ESPECIFICAS
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("mensagens_especificas", "Mensagens Específicas")
+    End Sub
+End Class

@@ -1,0 +1,8 @@
+''' <summary>Titled window until the issue of this screen fills it (FORMS.md rule 2).</summary>
+Public Class frmREL_CONTAS_PAGAR
+    Inherits frmJANELA
+
+    Public Sub New()
+        MyBase.New("Relatório - Contas a Pagar")
+    End Sub
+End Class

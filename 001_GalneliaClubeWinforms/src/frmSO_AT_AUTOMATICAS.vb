@@ -1,0 +1,8 @@
+''' <summary>Whether the task service checks for updates (config HabilitaAtAuto; FORMS.md rule 3).</summary>
+Public Class frmSO_AT_AUTOMATICAS
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("configs", "Atualizações Automáticas", "select * from configs where nome = 'HabilitaAtAuto'")
+    End Sub
+End Class

@@ -1,0 +1,8 @@
+''' <summary>Register of table fotos_cadastro (FORMS.md rule 3).</summary>
+Public Class frmTIPOSFOTOS
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("fotos_cadastro", "Tipos de Fotos de Cadastro")
+    End Sub
+End Class
