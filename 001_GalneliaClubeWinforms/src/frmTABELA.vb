@@ -51,12 +51,20 @@ Public Class frmTABELA
     Private Sub btnSALVAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSALVAR.Click
         dgvGRADE.EndEdit()
         Me.BindingContext(mDados).EndCurrentEdit()
+        ' The grid lets go of the table while its rows are checked and written.
+        dgvGRADE.DataSource = Nothing
+
+        ' A row the grid opened and left as it started is not a row the user added.
+        For Each linha As DataRow In mDados.Select("", "", DataViewRowState.Added)
+            If mDados.Columns.Cast(Of DataColumn).All(Function(c) IsDBNull(linha(c)) OrElse linha(c).Equals(c.DefaultValue)) Then linha.Delete()
+        Next
 
         Try
             AntesDeSalvar(mDados)
             mAdaptador.Update(mDados)
             Carrega()
         Catch ex As Exception
+            dgvGRADE.DataSource = mDados
             MsgBox(DLLSessao.TraduzPalavra("Não foi possível salvar", False, False) & ": " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub

@@ -1,0 +1,126 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Galnelia.Comum
+Imports Galnelia.ClubeWinforms
+
+''' <summary>The start of 001 (issue 9): Inicia_APP, the login, the notices and the registers, through the forms' code.</summary>
+Public Class InicioTests
+
+    ''' <summary>A session on the test database with nobody logged in, as the start leaves it before the login.</summary>
+    Private Function SessaoSemUsuario() As Sessao
+        Dim sessao As Sessao = NovaSessao()
+        sessao.DadosUsuario = New Usuarios.stuUSUARIOS
+        Return sessao
+    End Function
+
+    <Fact>
+    Public Sub IniciaAppLeConexaoEConfiguracaoEContaAPartida()
+        Dim pasta As String = My.Application.Info.DirectoryPath & Path.DirectorySeparatorChar
+        Dim ini As String = pasta & "conexao_db.ini"
+        Dim original As String = If(File.Exists(ini), File.ReadAllText(ini), Nothing)
+        File.WriteAllText(ini, "[BANCO]" & vbLf & "Tipo=PostgreSQL" & vbLf & "Servidor=127.0.0.1" & vbLf & "Banco=" & NomeBanco & vbLf & "Usuario=clube" & vbLf & "Senha=clube" & vbLf)
+        Dim antes As Integer = CInt(Valor("select acessos from registro_sistema_config"))
+
+        Try
+            Inicia_APP()
+            TestaFecharSplash()
+        Finally
+            If original Is Nothing Then File.Delete(ini) Else File.WriteAllText(ini, original)
+        End Try
+
+        Assert.Equal(TiposSistema.CLUBE, DLLSessao.TipoSistema)
+        Assert.Equal(TiposBancoDeDados.PostgreSQL, DLLSessao.TipoBancoDeDados)
+        Assert.Contains("Database=" & NomeBanco, DLLSessao.ConexaoBancoDeDados)
+        Assert.Equal("Clube.Net", DLLSessao.TituloAplicacao)
+        Assert.Equal("Galnelia Clube.Net", NomePrograma)
+        Assert.Equal(antes + 1, CInt(Valor("select acessos from registro_sistema_config")))
+        Assert.False(VerificaFormAberto("frmSPLASH"))
+    End Sub
+
+    <Fact>
+    Public Sub LoginRecusaSenhaErradaEAceitaOUsuario1()
+        DLLSessao = SessaoSemUsuario()
+        Dim logins As Long = CLng(Valor("select count(*) from logs where usuario_id = 1 and codigo = 1"))
+
+        Using login As New frmLOGIN
+            login.Show()
+            login.txtUSUARIO.Text = "admin"
+            login.txtSENHA.Text = "errada"
+            login.btnOK.PerformClick()
+
+            Assert.Equal(0, DLLSessao.DadosUsuario.ID)
+            Assert.Equal("Usuário ou senha inválidos", login.lblMENSAGEM.Text)
+            Assert.True(login.Visible)
+
+            login.txtSENHA.Text = "admin"
+            login.btnOK.PerformClick()
+
+            Assert.Equal(1, DLLSessao.DadosUsuario.ID)
+            Assert.True(DLLSessao.DadosUsuario.Administrador)
+            Assert.Equal(DialogResult.OK, login.DialogResult)
+        End Using
+        Assert.Equal(logins + 1, CLng(Valor("select count(*) from logs where usuario_id = 1 and codigo = 1")))
+    End Sub
+
+    <Fact>
+    Public Sub CadastroDeTabelaSalvaALinhaIncluida()
+        DLLSessao = NovaSessao()
+        Dim descricao As String = Unico("Estado civil")
+
+        Using frm As New frmESTADOCIVIL
+            frm.Show()
+            Dim dados As DataTable = CType(frm.dgvGRADE.DataSource, DataTable)
+            Dim linha As DataRow = dados.NewRow()
+            linha("descricao") = descricao
+            dados.Rows.Add(linha)
+            frm.btnSALVAR.PerformClick()
+        End Using
+
+        Assert.Equal(1L, CLng(Valor("select count(*) from estado_civil where descricao = '" & descricao & "'")))
+        Executa("delete from estado_civil where descricao = '" & descricao & "'")
+    End Sub
+
+    <Fact>
+    Public Sub TarefaNaoExecutadaViraAvisoUmaVezAteSerLida()
+        DLLSessao = NovaSessao()
+        Dim obs As String = Unico("tarefa")
+        Executa("insert into agenda_tarefas (tipo_momento, hora, tipo_tarefa, obs) values (0, '00:00', 1, '" & obs & "')")
+        Dim id As Integer = CInt(Valor("select id from agenda_tarefas where obs = '" & obs & "'"))
+        Dim pendente = Function() New AvisoTarefa(DLLSessao).RetornarAvisosPendentes().Select("id = " & id & " and tipoTarefa = 1")
+
+        Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
+        Assert.Equal("Tarefa não executada", pendente()(0)("resultado"))
+
+        Using aviso As New frmAVISO_TAREFAS
+            aviso.CarregarDados(New AvisoTarefa(DLLSessao).RetornarAvisosPendentes())
+            aviso.Show()
+            aviso.chkNAOEXIBIRNOVAMENTE.Checked = True
+            aviso.btnFECHAR.PerformClick()
+        End Using
+        Assert.Empty(pendente())
+
+        Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
+        Assert.Empty(pendente())
+        Executa("delete from agenda_tarefas where id = " & id)
+    End Sub
+
+    <Fact>
+    Public Sub BuscaDePessoaSemVisitantesAchaPeloNomeEDevolveAEscolhida()
+        DLLSessao = NovaSessao()
+        Dim nome As String = Unico("Pessoa busca")
+        Executa("insert into pessoas (nome, classificacao_id) values ('" & nome & " visitante', 1), ('" & nome & " sócio', 2)")
+
+        Using busca As New frmPESSOA_BUSCA
+            busca.SemVisitantes = True
+            busca.Show()
+            busca.txtBUSCA.Text = nome.ToLower
+            busca.btnPROCURAR.PerformClick()
+
+            Assert.Equal(1, busca.dgvGRADE.Rows.Count)
+            Assert.Equal(nome & " sócio", busca.dgvGRADE.Rows(0).Cells("nome").Value)
+            busca.btnOK.PerformClick()
+            Assert.Equal(CInt(Valor("select id from pessoas where nome = '" & nome & " sócio'")), busca.PESSOA_ID)
+        End Using
+        Executa("delete from pessoas where nome like '" & nome & "%'")
+    End Sub
+End Class
