@@ -1,0 +1,148 @@
+Imports Galnelia.DBA
+
+''' <summary>
+''' Receivables (contas_receber): the charges of the point of sale, the monthly charges of the
+''' people's services (pessoas_servicos) and the financial situation of a person. A person is in
+''' debt while a receivable of his own, or of the person he depends on (a dependent's consumption
+''' is charged to the titular's account), is unpaid for more than the tolerance days after its due
+''' date.
+''' </summary>
+Partial Public Class ContasReceber
+    Private minhaSESSAO As Sessao
+
+    ''' <summary>"True" makes the online access server refuse people in debt (ConsultarAcesso).</summary>
+    Public Const CFG_CONSULTAR_FINANCEIRO_ACESSO As String = "ConsultarFinanceiroAcesso"
+    ''' <summary>Days after the due date an unpaid receivable is still tolerated (missing = 0).</summary>
+    Public Const CFG_TOLERANCIA_DIAS_VENCIMENTO As String = "ToleranciaDiasVencimento"
+
+    Private Const LOG_INCLUSAO_CONTA_RECEBER As Integer = 140
+
+    Public Sub New(ByRef SessaoAtual As Sessao)
+        minhaSESSAO = SessaoAtual
+    End Sub
+
+    Public Function IncluirContaReceber(ByVal Dados As stuCONTA_RECEBER, ByVal GravarLog As Boolean) As ResultadoGravacaoContaReceber
+        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
+
+        If Dados.PessoaID <= 0 OrElse Not cn.TemRegistros("select id from pessoas where id = " & Dados.PessoaID.ToString) Then Return ResultadoGravacaoContaReceber.PessoaIDInvalido
+        If Dados.Valor <= 0 Then Return ResultadoGravacaoContaReceber.ValorInvalido
+        If minhaSESSAO.DadosUsuario.ID = 0 Then Return ResultadoGravacaoContaReceber.UsuarioNaoEncontrado
+
+        cn.Inicia_Insert("contas_receber")
+        cn.Insere_Campo("pessoa_id", Dados.PessoaID, TiposCampos.Inteiro)
+        cn.Insere_Campo("produto_id", If(Dados.ProdutoID > 0, CObj(Dados.ProdutoID), DBNull.Value), TiposCampos.Inteiro)
+        cn.Insere_Campo("quantidade", Dados.Quantidade, TiposCampos.Decimal)
+        cn.Insere_Campo("valor_unitario", Dados.ValorUnitario, TiposCampos.Decimal)
+        cn.Insere_Campo("valor", Dados.Valor, TiposCampos.Decimal)
+        cn.Insere_Campo("vencimento", Dados.Vencimento.Date, TiposCampos.Data)
+        cn.Insere_Campo("quitado", Dados.Quitado, TiposCampos.Logico)
+        cn.Insere_Campo("criacao_usu_id", minhaSESSAO.DadosUsuario.ID, TiposCampos.Inteiro)
+        cn.Insere_Campo("criacao_data", Now, TiposCampos.Data)
+        If cn.Atualiza = 0 Then Return ResultadoGravacaoContaReceber.RegistroNaoEncontrado
+
+        If GravarLog Then GeraLog(minhaSESSAO, LOG_INCLUSAO_CONTA_RECEBER, "Pessoa ID " & Dados.PessoaID.ToString)
+        Return ResultadoGravacaoContaReceber.OK
+    End Function
+
+    ''' <summary>
+    ''' Charges this month's services: one receivable due today for each service of each person
+    ''' not switched off that has no receivable due in this month yet. Services without a value are
+    ''' not charged. Returns how many receivables were made.
+    ''' </summary>
+    Public Function GerarContas() As Integer
+        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
+        Dim geradas As Integer
+
+        Using dt As DataTable = ServicosSemConta(0)
+            For Each dr As DataRow In dt.Rows
+                cn.Inicia_Insert("contas_receber")
+                cn.Insere_Campo("pessoa_id", dr("pessoa_id"), TiposCampos.Inteiro)
+                cn.Insere_Campo("servico_id", dr("servico_id"), TiposCampos.Inteiro)
+                cn.Insere_Campo("quantidade", 1, TiposCampos.Decimal)
+                cn.Insere_Campo("valor_unitario", dr("valor"), TiposCampos.Decimal)
+                cn.Insere_Campo("valor", dr("valor"), TiposCampos.Decimal)
+                cn.Insere_Campo("vencimento", Today, TiposCampos.Data)
+                cn.Insere_Campo("quitado", False, TiposCampos.Logico)
+                cn.Insere_Campo("criacao_usu_id", If(minhaSESSAO.DadosUsuario.ID > 0, CObj(minhaSESSAO.DadosUsuario.ID), DBNull.Value), TiposCampos.Inteiro)
+                cn.Insere_Campo("criacao_data", Now, TiposCampos.Data)
+                geradas += cn.Atualiza
+            Next
+        End Using
+
+        Return geradas
+    End Function
+
+    ''' <summary>True while some service of this month is still to be charged (GerarContas).</summary>
+    Public Function ChecaDataGeracaoContasReceber() As Boolean
+        Using dt As DataTable = ServicosSemConta(1)
+            Return dt.Rows.Count > 0
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' False when the financial check of the access is on and the person is in debt; True
+    ''' otherwise.
+    ''' </summary>
+    Public Function ConsultarAcesso(ByVal PessoaID As Integer) As Boolean
+        Dim consultar As Boolean
+        Boolean.TryParse(minhaSESSAO.LerConfig(CFG_CONSULTAR_FINANCEIRO_ACESSO), consultar)
+        If Not consultar Then Return True
+
+        Using dt As DataTable = PessoasEmDebito(PessoaID)
+            Return dt.Rows.Count = 0
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Removes from Tabela the people in debt (SomenteLiberados) or the others; Coluna holds the
+    ''' person's id.
+    ''' </summary>
+    Public Sub RemoverPessoasDataTableSituacaoFinanceira(ByVal Tabela As DataTable, ByVal SomenteLiberados As Boolean, ByVal Coluna As String)
+        Dim emDebito As New HashSet(Of Integer)
+        Using dt As DataTable = PessoasEmDebito(0)
+            For Each dr As DataRow In dt.Rows
+                emDebito.Add(CInt(dr("id")))
+            Next
+        End Using
+
+        For i As Integer = Tabela.Rows.Count - 1 To 0 Step -1
+            If emDebito.Contains(CInt(Tabela.Rows(i)(Coluna))) = SomenteLiberados Then Tabela.Rows.RemoveAt(i)
+        Next
+    End Sub
+
+    ''' <summary>The ids (column id) of the people in debt; only PessoaID's when above 0.</summary>
+    Private Function PessoasEmDebito(ByVal PessoaID As Integer) As DataTable
+        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
+        Dim tolerancia As Integer
+        Integer.TryParse(minhaSESSAO.LerConfig(CFG_TOLERANCIA_DIAS_VENCIMENTO), tolerancia)
+
+        Dim emAtraso As String = "cr.quitado = " & cn.BooleanSQL(False) & " and cr.vencimento < @limite"
+        Dim sql As String = "select cr.pessoa_id as id from contas_receber cr where " & emAtraso &
+                            " union select d.dependente_id from pessoas_dependentes d inner join contas_receber cr on cr.pessoa_id = d.pessoa_id where " & emAtraso
+        If PessoaID > 0 Then sql = "select id from (" & sql & ") t where id = @pessoa"
+
+        cn.PreparaSelectComando(sql, 0)
+        cn.Insere_Parametro("@limite", Today.AddDays(-Math.Max(tolerancia, 0)), TiposCampos.Data)
+        If PessoaID > 0 Then cn.Insere_Parametro("@pessoa", PessoaID, TiposCampos.Inteiro)
+        Return cn.RetornaSelectComando()
+    End Function
+
+    ''' <summary>
+    ''' The services (pessoa_id, servico_id, valor) of people not switched off that have a value and
+    ''' no receivable due in the current month.
+    ''' </summary>
+    Private Function ServicosSemConta(ByVal MaxRegistros As Integer) As DataTable
+        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
+        Dim inicio As New Date(Today.Year, Today.Month, 1)
+
+        cn.PreparaSelectComando("select distinct ps.pessoa_id, ps.servico_id, s.valor from pessoas_servicos ps " &
+                                "inner join servicos s on s.id = ps.servico_id " &
+                                "inner join pessoas p on p.id = ps.pessoa_id " &
+                                "where p.estado <> " & CInt(enumSTATUS.Excluido).ToString & " and s.valor > 0 " &
+                                "and not exists (select cr.id from contas_receber cr where cr.pessoa_id = ps.pessoa_id " &
+                                "and cr.servico_id = ps.servico_id and cr.vencimento >= @inicio and cr.vencimento < @fim)", MaxRegistros)
+        cn.Insere_Parametro("@inicio", inicio, TiposCampos.Data)
+        cn.Insere_Parametro("@fim", inicio.AddMonths(1), TiposCampos.Data)
+        Return cn.RetornaSelectComando()
+    End Function
+End Class
