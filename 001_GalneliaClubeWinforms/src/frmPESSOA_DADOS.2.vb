@@ -14,8 +14,8 @@ Partial Public Class frmPESSOA_DADOS
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim obj As New Pessoas(DLLSessao)
-        Dim pessoa As New Pessoas.stuPESSOA
+        Dim obj As New Comum.Pessoas(DLLSessao)
+        Dim pessoa As New Comum.Pessoas.stuPESSOA
         Dim objUsuarios As New Usuarios(DLLSessao)
         Dim objConsultas As New Consultas(DLLSessao)
 
@@ -377,8 +377,8 @@ Partial Public Class frmPESSOA_DADOS
 
         If DLLSessao.LerConfig("Padroes_Pessoas") = "True" Then
 
-            Dim objPessoas As New Pessoas(DLLSessao)
-            Dim objPadroes As New Pessoas.stuPESSOA_PADRAO
+            Dim objPessoas As New Comum.Pessoas(DLLSessao)
+            Dim objPadroes As New Comum.Pessoas.stuPESSOA_PADRAO
 
             If objPessoas.CarregarPadroes(objPadroes) Then
 

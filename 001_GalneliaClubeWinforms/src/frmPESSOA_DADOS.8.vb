@@ -190,8 +190,8 @@ Partial Public Class frmPESSOA_DADOS
     Private Sub btnPROVISORIO_FIM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPROVISORIO_FIM.Click
         mc.Left = 393
         mc.Top = 142
-        If IsDate(mskPROVISORIO_INICIO.Text) = True Then
-            mc.SetDate(mskPROVISORIO_INICIO.Text)
+        If IsDate(mskPROVISORIO_FIM.Text) = True Then
+            mc.SetDate(mskPROVISORIO_FIM.Text)
         End If
         mc.Visible = True
         mc.Tag = "prov_fim"
