@@ -15,14 +15,14 @@ Partial Class frmBLOQUEIOEXTRA_ESPECIFICA
         'lblTIPO
         '
         Me.lblTIPO.AutoSize = True
-        Me.lblTIPO.Location = New System.Drawing.Point(12, 340)
+        Me.lblTIPO.Location = New System.Drawing.Point(12, 365)
         Me.lblTIPO.Name = "lblTIPO"
         Me.lblTIPO.Text = "Tipo"
         '
         'cboTIPO
         '
         Me.cboTIPO.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboTIPO.Location = New System.Drawing.Point(110, 337)
+        Me.cboTIPO.Location = New System.Drawing.Point(110, 362)
         Me.cboTIPO.Name = "cboTIPO"
         Me.cboTIPO.Size = New System.Drawing.Size(200, 21)
         Me.cboTIPO.TabIndex = 7
@@ -30,13 +30,13 @@ Partial Class frmBLOQUEIOEXTRA_ESPECIFICA
         'lblMSG_DISPLAY
         '
         Me.lblMSG_DISPLAY.AutoSize = True
-        Me.lblMSG_DISPLAY.Location = New System.Drawing.Point(12, 367)
+        Me.lblMSG_DISPLAY.Location = New System.Drawing.Point(12, 392)
         Me.lblMSG_DISPLAY.Name = "lblMSG_DISPLAY"
         Me.lblMSG_DISPLAY.Text = "Mensagem"
         '
         'txtMSG_DISPLAY
         '
-        Me.txtMSG_DISPLAY.Location = New System.Drawing.Point(110, 364)
+        Me.txtMSG_DISPLAY.Location = New System.Drawing.Point(110, 389)
         Me.txtMSG_DISPLAY.MaxLength = 32
         Me.txtMSG_DISPLAY.Name = "txtMSG_DISPLAY"
         Me.txtMSG_DISPLAY.Size = New System.Drawing.Size(250, 21)
@@ -45,23 +45,23 @@ Partial Class frmBLOQUEIOEXTRA_ESPECIFICA
         'lblOBS
         '
         Me.lblOBS.AutoSize = True
-        Me.lblOBS.Location = New System.Drawing.Point(12, 394)
+        Me.lblOBS.Location = New System.Drawing.Point(12, 419)
         Me.lblOBS.Name = "lblOBS"
         Me.lblOBS.Text = "Obs"
         '
         'txtOBS
         '
-        Me.txtOBS.Location = New System.Drawing.Point(110, 391)
+        Me.txtOBS.Location = New System.Drawing.Point(110, 416)
         Me.txtOBS.Name = "txtOBS"
         Me.txtOBS.Size = New System.Drawing.Size(458, 21)
         Me.txtOBS.TabIndex = 9
         '
         'frmBLOQUEIOEXTRA_ESPECIFICA
         '
-        Me.btnINCLUIR.Top = 425
-        Me.btnEXCLUIR.Top = 425
-        Me.btnFECHAR.Top = 425
-        Me.ClientSize = New System.Drawing.Size(580, 460)
+        Me.btnINCLUIR.Top = 455
+        Me.btnEXCLUIR.Top = 455
+        Me.btnFECHAR.Top = 455
+        Me.ClientSize = New System.Drawing.Size(580, 490)
         Me.Controls.Add(Me.lblTIPO)
         Me.Controls.Add(Me.cboTIPO)
         Me.Controls.Add(Me.lblMSG_DISPLAY)

@@ -78,7 +78,7 @@ Public Class frmCONTAS_RECEBER
         pagamento.PagtoData = Today
         pagamento.PagtoValor = CDbl(txtVALOR.Text)
         pagamento.PagtoTipo = Comum.ContasReceberPagamento.TipoPagto.Dinheiro
-        New Comum.ContasReceberPagamento(DLLSessao).IncluirContaReceberPagamento(pagamento)
+        Call New Comum.ContasReceberPagamento(DLLSessao).IncluirContaReceberPagamento(pagamento)
 
         Atualiza_Grade()
     End Sub
@@ -108,7 +108,7 @@ Public Class frmCONTAS_RECEBER
 
         Dim conta As DataRow = consulta.RetornaTabela("select pessoa_id, numero_recibo from contas_receber where id = " & contaID.ToString, 0, False).Rows(0)
         Dim pessoa As New Comum.Pessoas.stuPESSOA
-        New Comum.Pessoas(DLLSessao).LocalizarPessoa(CInt(conta("pessoa_id")), pessoa)
+        Call New Comum.Pessoas(DLLSessao).LocalizarPessoa(CInt(conta("pessoa_id")), pessoa)
         recibo.MatriculaAluno = pessoa.NIdentificador
         recibo.NomeAluno = pessoa.Nome
         recibo.RG = pessoa.RG
@@ -139,6 +139,7 @@ Public Class frmCONTAS_RECEBER
         For i As Integer = 0 To pagtos.Rows.Count - 1
             With recibo.ServicoVectoValor(i + 1)
                 .Descricao = dgvCONTAS.CurrentRow.Cells("descricao").Value.ToString
+                If .Descricao = "" Then .Descricao = DLLSessao.TraduzPalavra("Conta") & " " & contaID.ToString
                 .Vencimento = CDate(dgvCONTAS.CurrentRow.Cells("vencimento").Value).ToString("dd/MM/yyyy")
                 .ValorPago = CDbl(pagtos.Rows(i)("pagto_valor")).ToString("0.00")
                 .Especie = DLLSessao.TraduzPalavra("Dinheiro")

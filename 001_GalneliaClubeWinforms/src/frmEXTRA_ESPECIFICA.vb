@@ -31,6 +31,7 @@ Public Class frmEXTRA_ESPECIFICA
         dgvLISTA.DataSource = New Comum.Consultas(DLLSessao).RetornaTabela("select * from " & Tabela & " where pessoa_id = " & mPessoaID.ToString & " order by data_inicio, hora_inicio", 0, False)
         For Each coluna As DataGridViewColumn In dgvLISTA.Columns
             coluna.Visible = Not (coluna.Name.EndsWith("id") OrElse coluna.Name.StartsWith("criacao") OrElse coluna.Name.StartsWith("alteracao"))
+            coluna.HeaderText = StrConv(coluna.Name.Replace("_", " "), VbStrConv.ProperCase)
         Next
         DLLSessao.TraduzGrid(dgvLISTA)
     End Sub

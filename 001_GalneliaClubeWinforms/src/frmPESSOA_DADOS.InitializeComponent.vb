@@ -2583,6 +2583,14 @@ Partial Class frmPESSOA_DADOS
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
+        ' Mono builds a bound grid's columns again when the grid's window is first made (here when
+        ' its panel is first shown) and then leaves out the column the code hides under its combo
+        ' column, which EnviaDados reads: the two grids get their windows now, before Ajusta_Tela
+        ' binds them.
+        For Each grade As DataGridView In {Me.dgvFUNCOES_HORARIOS, Me.dgvDEPENDENTES}
+            Dim janela As IntPtr = grade.Handle
+        Next
+
     End Sub
 
 End Class

@@ -32,7 +32,7 @@ Public Class frmPESSOA_SERVICOS
 
     Private Sub btnSALVAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSALVAR.Click
         dgvSERVICOS.EndEdit()
-        New Comum.PessoasServicos(DLLSessao).ExcluirPessoaServico(mPessoaID)
+        Call New Comum.PessoasServicos(DLLSessao).ExcluirPessoaServico(mPessoaID)
 
         Dim bd As DBA.IDBConnection = Comum.modPUBLICO.Cria_Database(DLLSessao)
         For Each dr As DataRow In dtSERVICOS.Rows

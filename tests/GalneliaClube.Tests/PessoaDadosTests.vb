@@ -1,0 +1,219 @@
+Imports System.Windows.Forms
+Imports Galnelia.ClubeWinforms
+
+''' <summary>
+''' Issue 14: the person record (frmPESSOA_DADOS) through its own handlers, as its buttons run
+''' them, on a screen under Xvfb. Each test uses a classification and a level of its own.
+''' </summary>
+Public Class PessoaDadosTests
+    Private ReadOnly mClassifID As Integer
+    Private ReadOnly mNivelID As Integer
+    Private Shared ReadOnly mSorteio As New Random
+
+    Public Sub New()
+        modPRINCIPAL.DLLSessao = NovaSessao()
+        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
+        modPRINCIPAL.DLLSessao.TipoSistema = Comum.TiposSistema.CONSUMO
+        Executa("insert into classificacoes (descricao) values ('" & Unico("Sócio") & "')")
+        mClassifID = CInt(Valor("select max(id) from classificacoes"))
+        Executa("insert into niveis (descricao) values ('" & Unico("Nível") & "')")
+        mNivelID = CInt(Valor("select max(id) from niveis"))
+    End Sub
+
+    Private Shared Function NovoNumero() As String
+        SyncLock mSorteio
+            Return mSorteio.Next(100000000, 999999999).ToString
+        End SyncLock
+    End Function
+
+    ''' <summary>A person saved directly, to be found by the screen.</summary>
+    Private Function NovaPessoa(ByVal Nome As String, ByVal NIdentificador As String) As Integer
+        Dim pessoas As New Comum.Pessoas(modPRINCIPAL.DLLSessao)
+        Dim dados As New Comum.Pessoas.stuPESSOA With {.Nome = Nome, .NIdentificador = NIdentificador, .ClassificacaoID = mClassifID,
+            .EmpresaID = 1, .HorarioID = 1, .NivelID = mNivelID, .EstadoCivilID = Integer.MinValue}
+        Assert.Equal(Comum.Pessoas.ResultadoGravacaoPessoa.Sucesso, pessoas.IncluirPessoa(dados))
+        Return pessoas.RetornaUltimoID
+    End Function
+
+    ''' <summary>The record on screen, its Load run.</summary>
+    Private Shared Function Ficha() As frmPESSOA_DADOS
+        Dim frm As New frmPESSOA_DADOS()
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>What a user types for a new person: name, number, this test's classification, active, by level.</summary>
+    Private Sub Preenche(ByVal frm As frmPESSOA_DADOS, ByVal Nome As String, ByVal NIdentificador As String)
+        frm.txtNOME.Text = Nome
+        frm.txtMATRICULA.Text = NIdentificador
+        frm.cboCLASSIF.SelectedValue = mClassifID
+        frm.cboESTADO.SelectedIndex = 0
+        frm.cboHORARIO.SelectedIndex = 0
+        frm.cboNIVEL.SelectedValue = mNivelID
+    End Sub
+
+    ''' <summary>Runs a handler the designer joins to a link (a link has no PerformClick).</summary>
+    Private Shared Sub Clica(ByVal frm As Form, ByVal Handler As String)
+        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing})
+    End Sub
+
+    <Fact>
+    Public Sub Inclui_pessoa_com_dois_numeros_e_foto()
+        Dim nome As String = Unico("Ana")
+        Dim numero As String = NovoNumero(), provisorio As String = NovoNumero()
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        Preenche(frm, nome, numero)
+        frm.txtPROVISORIO.Text = provisorio
+
+        ' No capture program beside the test: the photo comes from frmFOTO, where the user picks a picture.
+        frm.btnALTERAR.PerformClick()
+        Using New Dialogos(Sub(f)
+                               Dim foto = DirectCast(f, frmFOTO)
+                               foto.picFOTO.Image = New Drawing.Bitmap(16, 12)
+                               foto.DialogResult = DialogResult.OK
+                           End Sub)
+            frm.cmdFOTO_OK.PerformClick()
+        End Using
+        Assert.NotNull(frm.imgFOTO.Image)
+
+        frm.btnCONCLUIR.PerformClick()
+
+        Dim id As Integer = CInt(Valor("select id from pessoas where nome = '" & nome & "'"))
+        Assert.Equal(provisorio, Valor("select n_provisorio from pessoas where id = " & id).ToString)
+        Assert.Equal(numero, Valor("select n_identificador from pessoas where id = " & id).ToString)
+        Assert.Equal(2L, CLng(Valor("select count(*) from numeros_historico where pessoa_id = " & id)))
+        Assert.Equal(1L, CLng(Valor("select count(*) from pessoas_fotos where imagem is not null and pessoa_id = " & id)))
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub Localiza_e_altera_pessoa()
+        Dim numero As String = NovoNumero()
+        Dim id As Integer = NovaPessoa(Unico("Bruno"), numero)
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        frm.Carrega_dados(id)
+        Assert.Equal(numero, frm.txtMATRICULA.Text)
+        Assert.Equal(mNivelID, CInt(frm.cboNIVEL.SelectedValue))
+
+        Dim novoNome As String = Unico("Bruno Alterado")
+        frm.txtNOME.Text = novoNome
+        frm.btnCONCLUIR.PerformClick()
+
+        Assert.Equal(novoNome, Valor("select nome from pessoas where id = " & id).ToString)
+        Assert.Equal(1, CInt(Valor("select alteracao_usu_id from pessoas where id = " & id)))
+    End Sub
+
+    <Fact>
+    Public Sub Numero_repetido_recusado()
+        Dim numero As String = NovoNumero()
+        NovaPessoa(Unico("Carla"), numero)
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        Preenche(frm, Unico("Outra Carla"), numero)
+
+        Using msg As New Dialogos()
+            frm.btnCONCLUIR.PerformClick()
+            Assert.Contains(msg.Textos, Function(t) t.Contains("Já existe uma pessoa cadastrada com este Nº Identificador"))
+        End Using
+
+        Assert.Equal(1L, CLng(Valor("select count(*) from pessoas where n_identificador = '" & numero & "'")))
+        Assert.False(frm.IsDisposed)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Dependente_incluido_fica_ligado_ao_titular()
+        Dim titular As Integer = NovaPessoa(Unico("Titular"), NovoNumero())
+        Dim nomeDependente As String = Unico("Dependente")
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        frm.Carrega_dados(titular)
+
+        Clica(frm, "lnkDEPENDENTES_LinkClicked")
+        Assert.True(frm.pnlDEPENDENTES.Visible)
+        frm.btnDEPENDENTES_INCLUIR.PerformClick()
+        frm.optDEPENDENTE_INCLUIR.Checked = True
+        ' The new dependent is filled and saved in the record the button opens over this one.
+        Using New Dialogos(Sub(f)
+                               Dim dependente = DirectCast(f, frmPESSOA_DADOS)
+                               Preenche(dependente, nomeDependente, NovoNumero())
+                               dependente.btnCONCLUIR.PerformClick()
+                           End Sub)
+            frm.btnOK_DEPENDENTES_ACAO.PerformClick()
+        End Using
+        Assert.Equal(1, frm.dgvDEPENDENTES.Rows.Count)
+
+        frm.btnCONCLUIR.PerformClick()
+
+        Dim dependenteID As Integer = CInt(Valor("select id from pessoas where nome = '" & nomeDependente & "'"))
+        Assert.Equal(CLng(titular), CLng(Valor("select pessoa_id from pessoas_dependentes where dependente_id = " & dependenteID)))
+    End Sub
+
+    <Fact>
+    Public Sub Ficha_de_inscricao_com_os_dados_da_pessoa()
+        Dim anterior As String = modPRINCIPAL.DLLSessao.LerConfig("FichaInscricaoRTF")
+        modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")
+        Try
+            Dim nome As String = Unico("Diana")
+            Dim frm As frmPESSOA_DADOS = Ficha()
+            frm.Carrega_dados(NovaPessoa(nome, NovoNumero()))
+
+            Using relatorio As New Dialogos()
+                Clica(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked")
+                Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & nome & " - Clube"))
+            End Using
+            frm.Close()
+        Finally
+            modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", anterior)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Answers the modal windows a handler opens (message boxes, dialogs, the report window): a
+    ''' timer on the test's thread hands each one, once, to Responde and then closes it if still
+    ''' open. Textos keeps what each showed: a message box's text, a grid's rows.
+    ''' </summary>
+    Private Class Dialogos
+        Implements IDisposable
+
+        Private WithEvents mTimer As New Timer With {.Interval = 100}
+        Private ReadOnly mResponde As Action(Of Form)
+        Private ReadOnly mVistos As New List(Of Form)
+        Public ReadOnly Textos As New List(Of String)
+
+        Public Sub New(Optional ByVal Responde As Action(Of Form) = Nothing)
+            mResponde = Responde
+            mTimer.Start()
+        End Sub
+
+        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.Modal AndAlso f.Visible AndAlso Not mVistos.Contains(f) Then
+                    mVistos.Add(f)
+                    Textos.Add(Texto(f))
+                    If mResponde IsNot Nothing Then mResponde(f)
+                    If f.Visible Then f.Close()
+                End If
+            Next
+        End Sub
+
+        Private Shared Function Texto(ByVal c As Control) As String
+            Dim partes As New List(Of String) From {c.Text}
+            For Each campo In c.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                If campo.FieldType Is GetType(String) Then partes.Add(CStr(campo.GetValue(c)))
+            Next
+            Dim grade = TryCast(c, DataGridView)
+            If grade IsNot Nothing AndAlso TypeOf grade.DataSource Is DataTable Then
+                For Each linha As DataRow In DirectCast(grade.DataSource, DataTable).Rows
+                    partes.Add(String.Join(" ", linha.ItemArray))
+                Next
+            End If
+            For Each filho As Control In c.Controls
+                partes.Add(Texto(filho))
+            Next
+            Return String.Join(" ", partes)
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            mTimer.Dispose()
+        End Sub
+    End Class
+End Class
