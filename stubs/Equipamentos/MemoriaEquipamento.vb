@@ -54,4 +54,125 @@ Public Class MemoriaEquipamento
             Return lista
         End SyncLock
     End Function
+
+    ''' <summary>
+    ''' Sends the people list as a device reads it from the database: every person with an n_identificador
+    ''' (only those without fingerprints, not blocked, or masters, as asked), kept as matricula → "nome;horario_id".
+    ''' What the device held before is replaced. Returns how many it now holds.
+    ''' </summary>
+    Public Function EnviaPessoas(ByVal SessaoAtual As Sessao, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean,
+                                 Optional ByVal SomenteMasters As Boolean = False) As Integer
+        Dim con As New Consultas(SessaoAtual)
+        Dim sql As String = "select n_identificador, nome, horario_id from pessoas where n_identificador is not null"
+        If SomenteSemDigital Then sql &= " and sem_digital = " & con.BooleanSQL(True)
+        If IgnorarBloqueados Then sql &= " and estado <> 1"
+        If SomenteMasters Then sql &= " and master = " & con.BooleanSQL(True)
+        Using dt As DataTable = con.RetornaTabela(sql, 0, False)
+            SyncLock Pessoas
+                Pessoas.Clear()
+                For Each linha As DataRow In dt.Rows
+                    Pessoas(linha("n_identificador").ToString) = linha("nome").ToString & ";" & linha("horario_id").ToString
+                Next
+                Return Pessoas.Count
+            End SyncLock
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Keeps the fingerprints of the list, each template read from pessoas_digitais by its code, as
+    ''' template_codigo → "n_identificador;dedo;master;panico;tipo_biometria;template in Base64". Returns how many.
+    ''' </summary>
+    Public Function GuardaDigitais(ByVal SessaoAtual As Sessao, ByVal Lista As DataTableListaDigitais) As Integer
+        Dim con As New Consultas(SessaoAtual)
+        For Each linha As DataRow In Lista.Rows
+            con.PreparaSelectComando("select template from pessoas_digitais where template_codigo = @codigo", 1)
+            con.Insere_Parametro("codigo", linha("template_codigo").ToString, TiposCampos.Texto)
+            Dim template As String = ""
+            Using dt As DataTable = con.RetornaSelectComando()
+                If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then template = Convert.ToBase64String(DirectCast(dt.Rows(0)(0), Byte()))
+            End Using
+            SyncLock Digitais
+                Digitais(linha("template_codigo").ToString) = String.Join(";", linha("n_identificador"), linha("dedo"), linha("master"), linha("panico"), linha("tipo_biometria"), template)
+            End SyncLock
+        Next
+        Return Lista.Rows.Count
+    End Function
+
+    ''' <summary>Adds the fingerprints held to the list (codes only, as a device lists them).</summary>
+    Public Function ListaDigitais(ByVal Lista As DataTableListaDigitais) As DataTableListaDigitais
+        If Lista Is Nothing Then Lista = New DataTableListaDigitais
+        SyncLock Digitais
+            For Each d In Digitais
+                Dim c = d.Value.Split(";"c)
+                Lista.IncluirLinha(c(0), c(1), CBool(c(2)), CBool(c(3)), d.Key, CInt(c(4)))
+            Next
+        End SyncLock
+        Return Lista
+    End Function
+
+    ''' <summary>
+    ''' Hands over the templates of the list that the device holds: each one not yet in pessoas_digitais is
+    ''' written there for the person with that n_identificador. Returns how many were written.
+    ''' </summary>
+    Public Function ImportaDigitais(ByVal SessaoAtual As Sessao, ByVal Lista As DataTableListaDigitais) As Integer
+        Dim con As New Consultas(SessaoAtual)
+        Dim gravadas As Integer
+        For Each linha As DataRow In Lista.Rows
+            Dim codigo As String = linha("template_codigo").ToString
+            Dim guardada As String = Nothing
+            SyncLock Digitais
+                If Not Digitais.TryGetValue(codigo, guardada) Then Continue For
+            End SyncLock
+            Dim c = guardada.Split(";"c)
+            con.PreparaSelectComando("select id from pessoas_digitais where template_codigo = @codigo", 1)
+            con.Insere_Parametro("codigo", codigo, TiposCampos.Texto)
+            If con.RetornaSelectComando().Rows.Count > 0 Then Continue For
+            con.PreparaSelectComando("select id from pessoas where n_identificador = @n", 1)
+            con.Insere_Parametro("n", c(0), TiposCampos.Texto)
+            Dim pessoa As DataTable = con.RetornaSelectComando()
+            If pessoa.Rows.Count = 0 Then Continue For
+
+            Dim bd As DBA.IDBConnection = Cria_Database(SessaoAtual)
+            bd.Inicia_Insert("pessoas_digitais")
+            bd.Insere_Campo("pessoa_id", pessoa.Rows(0)(0), TiposCampos.Inteiro)
+            bd.Insere_Campo("matricula_digital", c(0), TiposCampos.Texto)
+            bd.Insere_Campo("template", Convert.FromBase64String(c(5)))
+            bd.Insere_Campo("template_codigo", codigo, TiposCampos.Texto)
+            bd.Insere_Campo("dedo", If(IsNumeric(c(1)), CInt(c(1)), Asc(c(1).ToUpper) - Asc("A")), TiposCampos.Inteiro)
+            bd.Insere_Campo("master", CBool(c(2)), TiposCampos.Logico)
+            bd.Insere_Campo("panico", CBool(c(3)), TiposCampos.Logico)
+            bd.Insere_Campo("tipo_biometria", CInt(c(4)), TiposCampos.Inteiro)
+            bd.Insere_Campo("criacao_data", Now, TiposCampos.Data)
+            gravadas += bd.Atualiza()
+        Next
+        Return gravadas
+    End Function
+
+    ''' <summary>Removes the fingerprints with these codes; with no codes given, all of them. Returns how many.</summary>
+    Public Function ApagaDigitais(Optional ByVal Codigos As String() = Nothing) As Integer
+        SyncLock Digitais
+            If Codigos Is Nothing Then
+                Dim total As Integer = Digitais.Count
+                Digitais.Clear()
+                Return total
+            End If
+            Return Codigos.Count(Function(codigo) codigo IsNot Nothing AndAlso Digitais.Remove(codigo))
+        End SyncLock
+    End Function
+
+    ''' <summary>A device's settings as the text kept in equipamentos.config (the settings type in XML).</summary>
+    Public Shared Function TextoConfig(Of T)(ByVal Config As T) As String
+        Using escritor As New IO.StringWriter
+            Call New Xml.Serialization.XmlSerializer(GetType(T)).Serialize(escritor, Config)
+            Return escritor.ToString
+        End Using
+    End Function
+
+    ''' <summary>The settings kept in a config text; an empty text gives the settings of a new device.</summary>
+    Public Shared Function LeConfig(Of T As New)(ByVal Texto As String) As T
+        If String.IsNullOrEmpty(Texto) Then Return New T
+        Using leitor As New IO.StringReader(Texto)
+            Return DirectCast(New Xml.Serialization.XmlSerializer(GetType(T)).Deserialize(leitor), T)
+        End Using
+    End Function
 End Class

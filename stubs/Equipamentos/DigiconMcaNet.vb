@@ -1,0 +1,386 @@
+' Stand-in for the mcaNet / mcaNet IDF web controllers (network protocol not available here).
+
+''' <summary>
+''' Offline and maintenance jobs of the controllers (commands, firmware, lists, status, access backup), their
+''' settings (DadosConfiguracoes, kept as text in equipamentos.config), and the online link one object keeps with
+''' every controller given to IniciarOnline. Online, what happens at a controller comes in through
+''' EntradaRegistroOnline, EntradaGiro and AcionaEntradaDigital; answers, releases and commands are kept in Enviados.
+''' </summary>
+Public Class DigiconMcaNet
+    Inherits EquipamentoSimulado
+
+    Public Enum TipoComando As Byte
+        Bloquear = 1
+        Desbloquear
+        AtivarModoEmergencia
+        DesativarModoEmergencia
+    End Enum
+
+    Public Enum TipoLista As Byte
+        ListaAcesso = 1
+        Biometrias
+        Feriados
+    End Enum
+
+    Public Enum TipoLeitora
+        Proximidade
+        Teclado
+        Biometria
+        Barras
+    End Enum
+
+    ''' <summary>One output fired on an access: whether it is, and for how many seconds.</summary>
+    Public Class Acionamento
+        Public Ativo As Boolean
+        Public Tempo As Byte
+    End Class
+
+    ''' <summary>A reader and the outputs (0 to 10) it fires on a granted and on a denied access.</summary>
+    Public Class LeitoraDigicon
+        Public Descricao As String
+        Public Tipo As TipoLeitora
+        Public Sentido As TiposRegistroAcesso
+        Public Urna As Boolean
+        Public AcionamentosLiberado As Acionamento() = NovosAcionamentos()
+        Public AcionamentosNegado As Acionamento() = NovosAcionamentos()
+
+        Public Overrides Function ToString() As String
+            Return Descricao
+        End Function
+    End Class
+
+    ''' <summary>A digital input: what it does (Executar), when (AcionarQuando), the process or the outputs it fires.</summary>
+    Public Class EntradaDigital
+        Public Executar, AcionarQuando As Byte
+        Public ProcessoId As Integer
+        Public Acionamentos As Acionamento() = NovosAcionamentos()
+    End Class
+
+    Public Class DadosConfiguracoes
+        Public Enum TipoEquipamento
+            Rele
+            Solenoide
+        End Enum
+
+        Public Enum TipoLeitoraProximidade
+            Nenhuma
+            Wiegand
+            Abatrack
+            Mifare
+        End Enum
+
+        Public Enum TipoCriptografia
+            Nenhum
+            Padrao
+        End Enum
+
+        Public TipoDoEquipamento As TipoEquipamento
+        Public MascaraSubRede, GateWay, IpServidor, MsgDisplay As String
+        Public FusoHorario As Integer
+        Public UsaDhcp, EquipamentoNaoUsaDisplay As Boolean
+        ''' <summary>Daylight saving; the default date (Nothing) means none.</summary>
+        Public VeraoInicio, VeraoFim As Date
+        Public Leitoras As LeitoraDigicon() = {New LeitoraDigicon With {.Descricao = "Leitora 1"}, New LeitoraDigicon With {.Descricao = "Leitora 2"}}
+        Public EntradasDigitais As EntradaDigital() = Enumerable.Range(0, 4).Select(Function(i) New EntradaDigital).ToArray
+        Public AcionamentosPadraoNormalmenteFechado As Boolean() = New Boolean(10) {}
+        Public CatracaInvertida As Boolean
+        Public CatracaTempoAcionamento As Byte
+        Public MensagensPadrao As String() = New String(3) {}
+        Public FuncaoDigitacaoTeclado, FuncaoCadastroBiometria As Integer
+        Public RfidTipo As TipoLeitoraProximidade
+        Public TipoRfidComplemento As Integer
+        Public BarrasTipoCriptografia As TipoCriptografia
+        Public BarrasChaveCriptografia As String
+        Public BarrasSubTipoCriptografia As Integer
+        Public NivelConferenciaBiometrica, QuantidadeMaximaDeBiometrias, VerificacaoBiometrica, TipoListaAcesso As Integer
+        Public CadastrarBiometriasOnline, CadastrarBiometriasExigeCartaoMestre As Boolean
+    End Class
+
+    ''' <summary>One row of the status table.</summary>
+    Public Class InformacaoStatus
+        Public Informacao, Valor As String
+    End Class
+
+    ''' <summary>One row of the table of the lists a controller holds.</summary>
+    Public Class ListaStatus
+        Public Lista As TipoLista
+        Public Quantidade, Tamanho As Integer
+        Public UltimoEnvio As String
+    End Class
+
+    ''' <summary>A passage asked online at one reader of a controller.</summary>
+    Public Structure DadosAcessoOnline
+        Public EquipamentoDados As Equipamentos.stuEQUIPAMENTO
+        Public Matricula As String
+        Public LeitoraId As Integer
+        Public Periferico As TiposPerifericos
+        Public Sentido As TiposRegistroAcesso
+        Public Urna As Boolean
+    End Structure
+
+    ''' <summary>A turn of a controller's turnstile arm.</summary>
+    Public Structure DadosGiro
+        Public EquipamentoID As Integer
+        Public Sentido As TiposRegistroAcesso
+    End Structure
+
+    Public Event MudouEstadoOnline(ByVal Conectado As Boolean, ByVal EquipamentoID As Integer)
+    Public Event RecebeuRegistroOnline(ByVal Registro As DadosAcessoOnline)
+    Public Event GirouBraco(ByVal DadosGiro As DadosGiro)
+    Public Event ExecutarProcesso(ByVal ProcessoId As Integer)
+    Public Event MensagemColetaBiometrias(ByVal Texto As String)
+    Public Event RecebeuRegistrosOffline(ByVal EquipamentosOnline As List(Of Integer))
+
+    ''' <summary>Controllers on the online link, by equipment code.</summary>
+    Private ReadOnly mOnline As New Dictionary(Of String, Equipamentos.stuEQUIPAMENTO)
+
+    Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
+    End Sub
+
+    Private Shared Function NovosAcionamentos() As Acionamento()
+        Return Enumerable.Range(0, 11).Select(Function(i) New Acionamento).ToArray
+    End Function
+
+#Region "Settings"
+
+    Public Function RetornarConfig(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As DadosConfiguracoes
+        Return MemoriaEquipamento.LeConfig(Of DadosConfiguracoes)(Equipamento.Config)
+    End Function
+
+    Public Function RetornarStringConfig(ByVal Config As DadosConfiguracoes) As String
+        Return MemoriaEquipamento.TextoConfig(Config)
+    End Function
+
+    Public Function EnviarConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaConfiguracao(Equipamento)
+    End Function
+
+#End Region
+
+#Region "Offline"
+
+    Public Function EnviarDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaDataHora(Equipamento)
+    End Function
+
+    Public Function EnviarPessoas(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean) As stuRESPOSTA_OFFLINE
+        MarcaEnvio(Equipamento, TipoLista.ListaAcesso)
+        Return GravaPessoas(Equipamento, SomenteSemDigital, IgnorarBloqueados)
+    End Function
+
+    Public Function ReceberRegistrosOffline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal ComunicandoServidor As Boolean) As stuRESPOSTA_OFFLINE
+        Return ColetaRegistros(Equipamento)
+    End Function
+
+    Public Function RetornarListaDadosOffline() As List(Of stuDADOSOFFLINE)
+        Return ListaOffline
+    End Function
+
+    Public Sub ApagarListaDadosOffline()
+        ListaOffline.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' The controller sends again the accesses it holds between the two moments (texts as Date.ToString gives
+    ''' them); they go to RetornarListaDadosOffline and leave the controller, the others stay.
+    ''' </summary>
+    Public Function SolicitarBackupDeAcessos(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal DataInicial As String, ByVal DataFinal As String) As stuRESPOSTA_OFFLINE
+        Avisa("Solicitando backup de acessos")
+        Dim inicio As Date = Date.Parse(DataInicial), fim As Date = Date.Parse(DataFinal)
+        Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
+        For Each registro In memoria.ColetaRegistros(minhaSESSAO, Equipamento)
+            Dim momento As Date = registro.Data.Date.Add(TimeSpan.Parse(registro.Hora))
+            If momento >= inicio AndAlso momento <= fim Then ListaOffline.Add(registro) Else memoria.InsereRegistro(registro)
+        Next
+        Return Resposta(ListaOffline.Count)
+    End Function
+
+    Public Function EnviarDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        MarcaEnvio(Equipamento, TipoLista.Biometrias)
+        Return GravaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function ListarDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As DataTableListaDigitais
+        ListaDigitais(Equipamento, Lista)
+        Return Lista
+    End Function
+
+    Public Function ApagarDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Codigos As String()) As stuRESPOSTA_OFFLINE
+        Return RemoveDigitais(Equipamento, Codigos)
+    End Function
+
+    Public Function ApagarListaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return RemoveDigitais(Equipamento)
+    End Function
+
+    ''' <summary>There is no holiday register in the database, so the list sent is empty; the sending is kept.</summary>
+    Public Function EnviarListaFeriados(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Avisa("Enviando lista de feriados")
+        MarcaEnvio(Equipamento, TipoLista.Feriados)
+        Return Resposta(0)
+    End Function
+
+    Public Function ApagarLista(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Tipo As TipoLista) As stuRESPOSTA_OFFLINE
+        Avisa("Apagando lista")
+        Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
+        Select Case Tipo
+            Case TipoLista.ListaAcesso
+                SyncLock memoria.Pessoas
+                    Dim total As Integer = memoria.Pessoas.Count
+                    memoria.Pessoas.Clear()
+                    Return Resposta(total)
+                End SyncLock
+            Case TipoLista.Biometrias
+                Return Resposta(memoria.ApagaDigitais())
+        End Select
+        Return Resposta(0)
+    End Function
+
+    Public Function ExecutarComandoEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Comando As TipoComando) As stuRESPOSTA_OFFLINE
+        Avisa("Enviando comando")
+        Registra(Equipamento, "Comando " & Comando.ToString)
+        Return Resposta(0)
+    End Function
+
+    ''' <summary>Sends the firmware file; a file that is not there is reported as an error.</summary>
+    Public Function AtualizarFirmware(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Caminho As String) As stuRESPOSTA_OFFLINE
+        If Not IO.File.Exists(Caminho) Then
+            Return New stuRESPOSTA_OFFLINE With {.ErroComunicacao = True, .MensagemErro = minhaSESSAO.TraduzPalavra("Arquivo não encontrado", False, False) & ": " & Caminho}
+        End If
+        Avisa("Atualizando firmware")
+        Registra(Equipamento, "Firmware " & IO.Path.GetFileName(Caminho) & " " & IO.File.ReadAllBytes(Caminho).Length & " bytes")
+        Return Resposta(0)
+    End Function
+
+    ''' <summary>The stand-in's jobs end as soon as they start, so there is never one to cancel.</summary>
+    Public Sub CancelarComunicacaoOffline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+    End Sub
+
+    ''' <summary>What the controller holds: the date and time it was given, its lists, its records, its last firmware and command.</summary>
+    Public Function ReceberStatusEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As DataTable
+        Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
+        Dim linhas As New List(Of InformacaoStatus) From {
+            New InformacaoStatus With {.Informacao = "Data e hora", .Valor = If(memoria.DataHora = Date.MinValue, "", memoria.DataHora.ToString)},
+            New InformacaoStatus With {.Informacao = "Pessoas", .Valor = memoria.Pessoas.Count.ToString},
+            New InformacaoStatus With {.Informacao = "Biometrias", .Valor = memoria.Digitais.Count.ToString},
+            New InformacaoStatus With {.Informacao = "Registros não coletados", .Valor = memoria.Registros.Count.ToString},
+            New InformacaoStatus With {.Informacao = "Firmware", .Valor = UltimoEnviado(memoria, "Firmware ")},
+            New InformacaoStatus With {.Informacao = "Comando", .Valor = UltimoEnviado(memoria, "Comando ")}}
+        Dim tabela As New DataTable
+        tabela.Columns.Add("Informação")
+        tabela.Columns.Add("Valor")
+        For Each linha In linhas
+            tabela.Rows.Add(minhaSESSAO.TraduzPalavra(linha.Informacao, False, False), linha.Valor)
+        Next
+        Return tabela
+    End Function
+
+    ''' <summary>The lists the controller holds: how many entries, their size in characters and when each was last sent.</summary>
+    Public Function RetornarListaEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As DataTable
+        Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
+        Dim linhas As New List(Of ListaStatus) From {
+            New ListaStatus With {.Lista = TipoLista.ListaAcesso, .Quantidade = memoria.Pessoas.Count, .Tamanho = memoria.Pessoas.Sum(Function(p) p.Key.Length + p.Value.Length)},
+            New ListaStatus With {.Lista = TipoLista.Biometrias, .Quantidade = memoria.Digitais.Count, .Tamanho = memoria.Digitais.Sum(Function(d) d.Key.Length + d.Value.Length)},
+            New ListaStatus With {.Lista = TipoLista.Feriados}}
+        Dim tabela As New DataTable
+        tabela.Columns.Add("Lista")
+        tabela.Columns.Add("Quantidade", GetType(Integer))
+        tabela.Columns.Add("Tamanho", GetType(Integer))
+        tabela.Columns.Add("UltimoEnvio")
+        For Each linha In linhas
+            tabela.Rows.Add(linha.Lista.ToString, linha.Quantidade, linha.Tamanho, UltimoEnviado(memoria, "Lista " & linha.Lista.ToString & " "))
+        Next
+        Return tabela
+    End Function
+
+    Private Shared Sub MarcaEnvio(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Tipo As TipoLista)
+        Registra(Equipamento, "Lista " & Tipo.ToString & " " & Now.ToString("dd/MM/yyyy HH:mm:ss"))
+    End Sub
+
+    ''' <summary>The rest of the last line of Enviados that begins with Inicio ("" when none does).</summary>
+    Private Shared Function UltimoEnviado(ByVal Memoria As MemoriaEquipamento, ByVal Inicio As String) As String
+        SyncLock Memoria.Enviados
+            Dim linha As String = Memoria.Enviados.LastOrDefault(Function(l) l.StartsWith(Inicio))
+            Return If(linha Is Nothing, "", linha.Substring(Inicio.Length))
+        End SyncLock
+    End Function
+
+#End Region
+
+#Region "Online"
+
+    ''' <summary>Puts a controller on the online link: it reports itself connected and hands over the records it holds.</summary>
+    Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        SyncLock mOnline
+            mOnline(Equipamento.Codigo) = Equipamento
+        End SyncLock
+        RaiseEvent MudouEstadoOnline(True, Equipamento.ID)
+        If ColetaRegistros(Equipamento).RegistrosProcessados > 0 Then RaiseEvent RecebeuRegistrosOffline(New List(Of Integer) From {Equipamento.ID})
+    End Sub
+
+    Public Sub FinalizarOnline()
+        Dim lista As List(Of Equipamentos.stuEQUIPAMENTO)
+        SyncLock mOnline
+            lista = mOnline.Values.ToList
+            mOnline.Clear()
+        End SyncLock
+        For Each equipamento In lista
+            RaiseEvent MudouEstadoOnline(False, equipamento.ID)
+        Next
+    End Sub
+
+    ''' <summary>A person presents a card at a reader of a controller on the link; an unknown code is not on it.</summary>
+    Public Sub EntradaRegistroOnline(ByVal Codigo As String, ByVal Matricula As String, ByVal Sentido As TiposRegistroAcesso,
+                                     Optional ByVal LeitoraId As Integer = 1, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Relogio,
+                                     Optional ByVal Urna As Boolean = False)
+        Dim equipamento As Equipamentos.stuEQUIPAMENTO
+        If Not NoLink(Codigo, equipamento) Then Exit Sub
+        RaiseEvent RecebeuRegistroOnline(New DadosAcessoOnline With {.EquipamentoDados = equipamento, .Matricula = Matricula, .LeitoraId = LeitoraId,
+                                         .Periferico = Periferico, .Sentido = Sentido, .Urna = Urna})
+    End Sub
+
+    ''' <summary>The turnstile arm of a controller on the link turned.</summary>
+    Public Sub EntradaGiro(ByVal Codigo As String, ByVal Sentido As TiposRegistroAcesso)
+        Dim equipamento As Equipamentos.stuEQUIPAMENTO
+        If NoLink(Codigo, equipamento) Then RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoID = equipamento.ID, .Sentido = Sentido})
+    End Sub
+
+    ''' <summary>A digital input of a controller on the link fired: the process its settings give to it is run.</summary>
+    Public Sub AcionaEntradaDigital(ByVal Codigo As String, ByVal Numero As Integer)
+        Dim equipamento As Equipamentos.stuEQUIPAMENTO
+        If Not NoLink(Codigo, equipamento) Then Exit Sub
+        Dim processo As Integer = RetornarConfig(equipamento).EntradasDigitais(Numero).ProcessoId
+        If processo <> 0 Then RaiseEvent ExecutarProcesso(processo)
+    End Sub
+
+    Private Function NoLink(ByVal Codigo As String, ByRef Equipamento As Equipamentos.stuEQUIPAMENTO) As Boolean
+        SyncLock mOnline
+            Return mOnline.TryGetValue(Codigo, Equipamento)
+        End SyncLock
+    End Function
+
+    Public Sub ResponderAcessoOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As String, ByVal LeitoraId As Integer,
+                                     ByVal Periferico As TiposPerifericos, ByVal Matricula As String)
+        Dim equipamento As Equipamentos.stuEQUIPAMENTO
+        If NoLink(Codigo, equipamento) Then Registra(equipamento, "Resposta " & Matricula & " leitora " & LeitoraId & " " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+    End Sub
+
+    Public Function LiberarAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Registra(Equipamento, "Liberação única")
+        Return Resposta(0)
+    End Function
+
+    Public Function LiberarAcessoContinuo(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Registra(Equipamento, "Liberação contínua")
+        Return Resposta(0)
+    End Function
+
+    Public Function CancelarAcessoContinuo(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Registra(Equipamento, "Cancela liberação")
+        Return Resposta(0)
+    End Function
+
+#End Region
+
+End Class

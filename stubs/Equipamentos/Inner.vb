@@ -1,0 +1,149 @@
+' Stand-in for the Inner access terminals (network protocol not available here).
+
+''' <summary>
+''' Offline jobs of an Inner terminal, and the online link that one object keeps with every terminal given to
+''' IniciarOnline. Online, what a person does at a terminal comes in through EntradaRegistroOnline; the answers
+''' sent back are kept in Enviados and logged through SalvarLog.
+''' </summary>
+Public Class Inner
+    Inherits EquipamentoSimulado
+
+    Public Enum EstadoOnline
+        Desconhecido
+        Conectado
+        Desconectado
+        Parado
+        Rejeitado
+    End Enum
+
+    Public Event MudouEstado(ByVal CodigoInner As String, ByVal Estado As EstadoOnline)
+    Public Event ReceberRegistrosOff(ByVal RegistrosOff As List(Of stuDADOSOFFLINE))
+    Public Event RegistroOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Cracha As String, ByVal Tipo As TipoRegistroOnline,
+                                ByVal Master As Boolean, ByVal Funcao As Byte, ByVal GravarGiro As Boolean, ByVal Origem As TipoOrigemDados,
+                                ByVal Periferico As TiposPerifericos, ByVal IgnorarAmbosVisitantes As Boolean)
+    Public Event SalvarLog(ByVal Tipo As TipoPacoteRegistro, ByVal Linha As String)
+
+    ''' <summary>Terminals on the online link, by equipment code.</summary>
+    Private ReadOnly mOnline As New Dictionary(Of String, Equipamentos.stuEQUIPAMENTO)
+
+    Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
+    End Sub
+
+#Region "Offline"
+
+    Public Function EnviaDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaDataHora(Equipamento)
+    End Function
+
+    Public Function EnviaPessoasHorarios(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean) As stuRESPOSTA_OFFLINE
+        Return GravaPessoas(Equipamento, SomenteSemDigital, IgnorarBloqueados)
+    End Function
+
+    Public Function RecebeRegistrosOffline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal ComunicandoServidor As Boolean) As stuRESPOSTA_OFFLINE
+        Return ColetaRegistros(Equipamento)
+    End Function
+
+    Public Function RetornaListaDadosOffline() As List(Of stuDADOSOFFLINE)
+        Return ListaOffline
+    End Function
+
+    Public Sub ApagaListaDadosOffline()
+        ListaOffline.Clear()
+    End Sub
+
+    Public Function EnviaConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaConfiguracao(Equipamento)
+    End Function
+
+    Public Function EnviaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return GravaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function RecebeListaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByRef Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return ListaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function RecebeDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return ImportaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function ApagaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Codigos As String()) As stuRESPOSTA_OFFLINE
+        Return RemoveDigitais(Equipamento, Codigos)
+    End Function
+
+    Public Function ApagaDigitaisTodas(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return RemoveDigitais(Equipamento)
+    End Function
+
+    ''' <summary>One template made of the two captures of a finger (the first one, then the second).</summary>
+    Public Function CriaTemplateInner(ByVal Matricula As String, ByVal Primeira As Byte(), ByVal Segunda As Byte()) As Byte()
+        Return Primeira.Concat(Segunda).ToArray
+    End Function
+
+#End Region
+
+#Region "Online"
+
+    ''' <summary>
+    ''' Puts a terminal on the online link: it reports itself connected and hands over the records it holds.
+    ''' </summary>
+    Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        SyncLock mOnline
+            mOnline(Equipamento.Codigo) = Equipamento
+        End SyncLock
+        RaiseEvent MudouEstado(Equipamento.Codigo, EstadoOnline.Conectado)
+        Dim registros As List(Of stuDADOSOFFLINE) = Memoria(Equipamento).ColetaRegistros(minhaSESSAO, Equipamento)
+        If registros.Count > 0 Then RaiseEvent ReceberRegistrosOff(registros)
+    End Sub
+
+    ''' <summary>Takes one terminal off the online link.</summary>
+    Public Sub PausarComunicacao(ByVal IDEquipamento As Integer)
+        Dim parados As List(Of Equipamentos.stuEQUIPAMENTO)
+        SyncLock mOnline
+            parados = mOnline.Values.Where(Function(e) e.ID = IDEquipamento).ToList
+            For Each equipamento In parados
+                mOnline.Remove(equipamento.Codigo)
+            Next
+        End SyncLock
+        For Each equipamento In parados
+            RaiseEvent MudouEstado(equipamento.Codigo, EstadoOnline.Parado)
+        Next
+    End Sub
+
+    Public Sub FinalizarOnline()
+        Dim codigos As List(Of String)
+        SyncLock mOnline
+            codigos = mOnline.Keys.ToList
+            mOnline.Clear()
+        End SyncLock
+        For Each codigo In codigos
+            RaiseEvent MudouEstado(codigo, EstadoOnline.Desconectado)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A person presents a card at a terminal on the link (GravarGiro: the arm turned instead). An unknown code
+    ''' is not on the link and nothing happens.
+    ''' </summary>
+    Public Sub EntradaRegistroOnline(ByVal Codigo As String, ByVal Cracha As String, ByVal Tipo As TipoRegistroOnline,
+                                     Optional ByVal Origem As TipoOrigemDados = TipoOrigemDados.Entrada, Optional ByVal GravarGiro As Boolean = False,
+                                     Optional ByVal Master As Boolean = False, Optional ByVal Funcao As Byte = 0,
+                                     Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Relogio)
+        Dim equipamento As Equipamentos.stuEQUIPAMENTO
+        SyncLock mOnline
+            If Not mOnline.TryGetValue(Codigo, equipamento) Then Exit Sub
+        End SyncLock
+        RaiseEvent RegistroOnline(equipamento, Cracha, Tipo, Master, Funcao, GravarGiro, Origem, Periferico, False)
+    End Sub
+
+    Public Sub ResponderOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Resposta As stuRESPOSTA_ONLINE, ByVal ComFuncao As Boolean,
+                               Optional ByVal Visitante As Boolean = False)
+        Dim linha As String = "Resposta " & Resposta.Liberacao.ToString & If(Visitante, " (visitante)", "") & ": " & Resposta.Mensagem
+        Registra(Equipamento, linha)
+        RaiseEvent SalvarLog(TipoPacoteRegistro.Resposta, Equipamento.ID.ToString("00000") & " " & linha)
+    End Sub
+
+#End Region
+
+End Class
