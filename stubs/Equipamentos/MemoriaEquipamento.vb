@@ -10,6 +10,8 @@ Public Class MemoriaEquipamento
     Public ReadOnly Pessoas As New Dictionary(Of String, String)
     ''' <summary>Fingerprint templates held: template code → template.</summary>
     Public ReadOnly Digitais As New Dictionary(Of String, String)
+    ''' <summary>What the device knows of each template held (its row as sent), one per key of Digitais.</summary>
+    Public ReadOnly ListaDigitais As New DataTableListaDigitais
     ''' <summary>Records the device holds until they are collected.</summary>
     Public ReadOnly Registros As New List(Of stuDADOSOFFLINE)
     ''' <summary>Everything else it was sent (messages, commands, replies), one line each.</summary>

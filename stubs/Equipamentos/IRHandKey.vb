@@ -1,0 +1,88 @@
+' Stand-in for a hand-geometry reader (network protocol not available here).
+
+''' <summary>
+''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment,
+''' whose readings come from EntradaAcesso (a simulator or a test); the replies are kept in its memory.
+''' </summary>
+Public Class IRHandKey
+    Inherits EquipamentoSimulado
+    Implements IDisposable
+
+    Public Event RegistroOn(ByVal NIdentificador As String, ByVal EquipID As Integer)
+
+    Private mEquipamentoID As Integer
+    Private mConsultando As Boolean
+
+    Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
+    End Sub
+
+    Public ReadOnly Property EquipamentoID As Integer
+        Get
+            Return mEquipamentoID
+        End Get
+    End Property
+
+    Public Function EnviaDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaDataHora(Equipamento)
+    End Function
+
+    ''' <summary>Collects the records; RegistrosProcessados is their count.</summary>
+    Public Function RecebeRegistrosOffline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal ComunicandoServidor As Boolean) As stuRESPOSTA_OFFLINE
+        Return ColetaRegistros(Equipamento)
+    End Function
+
+    Public ReadOnly Property RetornaListaDadosOffline As List(Of stuDADOSOFFLINE)
+        Get
+            Return ListaOffline()
+        End Get
+    End Property
+
+    Public Sub ApagaListaDadosOffline()
+        LimpaListaOffline()
+    End Sub
+
+    Public Function EnviaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return GravaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function RecebeListaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByRef Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return LeListaDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function RecebeDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByRef Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
+        Return LeDigitais(Equipamento, Lista)
+    End Function
+
+    Public Function ApagaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Codigos As String()) As stuRESPOSTA_OFFLINE
+        Return RemoveDigitais(Equipamento, Codigos)
+    End Function
+
+    Public Function ApagaDigitaisTodas(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return RemoveTodasDigitais(Equipamento)
+    End Function
+
+    ''' <summary>Starts polling the equipment for readings.</summary>
+    Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        mEquipamentoID = Equipamento.ID
+        mConsultando = True
+    End Sub
+
+    Public Sub PararPooling()
+        mConsultando = False
+    End Sub
+
+    ''' <summary>A hand was read on the equipment; nothing is reported once polling stopped.</summary>
+    Public Sub EntradaAcesso(ByVal NIdentificador As String)
+        If mConsultando Then RaiseEvent RegistroOn(NIdentificador, mEquipamentoID)
+    End Sub
+
+    Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
+        Registra(mEquipamentoID, String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mConsultando = False
+    End Sub
+
+End Class

@@ -1,0 +1,65 @@
+' Stand-in for a card access controller (network protocol not available here).
+
+''' <summary>
+''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment,
+''' whose card readings come from EntradaAcesso (a simulator or a test); the replies are kept in its memory.
+''' </summary>
+Public Class MaxtelUTRM
+    Inherits EquipamentoSimulado
+
+    Public Event RegistroOn(ByVal Cartao As String, ByVal EquipamentoID As Integer, ByVal Saida As Boolean)
+
+    Private mEquipamentoID As Integer
+    Private mOnline As Boolean
+
+    Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
+    End Sub
+
+    Public ReadOnly Property EquipamentoID As Integer
+        Get
+            Return mEquipamentoID
+        End Get
+    End Property
+
+    Public Function EnviaDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaDataHora(Equipamento)
+    End Function
+
+    Public Function EnviaPessoasHorarios(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean) As stuRESPOSTA_OFFLINE
+        Return GravaPessoas(Equipamento, SomenteSemDigital, IgnorarBloqueados)
+    End Function
+
+    Public Function RecebeRegistrosOffline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal ComunicandoServidor As Boolean) As stuRESPOSTA_OFFLINE
+        Return ColetaRegistros(Equipamento)
+    End Function
+
+    Public ReadOnly Property RetornaListaDadosOffline As List(Of stuDADOSOFFLINE)
+        Get
+            Return ListaOffline()
+        End Get
+    End Property
+
+    Public Sub ApagaListaDadosOffline()
+        LimpaListaOffline()
+    End Sub
+
+    Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        mEquipamentoID = Equipamento.ID
+        mOnline = True
+    End Sub
+
+    Public Sub PararOnline()
+        mOnline = False
+    End Sub
+
+    ''' <summary>A card was read on the equipment; nothing is reported once it stopped.</summary>
+    Public Sub EntradaAcesso(ByVal Cartao As String, ByVal Saida As Boolean)
+        If mOnline Then RaiseEvent RegistroOn(Cartao, mEquipamentoID, Saida)
+    End Sub
+
+    Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
+        Registra(mEquipamentoID, String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
+    End Sub
+
+End Class

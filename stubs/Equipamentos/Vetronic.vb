@@ -1,0 +1,94 @@
+' Stand-in for a turnstile controller (network protocol not available here).
+
+''' <summary>
+''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment and
+''' reports it connected; its readings, turns and stored records come from the Entrada* calls (a
+''' simulator or a test), and the replies it is sent are kept in its memory.
+''' </summary>
+Public Class Vetronic
+    Inherits EquipamentoSimulado
+
+    Public Structure DadosAcesso
+        Public NIdentificador As String
+        Public DataHora As Date
+        Public Saida As Boolean
+        Public Periferico As TiposPerifericos
+    End Structure
+
+    Public Structure DadosGiro
+        Public EquipamentoId As Integer
+        Public Sentido As Char
+    End Structure
+
+    Public Event RegistroOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal dadosAcesso As DadosAcesso)
+    Public Event GirouBraco(ByVal dadosGiro As DadosGiro)
+    Public Event MudouEstado(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal conectado As Boolean)
+    ''' <summary>Records the equipment delivered on its own while online.</summary>
+    Public Event RecebeuRegistrosOffline(ByVal registrosOff As List(Of stuDADOSOFFLINE))
+
+    Private mEquipamento As Equipamentos.stuEQUIPAMENTO
+    Private mConectado As Boolean
+
+    Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
+    End Sub
+
+    Public ReadOnly Property EquipamentoId As Integer
+        Get
+            Return mEquipamento.ID
+        End Get
+    End Property
+
+    Public Function EnviarDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaDataHora(Equipamento)
+    End Function
+
+    Public Function EnviarPessoasHorarios(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
+        Return GravaPessoas(Equipamento, False, False)
+    End Function
+
+    Public Function ReceberRegistrosOffLine(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal ComunicandoServidor As Boolean) As stuRESPOSTA_OFFLINE
+        Return ColetaRegistros(Equipamento)
+    End Function
+
+    Public ReadOnly Property RetornarListaDadosOffline As List(Of stuDADOSOFFLINE)
+        Get
+            Return ListaOffline()
+        End Get
+    End Property
+
+    Public Sub ApagarListaDadosOffline()
+        LimpaListaOffline()
+    End Sub
+
+    Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        mEquipamento = Equipamento
+        mConectado = True
+        RaiseEvent MudouEstado(mEquipamento, True)
+    End Sub
+
+    Public Sub FinalizarOnline()
+        If Not mConectado Then Return
+        mConectado = False
+        RaiseEvent MudouEstado(mEquipamento, False)
+    End Sub
+
+    Public Sub ResponderAcesso(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal NIdentificador As String)
+        Registra(mEquipamento.ID, String.Format("resposta;{0};{1};{2};{3}", NIdentificador, CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
+    End Sub
+
+    ''' <summary>A card was read on the equipment.</summary>
+    Public Sub EntradaAcesso(ByVal NIdentificador As String, ByVal Saida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
+        RaiseEvent RegistroOnline(mEquipamento, New DadosAcesso With {.NIdentificador = NIdentificador, .DataHora = Now, .Saida = Saida, .Periferico = Periferico})
+    End Sub
+
+    Public Sub EntradaGiro(ByVal Sentido As Char)
+        RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoId = mEquipamento.ID, .Sentido = Sentido})
+    End Sub
+
+    ''' <summary>The equipment hands over the records it stored: they are collected and delivered.</summary>
+    Public Sub EntradaRegistrosOffline()
+        RaiseEvent RecebeuRegistrosOffline(MemoriaEquipamento.DoEquipamento(mEquipamento.ID).ColetaRegistros(minhaSESSAO, mEquipamento))
+    End Sub
+
+End Class
