@@ -178,7 +178,7 @@ Public Class DigiconMcaNet
     End Function
 
     Public Sub ApagarListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     ''' <summary>
@@ -189,11 +189,12 @@ Public Class DigiconMcaNet
         Avisa("Solicitando backup de acessos")
         Dim inicio As Date = Date.Parse(DataInicial), fim As Date = Date.Parse(DataFinal)
         Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
+        Dim noPeriodo As New List(Of stuDADOSOFFLINE)
         For Each registro In memoria.ColetaRegistros(minhaSESSAO, Equipamento)
             Dim momento As Date = registro.Data.Date.Add(TimeSpan.Parse(registro.Hora))
-            If momento >= inicio AndAlso momento <= fim Then ListaOffline.Add(registro) Else memoria.InsereRegistro(registro)
+            If momento >= inicio AndAlso momento <= fim Then noPeriodo.Add(registro) Else memoria.InsereRegistro(registro)
         Next
-        Return Resposta(ListaOffline.Count)
+        Return GuardaOffline(Equipamento.ID, noPeriodo)
     End Function
 
     Public Function EnviarDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
@@ -232,14 +233,14 @@ Public Class DigiconMcaNet
                     Return Resposta(total)
                 End SyncLock
             Case TipoLista.Biometrias
-                Return Resposta(memoria.ApagaDigitais())
+                Return RemoveDigitais(Equipamento)
         End Select
         Return Resposta(0)
     End Function
 
     Public Function ExecutarComandoEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Comando As TipoComando) As stuRESPOSTA_OFFLINE
         Avisa("Enviando comando")
-        Registra(Equipamento, "Comando " & Comando.ToString)
+        Registra(Equipamento.ID, "Comando " & Comando.ToString)
         Return Resposta(0)
     End Function
 
@@ -249,7 +250,7 @@ Public Class DigiconMcaNet
             Return New stuRESPOSTA_OFFLINE With {.ErroComunicacao = True, .MensagemErro = minhaSESSAO.TraduzPalavra("Arquivo não encontrado", False, False) & ": " & Caminho}
         End If
         Avisa("Atualizando firmware")
-        Registra(Equipamento, "Firmware " & IO.Path.GetFileName(Caminho) & " " & IO.File.ReadAllBytes(Caminho).Length & " bytes")
+        Registra(Equipamento.ID, "Firmware " & IO.Path.GetFileName(Caminho) & " " & IO.File.ReadAllBytes(Caminho).Length & " bytes")
         Return Resposta(0)
     End Function
 
@@ -295,7 +296,7 @@ Public Class DigiconMcaNet
     End Function
 
     Private Shared Sub MarcaEnvio(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Tipo As TipoLista)
-        Registra(Equipamento, "Lista " & Tipo.ToString & " " & Now.ToString("dd/MM/yyyy HH:mm:ss"))
+        Registra(Equipamento.ID, "Lista " & Tipo.ToString & " " & Now.ToString("dd/MM/yyyy HH:mm:ss"))
     End Sub
 
     ''' <summary>The rest of the last line of Enviados that begins with Inicio ("" when none does).</summary>
@@ -363,21 +364,21 @@ Public Class DigiconMcaNet
     Public Sub ResponderAcessoOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As String, ByVal LeitoraId As Integer,
                                      ByVal Periferico As TiposPerifericos, ByVal Matricula As String)
         Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        If NoLink(Codigo, equipamento) Then Registra(equipamento, "Resposta " & Matricula & " leitora " & LeitoraId & " " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+        If NoLink(Codigo, equipamento) Then Registra(equipamento.ID, "Resposta " & Matricula & " leitora " & LeitoraId & " " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
     End Sub
 
     Public Function LiberarAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Registra(Equipamento, "Liberação única")
+        Registra(Equipamento.ID, "Liberação única")
         Return Resposta(0)
     End Function
 
     Public Function LiberarAcessoContinuo(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Registra(Equipamento, "Liberação contínua")
+        Registra(Equipamento.ID, "Liberação contínua")
         Return Resposta(0)
     End Function
 
     Public Function CancelarAcessoContinuo(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Registra(Equipamento, "Cancela liberação")
+        Registra(Equipamento.ID, "Cancela liberação")
         Return Resposta(0)
     End Function
 

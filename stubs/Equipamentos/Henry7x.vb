@@ -73,7 +73,7 @@ Public Class Henry7x
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE

@@ -172,7 +172,7 @@ Public Class HenryPrimmeAcesso
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaDigitais(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
@@ -235,20 +235,20 @@ Public Class HenryPrimmeAcesso
     End Sub
 
     Public Sub RespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Periferico As TiposPerifericos)
-        Registra(DadosEquipamentoOnline, "Resposta " & Resposta.Liberacao.ToString & " " & Periferico.ToString & ": " & Resposta.Mensagem)
+        Registra(DadosEquipamentoOnline.ID, "Resposta " & Resposta.Liberacao.ToString & " " & Periferico.ToString & ": " & Resposta.Mensagem)
     End Sub
 
     Public Sub EnviarLiberacaoCatracaUnica()
-        Registra(DadosEquipamentoOnline, "Liberação única")
+        Registra(DadosEquipamentoOnline.ID, "Liberação única")
     End Sub
 
     Public Function EnviarLiberacaoCatracaContinuo(ByVal Tipo As TipoLiberacaoCatraca) As Boolean
-        Registra(DadosEquipamentoOnline, "Liberação " & Tipo.ToString)
+        Registra(DadosEquipamentoOnline.ID, "Liberação " & Tipo.ToString)
         Return True
     End Function
 
     Public Function CancelarLiberacaoCatracaContinuo() As Boolean
-        Registra(DadosEquipamentoOnline, "Cancela liberação")
+        Registra(DadosEquipamentoOnline.ID, "Cancela liberação")
         Return True
     End Function
 

@@ -21,7 +21,7 @@ Public Class HenrySF
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
 End Class

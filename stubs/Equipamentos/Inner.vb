@@ -49,7 +49,7 @@ Public Class Inner
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
@@ -140,7 +140,7 @@ Public Class Inner
     Public Sub ResponderOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Resposta As stuRESPOSTA_ONLINE, ByVal ComFuncao As Boolean,
                                Optional ByVal Visitante As Boolean = False)
         Dim linha As String = "Resposta " & Resposta.Liberacao.ToString & If(Visitante, " (visitante)", "") & ": " & Resposta.Mensagem
-        Registra(Equipamento, linha)
+        Registra(Equipamento.ID, linha)
         RaiseEvent SalvarLog(TipoPacoteRegistro.Resposta, Equipamento.ID.ToString("00000") & " " & linha)
     End Sub
 

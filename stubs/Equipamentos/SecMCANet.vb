@@ -62,7 +62,7 @@ Public Class SecMCANet
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
@@ -121,7 +121,7 @@ Public Class SecMCANet
 
     Public Sub EnviaRespostaOnline(ByVal Liberacao As TiposRespostaOnline, ByVal Mensagem As String, ByVal TempoMensagem As Byte)
         Dim linha As String = "Resposta " & Liberacao.ToString & " " & TempoMensagem.ToString & "s: " & Mensagem
-        Registra(mEquipamento, linha)
+        Registra(mEquipamento.ID, linha)
         RaiseEvent LogComunicacao(mEquipamento.ID.ToString("00000") & " " & linha)
     End Sub
 
