@@ -221,11 +221,6 @@ Partial Public Class Relatorios
         Igual
     End Enum
 
-    Public Enum TipoDataLiberacoesExtras
-        DataInicial
-        DataFinal
-    End Enum
-
     Public Enum TipoDataBloqueiosExtras
         DataInicial
         DataFinal

@@ -101,7 +101,7 @@ Partial Public Class Relatorios
             If Equipamentos.Length <> 0 Then
                 ' The list is parsed into integers before it reaches the SQL. Any item that is
                 ' not a number raises ArgumentException.
-                sSQLWhere.Append(" AND ea.equipamento_id in (" & ListaIdsSQL(Equipamentos) & ")")
+                sSQLWhere.Append(" AND ea.equipamento_id in (" & ListaIdsSQLSemParenteses(Equipamentos) & ")")
             End If
 
             ' Filtro tipo acesso 
@@ -450,7 +450,7 @@ Partial Public Class Relatorios
     End Function
 
     ' Converte uma lista no formato 1,4,5,100 em identificadores inteiros
-    Private Shared Function ListaIdsSQL(ByVal Lista As String) As String
+    Private Shared Function ListaIdsSQLSemParenteses(ByVal Lista As String) As String
         Dim Ids As New System.Collections.Generic.List(Of String)
         For Each Item As String In Lista.Split(","c)
             Dim Valor As Integer

@@ -211,7 +211,7 @@ Partial Public Class Relatorios
 
         If PessoasDesligadas = False Then
             Filtro.Append(" AND p.estado <> ")
-            Filtro.Append(CInt(modPUBLICO.TpSitPessoa.DESLIGADO))
+            Filtro.Append(CInt(TpSitPessoa.DESLIGADO))
         End If
 
         ' Substring(5) drops the leading " and " of the first condition, so every Filtro piece
