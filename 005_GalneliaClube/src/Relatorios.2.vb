@@ -232,8 +232,8 @@ Partial Public Class Relatorios
 
         Dim r As String
         ' The company and classification lists go straight after "in " with no parentheses, so
-        ' these calls must return a complete "(...)" list. The device list below gets its "(" and
-        ' ")" here instead.
+        ' these calls must return a complete "(...)" list, as must the user's device list. Only the
+        ' filter lists passed in get their "(" and ")" here.
         r = us.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
 
         ' Because of the left join, an access with no person has a null p.empresa_id, which never
@@ -262,9 +262,8 @@ Partial Public Class Relatorios
             ' r.Length needs the restriction call to return a string, not Nothing. An empty string
             ' means no device restriction.
             If r.Length <> 0 Then
-                strSQL.Append(" AND e.id IN (")
+                strSQL.Append(" AND e.id IN ")
                 strSQL.Append(r)
-                strSQL.Append(")")
             End If
         End If
 
@@ -329,9 +328,8 @@ Partial Public Class Relatorios
                 r = us.RetornaRestricoesEquipamentos(minhaSESSAO.DadosUsuario.ID)
 
                 If r.Length <> 0 Then
-                    strSQL.Append("WHERE e.id IN (")
+                    strSQL.Append("WHERE e.id IN ")
                     strSQL.Append(r)
-                    strSQL.Append(")")
                 End If
             End If
 
@@ -703,7 +701,7 @@ Partial Public Class Relatorios
             strCmd.Append(r)
         End If
 
-        strCmd.Append("order by eventos_acessos.data, eventos_acessos.hora")
+        strCmd.Append(" order by eventos_acessos.data, eventos_acessos.hora")
 
         DtRet = SQL.RetornaTabela(strCmd.ToString, 0, False)
 

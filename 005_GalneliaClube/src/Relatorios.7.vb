@@ -66,7 +66,7 @@ Partial Public Class Relatorios
             End If
 
             .Append("where be.pessoa_id = p.id and p.classificacao_id = c.id ")
-            .Append("and p.estado <> " & Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido.ToString)
+            .Append("and p.estado <> " & CInt(Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido).ToString)
 
             If TurmaID > 0 Then
                 SqlBase.Append(" and pt.pessoa_id = p.id ")
@@ -219,7 +219,7 @@ Partial Public Class Relatorios
         SQLBase.Append("pessoas.telefone, pessoas.celular, pessoas.email ")
         SQLBase.Append("FROM pessoas, eventos_acessos ")
         SQLBase.Append("WHERE eventos_acessos.pessoa_id = pessoas.id ")
-        SQLBase.Append("and pessoas.estado <> " & Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido.ToString)
+        SQLBase.Append("and pessoas.estado <> " & CInt(Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido).ToString)
         SQLBase.Append(" AND eventos_acessos.confirmado = " & Consultas.BooleanSQL(True))
 
         ' Dates filter only when both are set. An unset Date equals Nothing.
@@ -408,7 +408,7 @@ Partial Public Class Relatorios
                 SQLBase.Append(" = ")
                 SQLBase.Append(situacao)
             Else
-                SQLBase.Append(" <> " & Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido.ToString)
+                SQLBase.Append(" <> " & CInt(Global.Galnelia.Comum.modPUBLICO.enumSTATUS.Excluido).ToString)
             End If
 
             If ClassificacaoID > 0 Then

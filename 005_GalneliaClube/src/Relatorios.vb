@@ -53,7 +53,7 @@ Partial Public Class Relatorios
 			' The to_char/to_date round trip drops the time part, so the subtraction gives whole
 			' days.
 			strSQL.Append(" (select (to_date(to_char(sysdate, 'dd-MM-yyyy'))) - to_date(to_char(pc.vencimento, 'dd-MM-yyyy')) from dual) as dias ")
-		ElseIf minhaSESSAO.TipoBancoDeDados = Comum.TiposBancoDeDados.FireBirdSql Then
+		ElseIf minhaSESSAO.TipoBancoDeDados = Comum.TiposBancoDeDados.FireBirdSql Or minhaSESSAO.TipoBancoDeDados = Comum.TiposBancoDeDados.PostGreSQL Then
 			strSQL.Append(" current_date - pc.vencimento as dias ")
 		End If
 
