@@ -269,7 +269,7 @@ Partial Public Class Relatorios
             Filtro.Append(". ")
         End If
 
-        Sql.Append("order by p.nome, h.data_inicio, h.hora_inicio")
+        Sql.Append(" order by p.nome, h.data_inicio, h.hora_inicio")
 
 
         Dim result As New stuRELATORIO
@@ -374,7 +374,7 @@ Partial Public Class Relatorios
             End If
         End If
 
-        Str.Append("order by p.nome, h.data_inicio, h.hora_inicio, h.id")
+        Str.Append(" order by p.nome, h.data_inicio, h.hora_inicio, h.id")
 
         DT = Cons.RetornaTabela(Str.ToString)
 

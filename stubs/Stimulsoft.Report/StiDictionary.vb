@@ -25,7 +25,7 @@ End Class
 Public Class StiDataSource
     Public Property Name As String
     Public Property [Alias] As String
-    Friend Tabela As DataTable
+    Public Property Tabela As DataTable
 End Class
 
 ''' <summary>As variáveis por nome; um nome ainda não visto cria a variável (o modelo não é lido).</summary>
