@@ -41,10 +41,13 @@ Public Class Cenario
         limpeza.Push("delete from " & Tabela & " where (" & Campos & ") = (" & lista & ")")
     End Sub
 
-    ''' <summary>Inserts a row with the given columns plus the column, value pairs of Extras.</summary>
+    ''' <summary>Inserts a row with the given columns plus the column, value pairs of Extras (which win over the given ones).</summary>
     Private Function NovoCom(ByVal Tabela As String, ByVal Campos As String, ByVal Valores() As Object, ByVal Extras() As Object) As Integer
-        Dim nomes = Campos.Split(","c).Select(Function(n) n.Trim).Concat(Extras.Where(Function(x, i) i Mod 2 = 0).Select(Function(x) CStr(x)))
-        Return Novo(Tabela, String.Join(", ", nomes), Valores.Concat(Extras.Where(Function(x, i) i Mod 2 = 1)).ToArray)
+        Dim linha As New Dictionary(Of String, Object)
+        Dim nomes = Campos.Split(","c).Select(Function(n) n.Trim).ToArray
+        For i = 0 To nomes.Length - 1 : linha(nomes(i)) = Valores(i) : Next
+        For i = 0 To Extras.Length - 1 Step 2 : linha(CStr(Extras(i))) = Extras(i + 1) : Next
+        Return Novo(Tabela, String.Join(", ", linha.Keys), linha.Values.ToArray)
     End Function
 
     ''' <summary>A person with a unique name (in Nome), level 1 and the other defaults; Extras: column, value pairs.</summary>
