@@ -80,6 +80,11 @@ Public Class Cenario
         Return NovoCom("contas_receber_pagtos", "conta_receber_id, pagto_data, pagto_valor, pagto_tipo, conta_corrente_id", {ContaID, Data, ValorPago, 0, 1}, Extras)
     End Function
 
+    ''' <summary>Runs the SQL on Dispose (for rows the code under test writes).</summary>
+    Public Sub AoFim(ByVal SQL As String)
+        limpeza.Push(SQL)
+    End Sub
+
     Public Sub Config(ByVal NomeConfig As String, ByVal ValorConfig As String)
         limpeza.Push("delete from configs where nome = " & L(NomeConfig))
         Sessao.SalvarConfig(NomeConfig, ValorConfig)
