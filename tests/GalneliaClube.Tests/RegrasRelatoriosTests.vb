@@ -18,7 +18,7 @@ Public Class RegrasRelatoriosTests
             d.Acesso(p, e2, Dia, "09:00")
             d.Acesso(outraClasse, e1, Dia, "10:00")
             d.Acesso(outraEmpresa, e1, Dia, "11:00")
-            Dim r As New Relatorios(d.SessaoRestrita({c1}, {1}, {e1}))
+            Dim r As New Relatorios(d.SessaoRestrita({c1}, {1}, {e1, d.Equipamento()}))
 
             Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.dtAcompanhamentos(False, "", "", 0, 50), "nome"))
             Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.DtAcessosDiario(Dia).DT, "nome"))
