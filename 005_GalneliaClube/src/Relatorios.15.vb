@@ -221,15 +221,10 @@ Partial Public Class Relatorios
         Igual
     End Enum
 
-    Public Enum TipoDataLiberacoesExtras
-        DataInicial
-        DataFinal
-    End Enum
-
     Public Enum TipoDataBloqueiosExtras
+        Vencimento
         DataInicial
         DataFinal
-        Vencimento
     End Enum
 
     Public Enum TipoOrdenacaoContasReceber

@@ -8,8 +8,10 @@ Public Class MemoriaEquipamento
     Public Configuracao As String = ""
     ''' <summary>People sent to the device: matricula → the line sent.</summary>
     Public ReadOnly Pessoas As New Dictionary(Of String, String)
-    ''' <summary>Fingerprint templates held: template code → template.</summary>
+    ''' <summary>Fingerprint templates held: template code → template (Base64).</summary>
     Public ReadOnly Digitais As New Dictionary(Of String, String)
+    ''' <summary>What the device knows of each template held (its row as sent), one per key of Digitais.</summary>
+    Public ReadOnly ListaDigitais As New DataTableListaDigitais
     ''' <summary>Records the device holds until they are collected.</summary>
     Public ReadOnly Registros As New List(Of stuDADOSOFFLINE)
     ''' <summary>Everything else it was sent (messages, commands, replies), one line each.</summary>
@@ -53,5 +55,21 @@ Public Class MemoriaEquipamento
             Registros.Clear()
             Return lista
         End SyncLock
+    End Function
+
+    ''' <summary>A device's settings as the text kept in equipamentos.config (the settings type in XML).</summary>
+    Public Shared Function TextoConfig(Of T)(ByVal Config As T) As String
+        Using escritor As New IO.StringWriter
+            Call New Xml.Serialization.XmlSerializer(GetType(T)).Serialize(escritor, Config)
+            Return escritor.ToString
+        End Using
+    End Function
+
+    ''' <summary>The settings kept in a config text; an empty text gives the settings of a new device.</summary>
+    Public Shared Function LeConfig(Of T As New)(ByVal Texto As String) As T
+        If String.IsNullOrEmpty(Texto) Then Return New T
+        Using leitor As New IO.StringReader(Texto)
+            Return DirectCast(New Xml.Serialization.XmlSerializer(GetType(T)).Deserialize(leitor), T)
+        End Using
     End Function
 End Class
