@@ -8,27 +8,6 @@ Imports Galnelia.Comum
 Partial Public Class ComunicacaoOffline
 	Implements IDisposable
 
-	Private Property objHENRY7x As Henry7x
-    Private Property objTOPDATA As Inner
-    Private Property objSECMCANET As SecMCANet
-    Private Property objMCANET As DigiconMcaNet
-    Private Property objIHM As TecnibraTCAIHM
-    Private Property objSF As HenrySF
-    Private Property objTRIX As TrixXTM
-    Private Property objIR As IRHandKey
-    Private Property objMAXTEL As MaxtelUTRM
-    Private Property objHENRY6x As Henry6x
-    Private Property objAC2100 As VirdiAC2100
-    Private Property objPRIMME As HenryPrimmeAcesso
-    Private Property objPROVEU As ProveuAcesso
-    Private Property objANVIZ As Anviz
-    Private Property objTRIXZK As TrixZK
-    Private Property objCONTROLID As TrixZK
-    Private Property objCQSTCA As CqsTca
-    Private Property objVETRONIC As Vetronic
-    Private Property objMADIS As Madis2701
-
-
     ''' <summary>
     ''' Envia lista de pessoas para  o equipamento
     ''' </summary>

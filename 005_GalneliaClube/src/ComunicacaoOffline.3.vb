@@ -51,7 +51,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
             ' The equipment row is read again for each record. Rows(0) requires that EquipamentoID
             ' exists in equipamentos.
             dtEQUIPAMENTO = comando.RetornaTabela("SELECT " _
-                                                          & "ignorar_registro, Controlar_Refeitorio, ignorar_cobranca_ref, tipo, on_line from equipamentos where id = " & CStr(ListaOff(i).EquipamentoID), 0)
+                                                          & "ignorar_registro, Controlar_Refeitorio, ignorar_cobranca_ref, tipo, on_line, controlar_giro from equipamentos where id = " & CStr(ListaOff(i).EquipamentoID), 0)
 
             naoInseriuCartao = False
             confirMatricula = False

@@ -36,6 +36,7 @@ Partial Public Class ComunicacaoOffline
                 WCFConexao.SendTimeout = TimeSpan.MaxValue
                 WCFConexao.ReceiveTimeout = TimeSpan.MaxValue
                 WCFConexao.MaxBufferSize = 1048576
+                WCFConexao.MaxReceivedMessageSize = 1048576
                 Dim CANAL As New ChannelFactory(Of IWCFServicoOnline)(WCFConexao, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim ObjetoWCF As IWCFServicoOnline = CANAL.CreateChannel
                 resposta = ObjetoWCF.RecebeListaDigitais(IDEquipamento, Lista)

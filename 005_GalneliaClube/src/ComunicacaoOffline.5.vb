@@ -241,6 +241,7 @@ Partial Public Class ComunicacaoOffline
                         ' 1024 * 1024 = 1,048,576 bytes is the largest buffered message on this
                         ' channel.
                         tcp.MaxBufferSize = 1024 * 1024
+                        tcp.MaxReceivedMessageSize = 1024 * 1024
 
                         Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
                         Dim objOnline As IWCFServicoOnline = canal.CreateChannel

@@ -1,0 +1,8 @@
+''' <summary>Galnelia.Comum.Acessos under the name 005 and the forms also use.</summary>
+Public Class Acessos
+    Inherits Comum.Acessos
+
+    Sub New(ByRef SessaoAtual As Comum.Sessao, Optional ByVal Opcao As Boolean = False)
+        MyBase.New(SessaoAtual, Opcao)
+    End Sub
+End Class
