@@ -47,12 +47,12 @@ Partial Public Class Equipamentos
     ''' more than an hour old (so a program that stopped midway keeps no one out). Marcar False frees it.
     ''' </summary>
     Public Function MarcaComunicando(ByVal EquipamentoID As Integer, Optional ByVal Marcar As Boolean = True) As Boolean
-        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
         If Not Marcar Then
             AtualizaCampo(minhaSESSAO, "equipamentos", EquipamentoID, "comunicando", False)
             Return True
         End If
 
+        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
         bd.Inicia_Update("equipamentos")
         bd.Insere_Campo("comunicando", False, TiposCampos.Logico)
         bd.Insere_Where("id", EquipamentoID, TiposCampos.Inteiro)
