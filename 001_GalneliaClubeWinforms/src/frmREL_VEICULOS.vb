@@ -1,8 +1,39 @@
-''' <summary>Titled window until the issue of this screen fills it (FORMS.md rule 2).</summary>
+''' <summary>
+''' The vehicles, listed or grouped by vehicle or by person (Relatorios.DtRelVeiculosListagemSimples,
+''' DtRelVeiculosAgrupado).
+''' </summary>
 Public Class frmREL_VEICULOS
-    Inherits frmJANELA
 
-    Public Sub New()
-        MyBase.New("Relatório - Veículos")
+    Private Sub frmREL_VEICULOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        DLLSessao.TraduzTela(Me)
+
+        EncheCombo(cboPESSOA, "pessoas", "nome")
+        EncheEmpresas(cboEMPRESA)
+        EncheClassificacoes(cboCLASSIFICACAO)
+        cboTIPO.SelectedIndex = 0
     End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        Dim filtros As New Clube.Relatorios.stuREL_VEICULOS With {
+            .Placa = txtPLACA.Text.Trim, .Marca = txtMARCA.Text.Trim, .Modelo = txtMODELO.Text.Trim, .Cor = txtCOR.Text.Trim,
+            .PessoaID = ValorOuNada(cboPESSOA), .PessoaNome = cboPESSOA.Text,
+            .EmpresaID = Valor(cboEMPRESA), .EmpresaNome = cboEMPRESA.Text,
+            .ClassificacaoID = Valor(cboCLASSIFICACAO), .ClassificacaoNome = cboCLASSIFICACAO.Text}
+
+        Dim relatorio As New Clube.Relatorios(DLLSessao)
+        Dim rel As Clube.Relatorios.stuRELATORIO
+        If cboTIPO.SelectedIndex = 0 Then
+            rel = relatorio.DtRelVeiculosListagemSimples(filtros)
+        Else
+            ' Grouped by vehicle (0) or by person (1).
+            rel = relatorio.DtRelVeiculosAgrupado(filtros, cboTIPO.SelectedIndex - 1)
+        End If
+
+        MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, rel.Subtitulo, rel.Logo)
+    End Sub
+
+    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
+        Me.Close()
+    End Sub
+
 End Class
