@@ -10,7 +10,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 qual=${1:-clube}
 
-pg_ctlcluster 15 main start 2>/dev/null || true
+pg_ctlcluster 15 main start >/dev/null 2>&1 || true
 if [ "$(su postgres -c "psql -tAc \"select 1 from pg_roles where rolname = 'clube'\"")" != 1 ]; then
   su postgres -c "psql -q -c \"create role clube login password 'clube' createdb\""
 fi
@@ -26,6 +26,13 @@ if [ ! -f "$pasta/GalneliaClubeWinforms.exe" ] || [ -n "$(find . \( -name bin -o
 fi
 cp database/conexao_db.ini "$pasta/"
 export MONO_IOMAP=all
+
+if [ "$qual" = clube ] || [ "$qual" = consumo ]; then
+  if grep -q 'Compile Remove="My/MyApplication.vb"' 001_GalneliaClubeWinforms/src/GalneliaClubeWinforms.vbproj; then
+    echo "A janela principal e o início do programa ainda não fazem parte da build (README, Start)." >&2
+    exit 1
+  fi
+fi
 
 case "$qual" in
   clube)   exec mono "$pasta/GalneliaClubeWinforms.exe" ;;

@@ -1,0 +1,8 @@
+''' <summary>What each user may not do on the register screens (table usuarios_restricoes_cadastros; FORMS.md rule 3).</summary>
+Public Class frmRESTRI_CADASTRO
+    Inherits frmTABELA
+
+    Public Sub New()
+        MyBase.New("usuarios_restricoes_cadastros", "Restrições aos Cadastros")
+    End Sub
+End Class
