@@ -63,9 +63,10 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub CadastroDeTabelaSalvaALinhaIncluida()
+    Public Sub CadastroDeTabelaIncluiAlteraEExcluiALinha()
         DLLSessao = NovaSessao()
         Dim descricao As String = Unico("Estado civil")
+        Dim conta = Function(texto As String) CLng(Valor("select count(*) from estado_civil where descricao = '" & texto & "'"))
 
         Using frm As New frmESTADOCIVIL
             frm.Show()
@@ -74,10 +75,19 @@ Public Class InicioTests
             linha("descricao") = descricao
             dados.Rows.Add(linha)
             frm.btnSALVAR.PerformClick()
-        End Using
+            Assert.Equal(1L, conta(descricao))
 
-        Assert.Equal(1L, CLng(Valor("select count(*) from estado_civil where descricao = '" & descricao & "'")))
-        Executa("delete from estado_civil where descricao = '" & descricao & "'")
+            dados = CType(frm.dgvGRADE.DataSource, DataTable)
+            dados.Select("descricao = '" & descricao & "'")(0)("descricao") = descricao & " 2"
+            frm.btnSALVAR.PerformClick()
+            Assert.Equal(0L, conta(descricao))
+            Assert.Equal(1L, conta(descricao & " 2"))
+
+            dados = CType(frm.dgvGRADE.DataSource, DataTable)
+            dados.Select("descricao = '" & descricao & " 2'")(0).Delete()
+            frm.btnSALVAR.PerformClick()
+            Assert.Equal(0L, conta(descricao & " 2"))
+        End Using
     End Sub
 
     <Fact>
