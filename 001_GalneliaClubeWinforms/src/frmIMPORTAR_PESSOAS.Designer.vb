@@ -32,7 +32,7 @@ Partial Class frmIMPORTAR_PESSOAS
         Me.lblARQUIVO.AutoSize = True
         Me.lblARQUIVO.Location = New System.Drawing.Point(12, 12)
         Me.lblARQUIVO.Name = "lblARQUIVO"
-        Me.lblARQUIVO.Text = "Arquivo (uma pessoa por linha: nº identificador;nome;classificação;empresa)"
+        Me.lblARQUIVO.Text = "Arquivo: nº identificador;nome;classificação;empresa"
         '
         'txtARQUIVO
         '

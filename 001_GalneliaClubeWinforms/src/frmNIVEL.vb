@@ -55,6 +55,9 @@ Public Class frmNIVEL
         dgvITENS.DataSource = mItens
         dgvITENS.Columns("equipamento_id").Visible = False
         dgvITENS.Columns("horario_id").Visible = False
+        dgvITENS.Columns("equipamento").HeaderText = "Equipamento"
+        dgvITENS.Columns("horario").HeaderText = "Horário"
+        dgvITENS.Columns("rota_ordem").HeaderText = "Ordem"
         DLLSessao.TraduzGrid(dgvITENS)
     End Sub
 
