@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Galnelia.Comum
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>The maintenance screens of the main menu (issue 19), each through its own code.</summary>
@@ -137,6 +138,34 @@ Public Class ManutencaoTests
             Assert.Equal({classifID.ToString, classifID.ToString}, Cenario.Coluna(lidos, "classificacao_id"))
             Assert.Equal({empresaID.ToString, empresaID.ToString}, Cenario.Coluna(lidos, "empresa_id"))
             Assert.Equal(arquivo, DLLSessao.LerConfig("ImpPesArquivo"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BatidasDoArquivoViramAcessos()
+        Using d As New Cenario
+            DLLSessao = d.Sessao
+            Dim codigo = (CInt(Valor("select coalesce(max(id), 0) from equipamentos")) + 700000).ToString
+            Dim e = d.Novo("equipamentos", "codigo, descricao", codigo, Unico("Equipamento"))
+            Dim n = Unico("N").Replace(" ", ""), p = d.Pessoa("n_identificador", n)
+            d.AoFim("delete from eventos_acessos where equipamento_id = " & e)
+            d.AoFim("delete from configs where nome = 'ImpRegRenomear'")
+            Dim dia = Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            Dim arquivo = ArquivoTemporario(n & ";" & dia & ";08:00:00;entrada;0" & codigo, n & ";" & dia & ";17:30:00;saida;" & codigo, "linha fora do layout")
+
+            Using frm As New frmRECEBER_ARQUIVO
+                frm.Show()
+                frm.txtARQUIVO.Text = arquivo
+                frm.chkRENOMEAR.Checked = True
+                frm.btnRECEBER.PerformClick()
+                Assert.Equal("Registros importados: 2", frm.lblMENSAGEM.Text)
+            End Using
+            File.Delete(Directory.GetFiles(Path.GetDirectoryName(arquivo), Path.GetFileName(arquivo) & ".*").Single())
+            Assert.False(File.Exists(arquivo))
+
+            Dim acessos = Banco().RetornaTabela("select hora, tipo_acesso from eventos_acessos where pessoa_id = " & p & " and equipamento_id = " & e & " order by hora")
+            Assert.Equal({(8 * 3600).ToString, (17 * 3600 + 30 * 60).ToString}, Cenario.Coluna(acessos, "hora"))
+            Assert.Equal({CInt(TiposRegistroAcesso.Entrada).ToString, CInt(TiposRegistroAcesso.Saida).ToString}, Cenario.Coluna(acessos, "tipo_acesso"))
         End Using
     End Sub
 
