@@ -7,6 +7,7 @@ Partial Public Class EstadosCivis
     End Sub
 
     Public Function IncluirEstadoCivil(ByVal Dados As stuESTADOCIVIL) As ResultadoGravacaoEstCivil
+        If String.IsNullOrWhiteSpace(Dados.Descricao) Then Return ResultadoGravacaoEstCivil.DescricaoVazia
         Inclui(minhaSESSAO, "estado_civil", "descricao", Dados.Descricao)
         Return ResultadoGravacaoEstCivil.Sucesso
     End Function

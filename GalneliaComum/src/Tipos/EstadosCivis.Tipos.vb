@@ -6,6 +6,7 @@ Partial Public Class EstadosCivis
 
     Public Enum ResultadoGravacaoEstCivil
         Sucesso
+        DescricaoVazia
     End Enum
 
 End Class
