@@ -95,7 +95,7 @@ Partial Public Class frmACESSOPESSOAL
     Private Sub btnPROCURAR_Click(sender As Object, e As EventArgs) Handles btnPROCURAR.Click
         Dim idPessoa As Integer
         Dim NomePessoa As String
-        Dim obj As New Pessoas(DLLSessao)
+        Dim obj As New Comum.Pessoas(DLLSessao)
         idPessoa = AbrePessoasProcura(False, False, 0)
 
         ' For an Integer, comparing with Nothing is comparing with 0, so a search that returns 0
@@ -172,7 +172,7 @@ Partial Public Class frmACESSOPESSOAL
                                       cboSENTIDO.SelectedIndex,
                                       equipamentos.ToString,
                                       cboFUNCAO.SelectedValue,
-                                          -1,
+                                          False,
                                           chkPRIMEIRO_ULTIMO.Checked,
                                           cboPERIFERICO.SelectedValue)
 
