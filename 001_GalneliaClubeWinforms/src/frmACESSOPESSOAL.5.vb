@@ -139,6 +139,13 @@ Partial Public Class frmACESSOPESSOAL
         If Not mListando Then Carrega_dados(True)
     End Sub
 
+    ''' <summary>The record of the person chosen.</summary>
+    Private Sub lnkCONSULTA_CADASTRO_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkCONSULTA_CADASTRO.LinkClicked
+        Dim frm As New frmPESSOA_DADOS()
+        Abre_Form(frm)
+        frm.Carrega_dados(CInt(cboNOME.SelectedValue))
+    End Sub
+
     Private Sub btnATUALIZAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnATUALIZAR.Click
         Carrega_dados()
     End Sub

@@ -12,6 +12,8 @@ Public Class AcessoPessoalTests
     ''' <summary>The screen, loaded, for the session of the scenario, with the period typed in.</summary>
     Private Shared Function Tela(ByVal d As Cenario, ByVal Inicio As String, ByVal Fim As String) As frmACESSOPESSOAL
         modPRINCIPAL.DLLSessao = d.Sessao
+        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
+        modPRINCIPAL.DLLSessao.TipoSistema = Galnelia.Comum.TiposSistema.CONSUMO
         Dim frm As New frmACESSOPESSOAL()
         frm.Show()
         frm.mskDATA_INI.Text = Inicio
@@ -46,6 +48,11 @@ Public Class AcessoPessoalTests
                 Assert.Equal({"Data", "Hora", "Equipamento", "Descrição"}, visiveis.Select(Function(c) c.HeaderText))
                 Assert.Equal("10/03/2021;11/03/2021", Galnelia.ClubeWinforms.My.MySettings.Default.UltimoPeriodoAcessoPessoal)
                 Assert.True(frm.btnIMPRIMIR.Enabled)
+
+                Clica(frm, "lnkCONSULTA_CADASTRO_LinkClicked")
+                Dim ficha = Application.OpenForms.OfType(Of frmPESSOA_DADOS).Last
+                Assert.Equal(d.Nome(p), ficha.txtNOME.Text)
+                ficha.Close()
 
                 ' A date no longer valid turns printing and export off again.
                 frm.mskDATA_FIM.Text = ""
