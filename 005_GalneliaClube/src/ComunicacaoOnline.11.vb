@@ -6,7 +6,7 @@ Imports Galnelia.Comum.Henry7x
 Imports Galnelia.Comum.ScannersDigitais
 
 Partial Public Class ComunicacaoOnline
-    Inherits Galnelia.Comum.IWCFServicoOnline
+    Implements Galnelia.Comum.IWCFServicoOnline
 
     Public Delegate Sub GerouExceptionEventHandler(ByVal ex As Exception)
 
@@ -39,7 +39,7 @@ Partial Public Class ComunicacaoOnline
             If objDIMEP.Item(I).EquipamentoId = Equipamento.ID Then Exit For
         Next
 
-        objDIMEP.Item(I).ResponderAcesso(RESULTADO_ONLINE)
+        If I < objDIMEP.Count Then objDIMEP.Item(I).ResponderAcesso(RESULTADO_ONLINE)
         ' The default of 3 is applied after ResponderAcesso, so it only reaches the log line, not
         ' the reply.
         If RESULTADO_ONLINE.TempoMensagem = 0 Then RESULTADO_ONLINE.TempoMensagem = 3

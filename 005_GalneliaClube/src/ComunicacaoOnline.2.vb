@@ -133,7 +133,7 @@ Partial Public Class ComunicacaoOnline
     ''' Returns True only when a device of the matched brand reported that it acted. An empty
     ''' list, an unknown ID or an exception all return False.
     ''' </summary>
-    Public Function LiberarAcesso(IDEquipamento As Int32, respostaOnline As Galnelia.Comum.stuRESPOSTA_ONLINE) As Boolean
+    Public Function LiberarAcesso(IDEquipamento As Int32, respostaOnline As Galnelia.Comum.stuRESPOSTA_ONLINE) As Boolean Implements IWCFServicoOnline.LiberarAcesso
 
         Try
             Dim Tempo As Byte

@@ -15,7 +15,7 @@ Partial Public Class ComunicacaoOnline
     ''' authorization. Every path, including the early Exit Try exits and exceptions, still reaches
     ''' VerificaProcesso.
     ''' </summary>
-    Private Function ProcessaAcessoOnline(ByVal Matricula As String, ByVal IDEquipamento As Integer, ByVal EhSaida As Boolean, ByVal Funcao As Byte, ByVal Master As Boolean, Optional ByVal DataHora As Date = #12:00:00 AM#, Optional ByVal TipoPeriferico As TiposPerifericos = TiposPerifericos.None, Optional ByVal ViaVisualizador As Boolean = False, Optional ByVal ViaLeitoraUrnaDigicon As Boolean = False) As stuRESPOSTA_ONLINE
+    Private Function ProcessaAcessoOnline(ByVal Matricula As String, ByVal IDEquipamento As Integer, ByVal EhSaida As Boolean, Optional ByVal Funcao As Byte = 255, Optional ByVal Master As Boolean = False, Optional ByVal DataHora As Date = #12:00:00 AM#, Optional ByVal TipoPeriferico As TiposPerifericos = TiposPerifericos.None, Optional ByVal ViaVisualizador As Boolean = False, Optional ByVal ViaLeitoraUrnaDigicon As Boolean = False) As stuRESPOSTA_ONLINE
         Dim lclAmbientes As New Galnelia.Comum.Ambientes(minhaSESSAO)
         Dim lclConsultas As New Consultas(minhaSESSAO)
         Dim lclAcessos As New Acessos(minhaSESSAO, True)
@@ -42,7 +42,7 @@ Partial Public Class ComunicacaoOnline
         Dim GravarN_ProvisorioBloqueado As Boolean
         Dim lclNFolha As String
         Dim provisCadastroAtivo As Boolean
-        Dim FotoPessoa As Byte()
+        Dim FotoPessoa As Drawing.Image
 
         Dim TestarNIdentificador As Boolean
         Dim BloquearNIdentificador As Boolean

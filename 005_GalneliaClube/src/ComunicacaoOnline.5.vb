@@ -254,10 +254,10 @@ Partial Public Class ComunicacaoOnline
                Dim tSCA_OFF As Threading.Thread
 
                If lstEQUIPAMENTOS(n).Tipo = TiposEquipamento.eEQUIP_SCANNER_V4 Then
-                  ' Scanner V4 devices use their own routine. The others receive the index as
-                  ' the thread start parameter.
-                  tSCA_OFF = New Threading.Thread(Sub() ProcessaRegistroOffScaV4(n))
-                  tSCA_OFF.Start()
+                  ' Scanner V4 devices use their own routine. Both receive the index as the
+                  ' thread start parameter.
+                  tSCA_OFF = New Threading.Thread(AddressOf ProcessaRegistroOffScaV4)
+                  tSCA_OFF.Start(n)
                Else
                   tSCA_OFF = New Threading.Thread(AddressOf ProcessaRegistroOff)
                   tSCA_OFF.Start(n)
@@ -510,7 +510,7 @@ Partial Public Class ComunicacaoOnline
       End Try
    End Sub
 
-   Private Function ProcuraPessoaTemplate(ByVal DadosTemplate As TemplateScanner, ByVal tipoDigital As TiposBiometrias) As String
+   Private Function ProcuraPessoaTemplate(ByVal DadosTemplate As TemplateScanner, Optional ByVal tipoDigital As TiposBiometrias = TiposBiometrias.Padrao) As String
       Dim strTemplate As New Text.StringBuilder()
       strTemplate.Length = 0
       For i As Integer = 0 To DadosTemplate.Template.Length - 1

@@ -288,6 +288,7 @@ Partial Public Class ComunicacaoOnline
     '''     retorna uma do tipo uma digita se for o caso 
     ''' </returns> 
     Public Function BeginCapturarUmaDigital(ByVal tipoScanner As ScannersDigitais.TiposBiometrias, ByVal templateComparar() As Byte, ByVal fazerCadastro As Boolean, ByVal callback As System.AsyncCallback, ByVal estado As Object) As System.IAsyncResult Implements IWCFServicoOnline.BeginCapturarUmaDigital
+        Dim resultado As New ResultadoCapturarDigitalAsync(estado)
         'Thread para tentar a captura no leitor até algum dado ser retornado.
         Dim objThread As New System.Threading.Thread(
             Sub()
@@ -295,11 +296,12 @@ Partial Public Class ComunicacaoOnline
                 ' way to stop a capture that is still waiting.
                 Dim scanner As TemplateScanner
                 scanner = CapturarUmaDigital(tipoScanner, templateComparar, fazerCadastro)
-                callback(New ResultadoCapturarDigitalAsync(True, False, scanner))
+                resultado.Concluir(scanner)
+                callback(resultado)
 
             End Sub)
         objThread.Start()
-        Return Nothing
+        Return resultado
     End Function
 
     ''' <summary>

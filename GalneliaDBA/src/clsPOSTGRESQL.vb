@@ -6,8 +6,12 @@ Imports System.Data.Common
 Public Class clsPOSTGRESQL
     Inherits clsBANCO
 
+    ''' <summary>
+    ''' The connections take no part in an ambient transaction: under Mono the online server's WCF operations run
+    ''' inside a transaction scope that is never completed, which would roll back what they write.
+    ''' </summary>
     Public Sub New(ByVal StringConexao As String)
-        MyBase.New(StringConexao)
+        MyBase.New(StringConexao & ";Enlist=false")
     End Sub
 
     Protected Overrides ReadOnly Property Fabrica As DbProviderFactory
