@@ -49,9 +49,9 @@ Public Class ComunicacaoOnlineTests
             ' own connections below would enlist in it.
             fabrica.Abort()
 
-            Assert.Equal("Ativo:False:True;Bloqueado:True:True;Fora:True:True", Valor(
+            Assert.Equal("Ativo:false:true;Bloqueado:true:true;Fora:true:true", Valor(
                 "select string_agg(p.nome || ':' || a.negado || ':' || a.confirmado, ';' order by p.nome) from eventos_acessos a " &
-                "join pessoas p on p.id = a.pessoa_id where a.equipamento_id = " & equip).ToString.Replace("true", "True").Replace("false", "False"))
+                "join pessoas p on p.id = a.pessoa_id where a.equipamento_id = " & equip))
         Finally
             servidor.Finalizar(0)
             Executa("update configs set valor = '" & ipAnterior.ToString & "' where nome = 'IPServidorOnline'")
