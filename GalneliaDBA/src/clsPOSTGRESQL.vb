@@ -7,8 +7,8 @@ Public Class clsPOSTGRESQL
     Inherits clsBANCO
 
     ''' <summary>
-    ''' The connections take no part in an ambient transaction: under Mono the online server's WCF operations run
-    ''' inside a transaction scope that is never completed, which would roll back what they write.
+    ''' The connections take no part in an ambient transaction: under Mono, opening a NetTcp channel or service host
+    ''' leaves on that thread a transaction scope that is never committed, which would swallow what is written after.
     ''' </summary>
     Public Sub New(ByVal StringConexao As String)
         MyBase.New(StringConexao & ";Enlist=false")

@@ -32,22 +32,21 @@ Public Class ComunicacaoOnlineTests
             canal.OpenTimeout = TimeSpan.FromSeconds(3)
             Dim fabrica As New ChannelFactory(Of IWCFServicoOnline)(canal, "net.tcp://" & ip & ":8090")
             Dim proxy As IWCFServicoOnline = fabrica.CreateChannel()
+            Dim respostas As stuRESPOSTA_ONLINE() = {proxy.ProcuraPessoaServidor(ativo, equip), proxy.ProcuraPessoaServidor(bloqueado, equip),
+                proxy.ProcuraPessoaServidor("0" & Unico("X").Replace(" ", ""), equip), proxy.ProcuraPessoaServidor(fora, equip)}
+            Dim liberou As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Liberar})
+            Dim negado As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Negar})
+            fabrica.Close()
 
-            Dim resposta As stuRESPOSTA_ONLINE = proxy.ProcuraPessoaServidor(ativo, equip)
-            Assert.Equal(TiposRespostaOnline.Entrada, resposta.Liberacao)
-            Assert.StartsWith("Liberado", resposta.Mensagem)
-            Assert.Equal(TipoAcessoNegado.PessoaBloqueada, proxy.ProcuraPessoaServidor(bloqueado, equip).TipoAcessoNegado)
-            Assert.Equal(TipoAcessoNegado.MatriculaNaoEncontrado, proxy.ProcuraPessoaServidor("0" & Unico("X").Replace(" ", ""), equip).TipoAcessoNegado)
-            resposta = proxy.ProcuraPessoaServidor(fora, equip)
-            Assert.Equal(TiposRespostaOnline.NaoAutorizado, resposta.Liberacao)
-            Assert.Equal(TipoAcessoNegado.ForaHorario, resposta.TipoAcessoNegado)
-
-            Assert.True(proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Liberar}))
-            Assert.False(proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Negar}))
+            Assert.Equal(TiposRespostaOnline.Entrada, respostas(0).Liberacao)
+            Assert.StartsWith("Liberado", respostas(0).Mensagem)
+            Assert.Equal(TipoAcessoNegado.PessoaBloqueada, respostas(1).TipoAcessoNegado)
+            Assert.Equal(TipoAcessoNegado.MatriculaNaoEncontrado, respostas(2).TipoAcessoNegado)
+            Assert.Equal(TiposRespostaOnline.NaoAutorizado, respostas(3).Liberacao)
+            Assert.Equal(TipoAcessoNegado.ForaHorario, respostas(3).TipoAcessoNegado)
+            Assert.True(liberou)
+            Assert.False(negado)
             Assert.Contains(MemoriaEquipamento.DoEquipamento(equip).Enviados, Function(l) l.Contains("Acesso          Liberado"))
-            ' Abort, not Close: under Mono, Close leaves a finished transaction scope on this thread, and the helpers'
-            ' own connections below would enlist in it.
-            fabrica.Abort()
 
             Assert.Equal("Ativo:false:true;Bloqueado:true:true;Fora:true:true", Valor(
                 "select string_agg(p.nome || ':' || a.negado || ':' || a.confirmado, ';' order by p.nome) from eventos_acessos a " &

@@ -8,7 +8,8 @@ Imports Galnelia.DBA
 ''' </summary>
 Public Module TestDb
     Public ReadOnly NomeBanco As String = If(Environment.GetEnvironmentVariable("CLUBE_TEST_DB"), "clube_teste")
-    Public ReadOnly StringConexao As String = "Host=127.0.0.1;Database=" & NomeBanco & ";Username=clube;Password=clube"
+    ''' <summary>Enlist=false, as the program's own connections (clsPOSTGRESQL).</summary>
+    Public ReadOnly StringConexao As String = "Host=127.0.0.1;Database=" & NomeBanco & ";Username=clube;Password=clube;Enlist=false"
 
     Public Function NovaSessao() As Sessao
         Dim sessao As New Sessao With {
