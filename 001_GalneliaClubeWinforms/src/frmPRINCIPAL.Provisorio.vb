@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Stands in for the main window while its eight files (frmPRINCIPAL.vb, FRMPRINCIPAL.Designer.vb,
-''' frmPRINCIPAL.2-5) wait outside the build for what they call that the build lacks yet
-''' (Clube.ComunicacaoOnline.Iniciar and the first-commit screens the menus open): it is the MDI
-''' parent that modPRINCIPAL.Abre_Form names. Delete this file when they join the build.
+''' frmPRINCIPAL.2-5) wait outside the build for the first-commit screens their menus open that the
+''' build lacks yet: it is the MDI parent that modPRINCIPAL.Abre_Form names. Delete this file when
+''' they join the build.
 ''' </summary>
 Public Class frmPRINCIPAL
     Inherits System.Windows.Forms.Form
