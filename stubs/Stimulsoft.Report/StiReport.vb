@@ -82,6 +82,16 @@ Public Class StiReport
         End If
     End Sub
 
+    ''' <summary>Não há designer: abre a janela de Show com os dados de que o modelo dispõe.</summary>
+    Public Sub Design()
+        Show(True)
+    End Sub
+
+    ''' <summary>Grava o modelo guardado (vazio quando nenhum foi lido).</summary>
+    Public Sub Save(arquivo As String)
+        IO.File.WriteAllBytes(arquivo, If(modelo, New Byte() {}))
+    End Sub
+
     Private Shared Function NovaAba(titulo As String, tabela As DataTable) As TabPage
         Dim aba As New TabPage(titulo)
         aba.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = tabela, .ReadOnly = True, .AllowUserToAddRows = False})

@@ -10,4 +10,13 @@ Partial Public Class RelatoriosPersonalizados
         _6_REGISTRO_NAO_ENCONTRADO = 6
     End Enum
 
+    ''' <summary>A row of rel_personalizados; ID 0 until it is saved.</summary>
+    Public Class DadosRelatorioPersonalizado
+        Public Property ID As Integer
+        Public Property Nome As String = ""
+        Public Property DadosSql As DadosSql
+        ''' <summary>The report layout file (.mrt).</summary>
+        Public Property ArquivoMrt As String = ""
+    End Class
+
 End Class
