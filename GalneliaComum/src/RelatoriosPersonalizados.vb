@@ -22,10 +22,10 @@ Partial Public Class RelatoriosPersonalizados
             Dados.ArquivoMrt = dt.Rows(0)("arquivo_mrt").ToString
             If Dados.DadosSql Is Nothing Then Dados.DadosSql = New DadosSql(minhaSESSAO)
             Dados.DadosSql.mComandoSql = dt.Rows(0)("comando_sql").ToString
-            Dados.DadosSql.Parametros.Clear()
+            Dados.DadosSql.mParametros = New List(Of DadosSql.Coluna)
             For Each parametro As String In dt.Rows(0)("parametros").ToString.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim partes() As String = parametro.Split("="c)
-                Dados.DadosSql.Parametros.Add(New DadosSql.Coluna With {.Nome = partes(0), .Tipo = CType(CInt(partes(1)), TiposCampos)})
+                Dados.DadosSql.mParametros.Add(New DadosSql.Coluna With {.Nome = partes(0), .Tipo = CType(CInt(partes(1)), TiposCampos)})
             Next
             Return True
         End Using
@@ -109,6 +109,7 @@ Partial Public Class RelatoriosPersonalizados
     Public Class DadosSql
         Private minhaSESSAO As Sessao
         Friend mComandoSql As String = ""
+        Friend mParametros As New List(Of Coluna)
 
         ''' <summary>A string literal (left as it is) or a parameter.</summary>
         Private Shared ReadOnly mLiteralOuParametro As New Regex("'[^']*'|@(\w+)")
@@ -123,7 +124,12 @@ Partial Public Class RelatoriosPersonalizados
             End Get
         End Property
 
-        Public ReadOnly Property Parametros As New List(Of Coluna)
+        ''' <summary>A new list each time the command changes, so that a grid bound to it shows the new one.</summary>
+        Public ReadOnly Property Parametros As List(Of Coluna)
+            Get
+                Return mParametros
+            End Get
+        End Property
 
         ''' <summary>
         ''' Takes the command when the database accepts it as a SELECT (run with every parameter NULL and no rows);
@@ -144,11 +150,11 @@ Partial Public Class RelatoriosPersonalizados
                 If m.Groups(1).Success AndAlso Not nomes.Contains(m.Groups(1).Value) Then nomes.Add(m.Groups(1).Value)
             Next
 
-            Dim anteriores As List(Of Coluna) = Parametros.ToList
-            Parametros.Clear()
+            Dim anteriores As List(Of Coluna) = mParametros
+            mParametros = New List(Of Coluna)
             For Each nome As String In nomes
                 Dim anterior As Coluna = anteriores.Find(Function(c) c.Nome = nome)
-                Parametros.Add(If(anterior, New Coluna With {.Nome = nome, .Tipo = TiposCampos.Texto}))
+                mParametros.Add(If(anterior, New Coluna With {.Nome = nome, .Tipo = TiposCampos.Texto}))
             Next
             mComandoSql = Comando
             Return ""
