@@ -42,7 +42,7 @@ Public Class Henry6x
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaConfiguracoes(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
@@ -81,7 +81,7 @@ Public Class Henry6x
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
-        Registra(mEquipamento, "Resposta " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+        Registra(mEquipamento.ID, "Resposta " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
     End Sub
 
 #End Region

@@ -70,7 +70,7 @@ Public Class TecnibraTCAIHM
     End Function
 
     Public Sub ApagaListaDadosOffline()
-        ListaOffline.Clear()
+        LimpaListaOffline()
     End Sub
 
     Public Function EnviaDigitais(ByVal Lista As DataTableListaDigitais) As stuRESPOSTA_OFFLINE
@@ -103,7 +103,7 @@ Public Class TecnibraTCAIHM
     End Sub
 
     Public Sub LiberarAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)
-        Registra(mEquipamento, "Liberação " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+        Registra(mEquipamento.ID, "Liberação " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
     End Sub
 
     Public Sub BioOn_CarregaTemplate(ByVal Matricula As String, ByVal Template As Byte())
