@@ -261,8 +261,8 @@ Partial Public Class frmCONFIG_ESPECIAIS
         ' When unchecked, SalvarPadroes is not called and the previous defaults are left
         ' untouched.
         If Me.chkPessoas_Padroes.Checked Then
-            Dim objPessoas As New Pessoas(DLLSessao)
-            Dim tmpPadrao As New Pessoas.stuPESSOA_PADRAO
+            Dim objPessoas As New Comum.Pessoas(DLLSessao)
+            Dim tmpPadrao As New Comum.Pessoas.stuPESSOA_PADRAO
 
             ' Horario and Nivel stay 1 unless the state is Ativo and the combo has a selection, so
             ' every other state always saves 1.
@@ -277,7 +277,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
                 Case 0 : tmpPadrao.Estado = TipoEstadoPessoa.Ativo
                 Case 1 : tmpPadrao.Estado = TipoEstadoPessoa.ProximoInativar
                 Case 2 : tmpPadrao.Estado = TipoEstadoPessoa.Inativo
-                Case 3 : tmpPadrao.Estado = TipoEstadoPessoa.Provisorio
+                Case 3 : tmpPadrao.Estado = TipoEstadoPessoa.Desligado
             End Select
 
             If tmpPadrao.Estado = TipoEstadoPessoa.Ativo Then
@@ -427,7 +427,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub chkIP_SERVIDOR_ONLINE_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkIP_SERVIDOR_ONLINE_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIP_SERVIDOR_ONLINE.CheckedChanged
         ' The text box is editable only when the check box is unchecked, that is, when the IP is
         ' entered manually.
         Me.txtIP_SERVIDOR_ONLINE.Enabled = Me.chkIP_SERVIDOR_ONLINE.Checked = False

@@ -12,7 +12,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
     ''' Turns the member-defaults controls on or off together with their labels, then clears every
     ''' value.
     ''' </summary>
-    Private Sub chkPessoas_Padroes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPessoas_Padroes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPessoas_Padroes.CheckedChanged
         ' Pessoas
         cboCLASSIF.Enabled = chkPessoas_Padroes.Checked
         cboEMPRESA.Enabled = chkPessoas_Padroes.Checked
@@ -59,7 +59,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
     End Sub
 
-    Private Sub btnM_HORA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnM_HORA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnM_HORA.Click
         ' Neither an empty selection nor the first item opens the schedule viewer.
         If cboHORARIO.SelectedIndex <= 0 Then Exit Sub
         Dim mini_hor As New frmMINI_HOR
@@ -68,7 +68,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         mini_hor.ShowDialog()
 
     End Sub
-    Private Sub btnM_NIVEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnM_NIVEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnM_NIVEL.Click
         If cboNIVEL.SelectedIndex = -1 Then Exit Sub
         Dim mini_niv As New frmMINI_NIVEL
 
@@ -79,7 +79,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
     ''' The start and end buttons share one calendar. Tag records which box receives the picked
     ''' date.
     ''' </summary>
-    Private Sub btnVALIDADE_INICIO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVALIDADE_INICIO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVALIDADE_INICIO.Click
         mc.Left = 212
         mc.Top = 157
         'posiciona-se na data do texto
@@ -87,7 +87,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         mc.Visible = True
         mc.Tag = "ini"
     End Sub
-    Private Sub btnVALIDADE_FIM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVALIDADE_FIM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVALIDADE_FIM.Click
         mc.Left = 212
         mc.Top = 157
         'posiciona-se na data do texto
@@ -95,7 +95,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         mc.Visible = True
         mc.Tag = "fim"
     End Sub
-    Private Sub mc_DateSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs)
+    Private Sub mc_DateSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles mc.DateSelected
         ' Tag must have been set by one of the two date buttons before a date is picked.
         Select Case mc.Tag.ToString
             Case "ini"
@@ -107,7 +107,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         End Select
         mc.Visible = False
     End Sub
-    Private Sub mc_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mc_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mc.VisibleChanged
         ' Keeps the shared calendar drawn above the controls it overlaps whenever it is shown.
         mc.BringToFront()
     End Sub
@@ -115,7 +115,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
     ''' Only the first state allows a schedule. Any other state clears and disables both schedule
     ''' and level, keeping the chain state, schedule, level.
     ''' </summary>
-    Private Sub cboESTADO_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboESTADO_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboESTADO.SelectedIndexChanged
         If cboESTADO.SelectedIndex = 0 Then
             cboHORARIO.Enabled = True
             btnM_HORA.Enabled = True
@@ -131,7 +131,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
             btnM_NIVEL.Enabled = False
         End If
     End Sub
-    Private Sub cboHORARIO_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboHORARIO_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboHORARIO.SelectedIndexChanged
         ' Level is allowed only when both state and schedule are on their first item.
         If cboHORARIO.SelectedIndex = 0 And cboESTADO.SelectedIndex = 0 Then
             cboNIVEL.Enabled = True
@@ -142,16 +142,16 @@ Partial Public Class frmCONFIG_ESPECIAIS
             btnM_NIVEL.Enabled = False
         End If
     End Sub
-    Private Sub lnkINST_GER_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkINST_GER_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkINST_GER.LinkClicked
         ExecutarPrograma("InstGerNet.exe", "")
     End Sub
-    Private Sub lnkREM_GER_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkREM_GER_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkREM_GER.LinkClicked
         ExecutarPrograma("RemGerNet.exe", "")
     End Sub
-    Private Sub lnkGER_AGENTE_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkGER_AGENTE_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkGER_AGENTE.LinkClicked
         ExecutarPrograma("ClubeNetGerTarefas_Agente.exe", "1")
     End Sub
-    Private Sub btnMODELOS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnMODELOS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMODELOS.Click
         Abre_Form(frmEQUIPAMENTOS_MODELOS)
     End Sub
 
@@ -288,7 +288,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
     End Sub
 
-    Private Sub chkHABILITAR_SUGESTAO_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkHABILITAR_SUGESTAO_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkHABILITAR_SUGESTAO.CheckedChanged
         chkSUGESTAO_N_DIGITOS.Enabled = chkHABILITAR_SUGESTAO.Checked
         chkSUGESTAO_COPIAR_N_FOLHA.Enabled = chkHABILITAR_SUGESTAO.Checked
 

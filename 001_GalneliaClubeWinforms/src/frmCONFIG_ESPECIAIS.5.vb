@@ -3,7 +3,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
 #Region "Eventos dos campos"
 
-    Private Sub nudANVIZ_MIN_DIGITAIS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub nudANVIZ_MIN_DIGITAIS_LostFocus(sender As Object, e As EventArgs) Handles nudANVIZ_MIN_DIGITAIS.LostFocus
         If Not IsNumeric(nudANVIZ_MIN_DIGITAIS.Text) Then
             ' A non-numeric entry is replaced by the saved value, or by 0 when nothing is saved.
             Dim lminimo As String = DLLSessao.LerConfig("Anviz_Minimo_Captura")
@@ -27,7 +27,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
     End Sub
 
-    Private Sub nudVIRDI_MINIMO_CAPTURA_LostFocus(sender As Object, e As EventArgs)
+    Private Sub nudVIRDI_MINIMO_CAPTURA_LostFocus(sender As Object, e As EventArgs) Handles nudVIRDI_MINIMO_CAPTURA.LostFocus
         If Not IsNumeric(nudVIRDI_MINIMO_CAPTURA.Text) Then
             Dim lminimo As String = DLLSessao.LerConfig("Virdi_Minimo_Captura")
             ' With nothing saved, minimum captures defaults to 2.
@@ -37,7 +37,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         End If
     End Sub
 
-    Private Sub nudVIRDI_NIVEL_SEGURANCA_CADASTRO_LostFocus(sender As Object, e As EventArgs)
+    Private Sub nudVIRDI_NIVEL_SEGURANCA_CADASTRO_LostFocus(sender As Object, e As EventArgs) Handles nudVIRDI_NIVEL_SEGURANCA_CADASTRO.LostFocus
         If Not IsNumeric(nudVIRDI_NIVEL_SEGURANCA_CADASTRO.Text) Then
             Dim lminimo As String = DLLSessao.LerConfig("Virdi_Nivel_Seguranca")
             ' With nothing saved, security level defaults to 5.

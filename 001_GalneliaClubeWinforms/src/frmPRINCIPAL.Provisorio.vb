@@ -11,4 +11,11 @@ Public Class frmPRINCIPAL
         Me.Name = "frmPRINCIPAL"
         Me.IsMdiContainer = True
     End Sub
+
+    ''' <summary>Called back by frmCONFIG_ESPECIAIS; the menus they arrange come with the main window's files.</summary>
+    Public Sub ArrumaMenusFiltros()
+    End Sub
+
+    Public Sub VerificaOpcoes()
+    End Sub
 End Class
