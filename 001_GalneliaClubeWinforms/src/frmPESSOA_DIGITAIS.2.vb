@@ -114,7 +114,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         Atualiza_Grade()
 
         Dim Comunicacao As New Clube.ComunicacaoOffline(DLLSessao)
-        tipos_scanner = Comunicacao.RetornaListaBiometrias()
+        tipos_scanner = Array.ConvertAll(Comunicacao.RetornaListaBiometrias(), Function(b) CShort(b))
 
         ' Without any reader type, capture cannot be started.
         If tipos_scanner.Length = 0 Then

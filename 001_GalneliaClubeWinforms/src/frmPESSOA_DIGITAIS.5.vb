@@ -420,7 +420,7 @@ Partial Public Class frmPESSOA_DIGITAIS
     Private Sub cmdOK_SEL_EQUIP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK_SEL_EQUIP.Click
         If cmbSEL_EQUIP.Enabled Then
             tipo_biometria_selecionada = CShort(cmbSEL_EQUIP.SelectedValue)
-            cboTIPO_BIOMETRIA.SelectedValue = tipo_biometria_selecionada
+            cboTIPO_BIOMETRIA.SelectedValue = CInt(tipo_biometria_selecionada)
 
             ' If the limit check fails, the selection panel stays open and the record is left as
             ' it was.

@@ -43,7 +43,7 @@ Partial Public Class frmPESSOA_DIGITAIS
     Private lstTEMPLATES As New List(Of TemplateScanner)
     Private melhor_template As TemplateScanner
     Private quantidade_digitais As Integer
-    Private tipos_scanner() As TiposBiometrias
+    Private tipos_scanner() As Short
     ''' <summary>
     ''' CType accepts any integer without checking it against the enum's members, so this starts at
     ''' -1 instead of a real biometric type. Code that tests for "no type chosen yet" must compare
