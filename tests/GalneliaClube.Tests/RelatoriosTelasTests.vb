@@ -45,19 +45,19 @@ Public Class RelatoriosTelasTests
     End Function
 
     ''' <summary>
-    ''' Presses the screen's OK; a timer on the test's thread reads each modal window the button
-    ''' opens and closes it: the report window's tables by tab, a message box's texts.
+    ''' Presses the screen's OK (or the button given); a timer on the test's thread reads each modal
+    ''' window the button opens and closes it: the report window's tables by tab, a message box's texts.
     ''' </summary>
-    Private Class Janelas
+    Friend Class Janelas
         Implements IDisposable
 
         Private WithEvents mTimer As New Timer With {.Interval = 50}
         Public ReadOnly Tabelas As New Dictionary(Of String, DataTable)
         Public ReadOnly Mensagens As New List(Of String)
 
-        Public Sub New(ByVal frm As Form)
+        Public Sub New(ByVal frm As Form, Optional ByVal Botao As IButtonControl = Nothing)
             mTimer.Start()
-            frm.AcceptButton.PerformClick()
+            Call If(Botao, frm.AcceptButton).PerformClick()
         End Sub
 
         Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
