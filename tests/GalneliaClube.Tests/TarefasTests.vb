@@ -1,0 +1,122 @@
+Imports System.Reflection
+Imports Galnelia.Comum
+Imports Galnelia.ClubeNetGerTarefas
+
+''' <summary>
+''' The task service's own loop (GerTarefas.GerenciadorTarefas, on its thread as OnStart runs it, stopped through
+''' its fechando flag as OnStop does) on schedules the test writes for the current minute. E-mail goes to a local
+''' SMTP receiver (Debian's python3-aiosmtpd) the test starts.
+''' </summary>
+Public Class TarefasTests
+    Private Const HENRY7X As Integer = 3
+
+    ''' <summary>One pass of the loop (communications, then tasks), ended once each given task has run (ultima_execucao set since Desde).</summary>
+    Private Shared Sub Passada(ByVal Sessao As Sessao, ByVal Desde As Date, ByVal ParamArray IDs() As Integer)
+        Dim servico As New GerTarefas
+        Dim campo = Function(nome As String) GetType(GerTarefas).GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance)
+        campo("DLLSessao").SetValue(servico, Sessao)
+        campo("servico_online").SetValue(servico, New ServicosOnline(Sessao))
+        Dim laco As New Threading.Thread(Sub() GetType(GerTarefas).GetMethod("GerenciadorTarefas", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(servico, Nothing))
+        laco.Start()
+        Dim limite As Date = Now.AddSeconds(60)
+        While Now < limite AndAlso CLng(Valor("select count(*) from agenda_tarefas where id in (" & String.Join(",", IDs) & ") and ultima_execucao >= " & Cenario.L(Desde))) < IDs.Length
+            Threading.Thread.Sleep(200)
+        End While
+        campo("fechando").SetValue(servico, True)
+        laco.Join()
+    End Sub
+
+    <Fact>
+    Public Sub CadaTarefaAgendadaRodaUmaVezNoDia()
+        Using d As New Cenario, smtp As New ReceptorSmtp
+            If Now.Second > 40 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+            Dim inicio As Date = Now.AddSeconds(-1), hora As String = Now.ToString("HH:mm")
+            Dim pasta As String = IO.Path.Combine(IO.Path.GetTempPath, Unico("tarefas").Replace(" ", ""))
+            IO.Directory.CreateDirectory(pasta)
+            Dim tarefa = Function(tipo As Integer, obs As String) d.Novo("agenda_tarefas", "tipo_momento, hora, tipo_tarefa, obs", 0, hora, tipo, obs)
+
+            ' 0 import people
+            Dim numero As String = Unico("N").Replace(" ", ""), importada As String = Unico("Importada")
+            IO.File.WriteAllText(IO.Path.Combine(pasta, "pessoas.txt"), numero & ";" & importada & ";Visitante;" & Valor("select nome from empresas where id = 1").ToString & vbLf)
+            d.Config("ImpPesArquivo", IO.Path.Combine(pasta, "pessoas.txt"))
+            d.AoFim("delete from pessoas where nome = " & Cenario.L(importada))
+            d.AoFim("delete from numeros_historico where pessoa_id in (select id from pessoas where nome = " & Cenario.L(importada) & ")")
+            ' 1 backup
+            Dim copia As String = IO.Path.Combine(pasta, "copia.backup")
+            ' 3 receivables
+            Dim socio = d.Pessoa(), servico = d.Novo("servicos", "descricao, valor", Unico("Servico"), 80)
+            d.Liga("pessoas_servicos", "pessoa_id, servico_id", socio, servico)
+            d.AoFim("delete from contas_receber where servico_id = " & servico)
+            ' 5 e-mails: a birthday today and a receivable due in 3 days
+            Dim aniversariante = d.Pessoa("email", "aniversario@clube.teste", "nascimento", Today.AddYears(-30))
+            Dim devedor = d.Pessoa("email", "devedor@clube.teste")
+            d.Conta(devedor, Today.AddDays(3), 50)
+            d.Config("Email_Servidor_SMTP", "127.0.0.1")
+            d.Config("Email_Porta_SMTP", smtp.Porta.ToString)
+            d.Config("Email_Endereco_Origem", "clube@clube.teste")
+            ' 2 clean-up: who has not come in 30 days is switched off
+            d.Config("CfgLimpezaDesligarPessoasDias", "30")
+
+            Dim ids() As Integer = {tarefa(0, Nothing), tarefa(1, copia), tarefa(3, Nothing), tarefa(5, "True;;;True;3"), tarefa(2, Nothing)}
+            ' a scheduled communication: date and time to a device
+            Dim equip = d.Novo("equipamentos", "codigo, descricao, tipo, versao_epron", Unico("E"), "Relógio", HENRY7X, 7)
+            Dim comunicacao = d.Novo("agenda_comunicacao", "tarefa, hora, enviar_data", 0, hora, True)
+            d.Liga("agenda_comunicacao_equips", "agenda_id, equipamento_id", comunicacao, equip)
+
+            Passada(d.Sessao, inicio, ids)
+
+            Assert.InRange(MemoriaEquipamento.DoEquipamento(equip).DataHora, inicio.AddMinutes(-1), Now)
+            Assert.Equal(1L, Valor("select count(*) from pessoas where nome = " & Cenario.L(importada)))
+            Assert.True(New IO.FileInfo(copia).Length > 0)
+            Assert.Equal(80D, CDec(Valor("select valor from contas_receber where pessoa_id = " & socio)))
+            Assert.Equal({"aniversario@clube.teste", "devedor@clube.teste"}, smtp.Destinatarios.Except({"clube@clube.teste"}).OrderBy(Function(e) e))
+            Assert.Equal("3", Valor("select estado from pessoas where id = " & socio).ToString)
+            Assert.Equal(ids.Length, CInt(Valor("select count(*) from agenda_tarefas where resultado_execucao = 'OK' and id in (" & String.Join(",", ids) & ")")))
+
+            ' the same minute again: nothing runs twice in a day
+            IO.File.Delete(copia)
+            MemoriaEquipamento.DoEquipamento(equip).DataHora = Date.MinValue
+            Passada(d.Sessao, inicio, tarefa(4, Nothing))
+            Assert.False(IO.File.Exists(copia))
+            Assert.Equal(Date.MinValue, MemoriaEquipamento.DoEquipamento(equip).DataHora)
+            IO.Directory.Delete(pasta, True)
+        End Using
+    End Sub
+
+    ''' <summary>A local SMTP receiver (aiosmtpd's Mailbox handler) on a free port; Destinatarios: the recipients of what it received.</summary>
+    Private Class ReceptorSmtp
+        Implements IDisposable
+
+        Public ReadOnly Porta As Integer
+        Private ReadOnly caixa As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))
+        Private ReadOnly processo As Diagnostics.Process
+
+        Public Sub New()
+            Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            livre.Start()
+            Porta = CType(livre.LocalEndpoint, Net.IPEndPoint).Port
+            livre.Stop()
+            processo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:" & Porta & " -c aiosmtpd.handlers.Mailbox " & caixa) With {.UseShellExecute = False})
+            For i As Integer = 1 To 50
+                Try
+                    Using c As New Net.Sockets.TcpClient("127.0.0.1", Porta)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Sub
+
+        Public Function Destinatarios() As String()
+            Return IO.Directory.GetFiles(IO.Path.Combine(caixa, "new")).SelectMany(
+                Function(f) IO.File.ReadAllLines(f).Where(Function(l) l.StartsWith("X-RcptTo: ")).SelectMany(Function(l) l.Substring(10).Split(","c)).Select(Function(e) e.Trim)).ToArray
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            processo.Kill()
+            processo.WaitForExit()
+            If IO.Directory.Exists(caixa) Then IO.Directory.Delete(caixa, True)
+        End Sub
+    End Class
+End Class
