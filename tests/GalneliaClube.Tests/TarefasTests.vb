@@ -54,12 +54,17 @@ Public Class TarefasTests
             d.Config("Email_Servidor_SMTP", "127.0.0.1")
             d.Config("Email_Porta_SMTP", smtp.Porta.ToString)
             d.Config("Email_Endereco_Origem", "clube@clube.teste")
-            ' 2 clean-up: who has not come in 30 days is switched off
+            ' 6 a punch file, of a person who so comes
+            Dim codigo As String = Unico("E").Replace(" ", ""), matricula As String = Unico("M").Replace(" ", "")
+            Dim equip = d.Novo("equipamentos", "codigo, descricao, tipo, versao_epron", codigo, "Relógio", HENRY7X, 7)
+            d.AoFim("delete from eventos_acessos where equipamento_id = " & equip)
+            Dim batidas As String = IO.Path.Combine(pasta, "batidas.txt"), frequente = d.Pessoa("n_identificador", matricula)
+            IO.File.WriteAllText(batidas, matricula & ";" & Today.ToString("dd/MM/yyyy") & ";08:00:00;entrada;" & codigo & vbLf)
+            ' 2 clean-up, last: who has not come in 30 days is switched off
             d.Config("CfgLimpezaDesligarPessoasDias", "30")
 
-            Dim ids() As Integer = {tarefa(0, Nothing), tarefa(1, copia), tarefa(3, Nothing), tarefa(5, "True;;;True;3"), tarefa(2, Nothing)}
+            Dim ids() As Integer = {tarefa(0, Nothing), tarefa(1, copia), tarefa(3, Nothing), tarefa(5, "True;;;True;3"), tarefa(6, batidas), tarefa(2, Nothing)}
             ' a scheduled communication: date and time to a device
-            Dim equip = d.Novo("equipamentos", "codigo, descricao, tipo, versao_epron", Unico("E"), "Relógio", HENRY7X, 7)
             Dim comunicacao = d.Novo("agenda_comunicacao", "tarefa, hora, enviar_data", 0, hora, True)
             d.Liga("agenda_comunicacao_equips", "agenda_id, equipamento_id", comunicacao, equip)
 
@@ -70,7 +75,8 @@ Public Class TarefasTests
             Assert.True(New IO.FileInfo(copia).Length > 0)
             Assert.Equal(80D, CDec(Valor("select valor from contas_receber where pessoa_id = " & socio)))
             Assert.Equal({"aniversario@clube.teste", "devedor@clube.teste"}, smtp.Destinatarios.Except({"clube@clube.teste"}).OrderBy(Function(e) e))
-            Assert.Equal("3", Valor("select estado from pessoas where id = " & socio).ToString)
+            Assert.Equal(1L, Valor("select count(*) from eventos_acessos where pessoa_id = " & frequente))
+            Assert.Equal({"3", "0"}, {socio, frequente}.Select(Function(p) Valor("select estado from pessoas where id = " & p).ToString))
             Assert.Equal(ids.Length, CInt(Valor("select count(*) from agenda_tarefas where resultado_execucao = 'OK' and id in (" & String.Join(",", ids) & ")")))
 
             ' the same minute again: nothing runs twice in a day
