@@ -60,8 +60,8 @@ Partial Public Class frmCONSUMO_PRINCIPAL
         lblUSUARIO_NOME.Text = DLLSessao.DadosUsuario.Nome
         btnOPCOES.Enabled = DLLSessao.DadosUsuario.Administrador
 
-        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
-        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
+        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")
+        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Título")
 
         'cria tabela dos itens
         dtITENS = New DataTable
@@ -178,10 +178,10 @@ Partial Public Class frmCONSUMO_PRINCIPAL
 
     End Sub
 
-    Private Sub LocalizaPessoa(ByVal TipoBusca As Pessoas.CamposPesquisa, ByVal Numero As String)
+    Private Sub LocalizaPessoa(ByVal TipoBusca As Comum.Pessoas.CamposPesquisa, ByVal Numero As String)
 
-        Dim cPessoa As New Pessoas(DLLSessao)
-        Dim stuPessoa As New Pessoas.stuPESSOA
+        Dim cPessoa As New Comum.Pessoas(DLLSessao)
+        Dim stuPessoa As New Comum.Pessoas.stuPESSOA
         Dim cClassificacao As New Classificacoes(DLLSessao)
 
         PessoaID = cPessoa.RetornaID(TipoBusca, Numero)
@@ -266,7 +266,7 @@ Partial Public Class frmCONSUMO_PRINCIPAL
                 ' code.
                 cboBUSCA_TIPO.SelectedIndex = 0
                 txtBUSCA_NUMERO.Text = retorno
-                LocalizaPessoa(Pessoas.CamposPesquisa.CodigoSistema, retorno)
+                LocalizaPessoa(Comum.Pessoas.CamposPesquisa.CodigoSistema, retorno)
                 pnlTIPOS_BIOMETRIAS.Visible = False
 
             End If
@@ -291,10 +291,10 @@ Partial Public Class frmCONSUMO_PRINCIPAL
 
     Private Sub TrocaFoto()
 
-        Dim cPessoa As Pessoas
+        Dim cPessoa As Comum.Pessoas
 
         If PessoaID > 0 Then
-            cPessoa = New Pessoas(DLLSessao)
+            cPessoa = New Comum.Pessoas(DLLSessao)
             ' The photo depends on the chosen photo type; changing the combo reloads it for the
             ' same member.
             imgFOTO.Image = cPessoa.AbreFoto(PessoaID, cboTIPO_FOTO.SelectedValue)
@@ -376,7 +376,7 @@ Partial Public Class frmCONSUMO_PRINCIPAL
             txtPRODUTO_CODIGO.Focus()
             Return False
 
-        ElseIf CDbl(txtQUANTIDADE.Text) <= 0.0 Then
+        ElseIf Not IsNumeric(txtQUANTIDADE.Text) OrElse CDbl(txtQUANTIDADE.Text) <= 0.0 Then
             MsgBox(DLLSessao.TraduzPalavra("O campo", , False) & " '" & DLLSessao.TraduzPalavra("Quantidade", , False) & "' " & _
             DLLSessao.TraduzPalavra("deve ser maior que zero", , False).ToLower, MsgBoxStyle.Exclamation)
             txtQUANTIDADE.Focus()

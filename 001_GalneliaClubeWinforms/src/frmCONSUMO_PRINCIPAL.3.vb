@@ -65,8 +65,8 @@ Partial Public Class frmCONSUMO_PRINCIPAL
     End Sub
 
     Private Function ConsisteDados(ByRef xDADOS As ContasReceber.stuCONTA_RECEBER) As Boolean
-        Dim dPESSOA As New Pessoas(DLLSessao)
-        Dim xPESSOA As New Pessoas.stuPESSOA
+        Dim dPESSOA As New Comum.Pessoas(DLLSessao)
+        Dim xPESSOA As New Comum.Pessoas.stuPESSOA
         Dim dConsul As New Comum.Consultas(DLLSessao)
         Dim dPROD As New Produtos(DLLSessao)
         Dim xPROD As New Produtos.stuPRODUTO

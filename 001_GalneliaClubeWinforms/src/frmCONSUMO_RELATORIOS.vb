@@ -1,0 +1,12 @@
+''' <summary>
+''' The point of sale's reports: the four of the products (Relatorios.DtRelConsumo*), the same
+''' screen as the main program's frmREL_PRODUTOS.
+''' </summary>
+Public Class frmCONSUMO_RELATORIOS
+    Inherits frmREL_PRODUTOS
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmCONSUMO_RELATORIOS"
+    End Sub
+End Class
