@@ -74,8 +74,8 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         ' their designer state.
         If _configuracoesEquipamento.VeraoInicio <> Nothing Then
             chkHABILITAHORARIOVERAO.Checked = True
-            mskDATA_INI.Text = _configuracoesEquipamento.VeraoInicio.ToString
-            mskDATA_FIM.Text = _configuracoesEquipamento.VeraoFim.ToString
+            mskDATA_INI.Text = _configuracoesEquipamento.VeraoInicio.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            mskDATA_FIM.Text = _configuracoesEquipamento.VeraoFim.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         End If
 
         ' Add appends, so the list must be empty on entry. A second call would leave eight
@@ -240,7 +240,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
 
     Private Sub ReceberStatusLista()
         Dim resposta As New stuRESPOSTA_OFFLINE
-        Dim tiposDeListas As DigiconMcaNet.ListaStatus()
+        Dim tiposDeListas As DataTable
 
         resposta = _comunicacaoOffline.RetornarListaEquipamento(_dadosEquipamento.ID, tiposDeListas, False)
 
@@ -253,6 +253,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
             MsgBox(resposta.MensagemErro, MsgBoxStyle.Critical)
             Return
         Else
+            Invoke(Sub() dgvSTATUSLISTA.DataSource = tiposDeListas)
             Invoke(New AtualizarGradeStatusListaInvoke(AddressOf AtualizarGradeStatusLista))
         End If
     End Sub
@@ -280,7 +281,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
 
     Private Sub ReceberStatus()
         Dim resposta As New stuRESPOSTA_OFFLINE
-        Dim tiposDeStatus As DigiconMcaNet.InformacaoStatus()
+        Dim tiposDeStatus As DataTable
 
         resposta = _comunicacaoOffline.ReceberStatusEquipamento(_dadosEquipamento.ID, tiposDeStatus, False)
 
@@ -295,6 +296,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         Else
             ' Any parameterless Sub fits this delegate type, so it is reused for the equipment
             ' status grid.
+            Me.Invoke(Sub() dgvSTATUSEQUIPAMENTO.DataSource = tiposDeStatus)
             Me.Invoke(New AtualizarGradeStatusListaInvoke(AddressOf AtualizarGradeStatus))
         End If
     End Sub

@@ -76,15 +76,16 @@ Public Class DigiconMcaNet
 
         Public TipoDoEquipamento As TipoEquipamento
         Public MascaraSubRede, GateWay, IpServidor, MsgDisplay As String
-        Public FusoHorario As Integer
+        Public FusoHorario As Integer = -3
         Public UsaDhcp, EquipamentoNaoUsaDisplay As Boolean
         ''' <summary>Daylight saving; the default date (Nothing) means none.</summary>
         Public VeraoInicio, VeraoFim As Date
-        Public Leitoras As LeitoraDigicon() = {New LeitoraDigicon With {.Descricao = "Leitora 1"}, New LeitoraDigicon With {.Descricao = "Leitora 2"}}
+        ''' <summary>One reader of each kind the controller takes.</summary>
+        Public Leitoras As LeitoraDigicon() = [Enum].GetValues(GetType(TipoLeitora)).Cast(Of TipoLeitora).Select(Function(t) New LeitoraDigicon With {.Descricao = t.ToString, .Tipo = t}).ToArray
         Public EntradasDigitais As EntradaDigital() = Enumerable.Range(0, 4).Select(Function(i) New EntradaDigital).ToArray
         Public AcionamentosPadraoNormalmenteFechado As Boolean() = New Boolean(10) {}
         Public CatracaInvertida As Boolean
-        Public CatracaTempoAcionamento As Byte
+        Public CatracaTempoAcionamento As Byte = 5
         Public MensagensPadrao As String() = New String(3) {}
         Public FuncaoDigitacaoTeclado, FuncaoCadastroBiometria As Integer
         Public RfidTipo As TipoLeitoraProximidade
@@ -92,7 +93,9 @@ Public Class DigiconMcaNet
         Public BarrasTipoCriptografia As TipoCriptografia
         Public BarrasChaveCriptografia As String
         Public BarrasSubTipoCriptografia As Integer
-        Public NivelConferenciaBiometrica, QuantidadeMaximaDeBiometrias, VerificacaoBiometrica, TipoListaAcesso As Integer
+        Public NivelConferenciaBiometrica As Integer = 50
+        Public QuantidadeMaximaDeBiometrias As Integer = 2
+        Public VerificacaoBiometrica, TipoListaAcesso As Integer
         Public CadastrarBiometriasOnline, CadastrarBiometriasExigeCartaoMestre As Boolean
     End Class
 

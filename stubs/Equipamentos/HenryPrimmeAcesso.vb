@@ -62,8 +62,8 @@ Public Class HenryPrimmeAcesso
         Public ProcessosSensor1, ProcessosSensor2 As Integer()
         Public Rele1, Rele2, Rele3, TempoRele1, TempoRele2, TempoRele3 As Byte
         Public Modo As TiposValidacoes
-        Public TipoGravacao, GerenciamentoAcesso, TempoPass As Byte
-        Public Latencia, TimeoutOnline As Integer
+        Public TipoGravacao, GerenciamentoAcesso As Byte
+        Public Latencia, TimeoutOnline, TempoPass As Integer
         Public HabilitarPass, DirecaoPass, ReportaOffline, ControlarValidade, ControlarHorarios, Master As Boolean
         Public CadastroAutomatico, LeitorasDigitais, IgnorarAmbosLadosVisitantes As Boolean
         Public UltimoIndice As Long
