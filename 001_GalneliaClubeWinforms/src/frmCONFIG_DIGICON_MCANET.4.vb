@@ -151,7 +151,9 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         _alterouDados = True
     End Sub
 
+    ''' <summary>The designer sets the value before any configuration is loaded.</summary>
     Private Sub nudFUSOHORARIO_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudFUSOHORARIO.ValueChanged
+        If _configuracoesEquipamento Is Nothing Then Exit Sub
         _configuracoesEquipamento.FusoHorario = CInt(nudFUSOHORARIO.Value)
         _alterouDados = True
     End Sub
@@ -190,14 +192,12 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
     Private Sub MostrarTipoLeitora()
         Dim tipo As TipoLeitora = LeitoraSelecionada().Tipo
 
-        lblTIPO_PROXIMIDADE.Visible = tipo = TipoLeitora.Proximidade
-        cboTIPO_PROXIMIDADE.Visible = lblTIPO_PROXIMIDADE.Visible
-        lblFUNCAO_TECLADO.Visible = tipo = TipoLeitora.Teclado
-        cboFUNCAO_TECLADO.Visible = lblFUNCAO_TECLADO.Visible
-        lblFUNCAO_BIOMETRIA.Visible = tipo = TipoLeitora.Biometria
-        cboFUNCAO_BIOMETRIA.Visible = lblFUNCAO_BIOMETRIA.Visible
-        lblTIPO_CRIPTOGRAFIA.Visible = tipo = TipoLeitora.Barras
-        cboTIPO_CRIPTOGRAFIA.Visible = lblTIPO_CRIPTOGRAFIA.Visible
+        Dim pares = {({lblTIPO_PROXIMIDADE, cboTIPO_PROXIMIDADE}, TipoLeitora.Proximidade), ({lblFUNCAO_TECLADO, cboFUNCAO_TECLADO}, TipoLeitora.Teclado),
+                     ({lblFUNCAO_BIOMETRIA, cboFUNCAO_BIOMETRIA}, TipoLeitora.Biometria), ({lblTIPO_CRIPTOGRAFIA, cboTIPO_CRIPTOGRAFIA}, TipoLeitora.Barras)}
+        For Each par In pares
+            par.Item1(0).Visible = tipo = par.Item2
+            par.Item1(1).Visible = tipo = par.Item2
+        Next
 
         lnkOPCOES.Visible = tipo <> TipoLeitora.Teclado
         lnkOPCOES.Enabled = tipo = TipoLeitora.Biometria OrElse
@@ -278,7 +278,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
     End Sub
 
     Private Sub nudCATRACA_TEMPO_ACIONAMENTO_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudCATRACA_TEMPO_ACIONAMENTO.ValueChanged
-        If _trocandoAcionamento Then Exit Sub
+        If _trocandoAcionamento OrElse _configuracoesEquipamento Is Nothing Then Exit Sub
         _configuracoesEquipamento.CatracaTempoAcionamento = CByte(nudCATRACA_TEMPO_ACIONAMENTO.Value)
         _alterouDados = True
     End Sub
@@ -358,9 +358,14 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         Return data
     End Function
 
-    Private Sub mskDATA_INI_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskDATA_INI.TextChanged, mskDATA_FIM.TextChanged
+    Private Sub mskDATA_INI_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskDATA_INI.TextChanged
         If Not chkHABILITAHORARIOVERAO.Checked Then Exit Sub
         _configuracoesEquipamento.VeraoInicio = LerData(mskDATA_INI.Text)
+        _alterouDados = True
+    End Sub
+
+    Private Sub mskDATA_FIM_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskDATA_FIM.TextChanged
+        If Not chkHABILITAHORARIOVERAO.Checked Then Exit Sub
         _configuracoesEquipamento.VeraoFim = LerData(mskDATA_FIM.Text)
         _alterouDados = True
     End Sub

@@ -7,7 +7,7 @@
 Public Class frmEQUIPAMENTOS
     Inherits frmTABELA
 
-    Private WithEvents btnCONFIGURACOES As New Galnelia.ControlsNet.secBOTAO With {
+    Friend WithEvents btnCONFIGURACOES As New Galnelia.ControlsNet.secBOTAO With {
         .Name = "btnCONFIGURACOES", .Text = "Configurações", .Size = New Size(100, 20), .Location = New Point(354, 8),
         .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
 

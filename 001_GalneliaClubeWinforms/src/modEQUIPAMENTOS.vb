@@ -4,11 +4,12 @@ Public Module modEQUIPAMENTOS
     ''' <summary>
     ''' Fills the list with the options of Tipo (a number or enum type) worth 0, 1, 2 ... in the order
     ''' of the descriptions (translated); a description Nothing leaves that value out. Its table has the
-    ''' columns valor and descricao.
+    ''' columns valor and descricao; an enum's values are kept as such (a column typed by the enum would
+    ''' keep its numbers, which SelectedValue would not match with the enum).
     ''' </summary>
     Public Sub EncheOpcoes(ByVal Lista As ListControl, ByVal Tipo As Type, ByVal ParamArray Descricoes() As String)
         Dim tabela As New DataTable
-        tabela.Columns.Add("valor", Tipo)
+        tabela.Columns.Add("valor", If(Tipo.IsEnum, GetType(Object), Tipo))
         tabela.Columns.Add("descricao")
 
         For i = 0 To Descricoes.Length - 1

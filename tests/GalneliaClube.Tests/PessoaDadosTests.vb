@@ -171,7 +171,7 @@ Public Class PessoaDadosTests
     ''' timer on the test's thread hands each one, once, to Responde and then closes it if still
     ''' open. Textos keeps what each showed: a message box's text, a grid's rows.
     ''' </summary>
-    Private Class Dialogos
+    Friend Class Dialogos
         Implements IDisposable
 
         Private WithEvents mTimer As New Timer With {.Interval = 100}

@@ -1,0 +1,229 @@
+Imports System.Windows.Forms
+Imports Galnelia.ClubeWinforms
+Imports Galnelia.Comum
+
+''' <summary>
+''' Issue 12: the device screens through their own buttons on a screen under Xvfb, against the device
+''' stand-ins (what a device was sent is read back from MemoriaEquipamento) and, for the turnstile
+''' release and the status, the online server started on a loopback address of its own.
+''' </summary>
+Public Class EquipamentosTelasTests
+    Private Const TOPDATA As Integer = 5, HENRY7X As Integer = 3, PRIMME As Integer = 17, MCANET As Integer = 22
+
+    ''' <summary>The session of the scenario for the screens, not in the club's mode (no main window).</summary>
+    Private Shared Sub Sessao(ByVal d As Cenario)
+        modPRINCIPAL.DLLSessao = d.Sessao
+        modPRINCIPAL.DLLSessao.TipoSistema = TiposSistema.CONSUMO
+    End Sub
+
+    Private Shared Function Equipamento(ByVal d As Cenario, ByVal Tipo As Integer, ByVal ParamArray Extras() As Object) As Integer
+        Dim id As Integer = d.Novo("equipamentos", "codigo, descricao, tipo", Unico("E"), Unico("Equipamento"), Tipo)
+        For i = 0 To Extras.Length - 1 Step 2
+            Executa("update equipamentos set " & CStr(Extras(i)) & " = " & Cenario.L(Extras(i + 1)) & " where id = " & id)
+        Next
+        d.AoFim("delete from eventos_acessos where equipamento_id = " & id)
+        Return id
+    End Function
+
+    Private Shared Function Memoria(ByVal EquipamentoID As Integer) As MemoriaEquipamento
+        Return MemoriaEquipamento.DoEquipamento(EquipamentoID)
+    End Function
+
+    Private Shared Function Grade(ByVal dgv As DataGridView) As DataTable
+        Return DirectCast(dgv.DataSource, DataTable)
+    End Function
+
+    ''' <summary>Checks the device in a list of devices (rows with an id).</summary>
+    Private Shared Sub Marca(ByVal Lista As CheckedListBox, ByVal EquipamentoID As Integer)
+        For i = 0 To Lista.Items.Count - 1
+            If CInt(DirectCast(Lista.Items(i), DataRowView)("id")) = EquipamentoID Then Lista.SetItemChecked(i, True)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DigiconEnviaConfiguracaoEMostraStatusEListas()
+        Using d As New Cenario
+            Sessao(d)
+            Dim id = Equipamento(d, MCANET)
+            Dim frm As New frmCONFIG_DIGICON_MCANET
+            frm.AbrirConfiguracoes(id)
+            frm.Show()
+            frm.txtMENSAGEM.Text = "Bem-vindo"
+            frm.nudFUSOHORARIO.Value = -2
+
+            Using dialogos As New PessoaDadosTests.Dialogos
+                frm.btnENVIAR.PerformClick()
+                frm.tcCONFIGS.SelectedTab = frm.tabSTATUS
+                frm.btnRECEBER_STATUS.PerformClick()
+                frm.tcCONFIGS.SelectedTab = frm.tabLISTA
+                frm.btnRECEBER_STATUS_LISTA.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("As configurações foram enviadas com êxito"))
+            End Using
+
+            ' The device holds what the register holds, and the screen opened again reads it back.
+            Dim config As String = CStr(Valor("select config from equipamentos where id = " & id))
+            Assert.Equal(config, Memoria(id).Configuracao)
+            Assert.Contains("Data e hora", Cenario.Coluna(Grade(frm.dgvSTATUSEQUIPAMENTO), "Informação"))
+            Assert.Equal("Valor", frm.dgvSTATUSEQUIPAMENTO.Columns(1).HeaderText)
+            Assert.Equal({"ListaAcesso", "Biometrias", "Feriados"}, Cenario.Coluna(Grade(frm.dgvSTATUSLISTA), "Lista"))
+            frm.Close()
+
+            Using outra As New frmCONFIG_DIGICON_MCANET
+                outra.AbrirConfiguracoes(id)
+                outra.Show()
+                Assert.Equal("Bem-vindo", outra.txtMENSAGEM.Text)
+                Assert.Equal(-2D, outra.nudFUSOHORARIO.Value)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrimmeEnviaERecebeConfiguracaoEStatus()
+        Using d As New Cenario
+            Sessao(d)
+            Dim terminal As New HenryPrimmeAcesso(d.Sessao)
+            Dim id = Equipamento(d, PRIMME, "config", terminal.RetornaStringConfig(New HenryPrimmeAcesso.sDadosConfigs With {.Modelo = HenryPrimmeAcesso.TiposModelo.Argos, .PortaTCP = 3000}))
+            Dim frm As New frmCONFIG_PRIMMEACESSO
+            frm.AbrirConfiguracoes(id)
+            frm.Show()
+            Assert.Equal("Argos", frm.txtMODELO.Text)
+            frm.txtMSG_DISPLAY.Text = "Bom dia"
+            frm.trkBIO_QUALIDADE.Value = 50
+
+            Using dialogos As New PessoaDadosTests.Dialogos
+                frm.btnENVIAR.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("As configurações foram enviadas com êxito"))
+
+                ' What the device holds comes back to the screen.
+                Dim noEquipamento = terminal.RetornaConfig(Memoria(id).Configuracao)
+                Assert.Equal("Bom dia", noEquipamento.MsgDisplay)
+                Assert.Equal(CByte(50), noEquipamento.BioQualidade)
+                noEquipamento.MsgDisplay = "Alterada no equipamento"
+                Memoria(id).Configuracao = terminal.RetornaStringConfig(noEquipamento)
+                frm.btnRECEBER.PerformClick()
+                Assert.Equal("Alterada no equipamento", frm.txtMSG_DISPLAY.Text)
+                Assert.Equal("50", frm.lblBIO_QUALIDADE.Text)
+
+                frm.tcCONFIGS.SelectedTab = frm.tabSTATUS
+                frm.btnRECEBER_STATUS.PerformClick()
+                Assert.Contains("Quantidade de Registros", Cenario.Coluna(Grade(frm.dgvGRADE), "Informação"))
+
+                ' In client mode the server's IP is checked: characters that do not belong to an IP are refused.
+                frm.cboMODOTCP.SelectedIndex = 1
+                frm.txtIPSERVIDOR.Text = "10.0.0.1'"
+                frm.btnENVIAR.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("'IP do Servidor' contém caracteres inválidos"))
+            End Using
+            Assert.Equal("Alterada no equipamento", terminal.RetornaConfig(Memoria(id).Configuracao).MsgDisplay)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnviarReceberComunicaOsEquipamentosMarcados()
+        Using d As New Cenario
+            Sessao(d)
+            Dim id = Equipamento(d, HENRY7X, "versao_epron", 7)
+            Dim numero As String = Unico("N").Replace(" ", "")
+            Dim pessoa = d.Pessoa("n_identificador", numero)
+            Dim digital As New PessoasDigitais.stuDIGITAL With {.PessoaID = pessoa, .MatriculaDigital = numero, .Dedo = 0, .Template = {1, 2, 3},
+                .TemplateCodigo = numero & "-0", .TipoBiometria = CInt(ScannersDigitais.TiposBiometrias.Henry7x)}
+            Assert.Equal(PessoasDigitais.ResultadoGravacaoDigital.Sucesso, New PessoasDigitais(d.Sessao).IncluirDigital(digital))
+            d.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
+            d.AoFim("delete from pessoas_digitais where pessoa_id = " & pessoa)
+            d.AoFim("delete from configs where nome like 'EnviarReceber_%'")
+            Memoria(id).InsereRegistro(New stuDADOSOFFLINE With {.EquipamentoID = id, .EquipamentoCodigo = "1", .Matricula = numero, .Data = Today,
+                                                                 .Hora = "08:00:00", .TipoRegistro = TiposRegistroAcesso.Entrada, .Funcao = 255, .Confirmado = True})
+
+            Using frm As New frmENVIAR_RECEBER
+                frm.Show()
+                Using dialogos As New PessoaDadosTests.Dialogos
+                    frm.btnEXECUTAR.PerformClick()
+                    Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
+                End Using
+
+                Marca(frm.lstEQUIPAMENTOS, id)
+                frm.chkDATA_HORA.Checked = True
+                frm.chkPESSOAS.Checked = True
+                frm.chkREGISTROS.Checked = True
+                frm.chkENVIAR_DIGITAIS.Checked = True
+                frm.chkIGNORAR_BLOQUEADOS.Checked = True
+                frm.btnEXECUTAR.PerformClick()
+
+                Assert.InRange(Memoria(id).DataHora, Now.AddMinutes(-1), Now)
+                Assert.True(Memoria(id).Pessoas.ContainsKey(numero))
+                Assert.True(Memoria(id).Digitais.ContainsKey(numero & "-0"))
+                Assert.Equal(1L, Valor("select count(*) from eventos_acessos where equipamento_id = " & id & " and pessoa_id = " & pessoa))
+                Assert.Equal("True", d.Sessao.LerConfig("EnviarReceber_IgnorarBloqueados"))
+
+                ' Received back, the template deleted here returns to the register.
+                Executa("delete from pessoas_digitais where pessoa_id = " & pessoa)
+                frm.chkDATA_HORA.Checked = False
+                frm.chkPESSOAS.Checked = False
+                frm.chkREGISTROS.Checked = False
+                frm.chkENVIAR_DIGITAIS.Checked = False
+                frm.chkRECEBER_DIGITAIS.Checked = True
+                frm.btnEXECUTAR.PerformClick()
+                Assert.Equal(New Byte() {1, 2, 3}, CType(Valor("select template from pessoas_digitais where template_codigo = '" & numero & "-0'"), Byte()))
+                Assert.DoesNotContain("erro", frm.txtRESULTADO.Text)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LiberaCatracaPeloServidorOnlineEMostraStatus()
+        Using d As New Cenario
+            Sessao(d)
+            Dim sorteio As New Random
+            Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
+            Dim ipAnterior As String = d.Sessao.LerConfig("IPServidorOnline")
+            Dim id = Equipamento(d, TOPDATA, "on_line", True, "catraca", True)
+            d.AoFim("delete from liberacoes_manuais where equipamento_id = " & id)
+            d.AoFim("delete from eventos_registros where equipamento_id = " & id)
+            d.Sessao.SalvarConfig("IPServidorOnline", ip)
+
+            Dim servidor As New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
+            Try
+                Assert.True(servidor.Iniciar(0))
+
+                Using frm As New frmLIBERA_CATRACA, dialogos As New PessoaDadosTests.Dialogos
+                    frm.Show()
+                    frm.btnLIBERAR.PerformClick()
+                    Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
+
+                    Marca(frm.lstEQUIPAMENTOS, id)
+                    frm.rbtLIBERA_UM_ACESSO.Checked = True
+                    frm.btnLIBERAR.PerformClick()
+                    Assert.Contains(dialogos.Textos, Function(t) t.Contains("Acesso liberado com sucesso"))
+                End Using
+                Assert.Equal(CInt(LiberacoesManuais.TipoLiberacao.Unica), Valor("select tipo_liberacao from liberacoes_manuais where equipamento_id = " & id))
+
+                Using frm As New frmSTATUS_COMUNICACAO
+                    frm.Show()
+                    Assert.EndsWith("em execução", frm.lblSERVIDOR.Text)
+                    Dim linha = Grade(frm.dgvEQUIPAMENTOS).Select("Código = '" & CStr(Valor("select codigo from equipamentos where id = " & id)) & "'").Single
+                    Assert.True(CBool(linha("Conectado")))
+                    Assert.False(CBool(linha("Comunicando")))
+                End Using
+            Finally
+                servidor.Finalizar(0)
+                d.Sessao.SalvarConfig("IPServidorOnline", ipAnterior)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CadastroAbreAsConfiguracoesDoModelo()
+        Using d As New Cenario
+            Sessao(d)
+            Dim id = Equipamento(d, PRIMME)
+            Using frm As New frmEQUIPAMENTOS, dialogos As New PessoaDadosTests.Dialogos
+                frm.Show()
+                frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = id).Cells("codigo")
+                frm.btnCONFIGURACOES.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.StartsWith("Henry Primme Acesso / Argos / Primme SF"))
+            End Using
+        End Using
+    End Sub
+
+End Class
