@@ -192,11 +192,10 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
     Private Sub MostrarTipoLeitora()
         Dim tipo As TipoLeitora = LeitoraSelecionada().Tipo
 
-        Dim pares = {({lblTIPO_PROXIMIDADE, cboTIPO_PROXIMIDADE}, TipoLeitora.Proximidade), ({lblFUNCAO_TECLADO, cboFUNCAO_TECLADO}, TipoLeitora.Teclado),
-                     ({lblFUNCAO_BIOMETRIA, cboFUNCAO_BIOMETRIA}, TipoLeitora.Biometria), ({lblTIPO_CRIPTOGRAFIA, cboTIPO_CRIPTOGRAFIA}, TipoLeitora.Barras)}
-        For Each par In pares
-            par.Item1(0).Visible = tipo = par.Item2
-            par.Item1(1).Visible = tipo = par.Item2
+        For Each par In {(lblTIPO_PROXIMIDADE, cboTIPO_PROXIMIDADE, TipoLeitora.Proximidade), (lblFUNCAO_TECLADO, cboFUNCAO_TECLADO, TipoLeitora.Teclado),
+                         (lblFUNCAO_BIOMETRIA, cboFUNCAO_BIOMETRIA, TipoLeitora.Biometria), (lblTIPO_CRIPTOGRAFIA, cboTIPO_CRIPTOGRAFIA, TipoLeitora.Barras)}
+            par.Item1.Visible = tipo = par.Item3
+            par.Item2.Visible = tipo = par.Item3
         Next
 
         lnkOPCOES.Visible = tipo <> TipoLeitora.Teclado

@@ -56,6 +56,7 @@ Public Class DigiconMcaNet
         Public Acionamentos As Acionamento() = NovosAcionamentos()
     End Class
 
+    ''' <summary>A controller's settings; a new one's values lie within the ranges its settings screen takes.</summary>
     Public Class DadosConfiguracoes
         Public Enum TipoEquipamento
             Rele
