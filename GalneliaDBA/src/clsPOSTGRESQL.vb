@@ -6,8 +6,12 @@ Imports System.Data.Common
 Public Class clsPOSTGRESQL
     Inherits clsBANCO
 
+    ''' <summary>
+    ''' The connections take no part in an ambient transaction: under Mono, opening a NetTcp channel or service host
+    ''' leaves on that thread a transaction scope that is never committed, which would swallow what is written after.
+    ''' </summary>
     Public Sub New(ByVal StringConexao As String)
-        MyBase.New(StringConexao)
+        MyBase.New(StringConexao & ";Enlist=false")
     End Sub
 
     Protected Overrides ReadOnly Property Fabrica As DbProviderFactory
