@@ -26,13 +26,9 @@ if [ ! -f "$pasta/GalneliaClubeWinforms.exe" ] || [ -n "$(find . \( -name bin -o
 fi
 cp database/conexao_db.ini "$pasta/"
 export MONO_IOMAP=all
-
-if [ "$qual" = clube ] || [ "$qual" = consumo ]; then
-  if grep -q 'Compile Remove="My/MyApplication.vb"' 001_GalneliaClubeWinforms/src/GalneliaClubeWinforms.vbproj; then
-    echo "A janela principal e o início do programa ainda não fazem parte da build (README, Start)." >&2
-    exit 1
-  fi
-fi
+# the culture the code expects (dd/MM/yyyy dates, decimal comma): Mono takes it from LANG
+unset LC_ALL
+export LANG=pt_BR.UTF-8
 
 case "$qual" in
   clube)   exec mono "$pasta/GalneliaClubeWinforms.exe" ;;

@@ -21,14 +21,6 @@ Public Class frmREL_PERSONALIZADOS
         DLLSessao.TraduzGrid(dgvGRADE)
     End Sub
 
-    ''' <summary>Opens frmREL_PERSONALIZADOS_DADOS on the report (0: a new one).</summary>
-    Partial Private Sub AbrirDados(ByVal ID As Integer)
-    End Sub
-
-    ''' <summary>Rebuilds the custom-report items of the main window's menu.</summary>
-    Partial Private Sub AtualizarMenus()
-    End Sub
-
     Private Sub btnINCLUIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnINCLUIR.Click
         AbrirDados(0)
     End Sub

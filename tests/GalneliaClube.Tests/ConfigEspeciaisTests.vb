@@ -1,6 +1,9 @@
 Imports Galnelia.ClubeWinforms
 
-''' <summary>Issue 13: the special settings (frmCONFIG_ESPECIAIS) load what is stored and Concluir saves it back.</summary>
+''' <summary>
+''' Issue 13: the special settings (frmCONFIG_ESPECIAIS) load what is stored; Concluir saves it back and the main
+''' window shows the changed options.
+''' </summary>
 Public Class ConfigEspeciaisTests
 
     ''' <summary>The tables Concluir writes whole: copied before the test and put back after it.</summary>
@@ -24,6 +27,8 @@ Public Class ConfigEspeciaisTests
                     frm.cboESTADO.SelectedIndex = 3 ' Desligado
                     frm.btnCONCLUIR.PerformClick()
                 End Using
+                ' The main window shows the new name in its menu.
+                Assert.Equal(nomeFiltro, Galnelia.ClubeWinforms.My.MyProject.Forms.frmPRINCIPAL.mnu3FILTRO1.Text)
 
                 Using frm As New frmCONFIG_ESPECIAIS
                     frm.Show()
