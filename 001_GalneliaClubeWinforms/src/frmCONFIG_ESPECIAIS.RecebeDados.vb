@@ -117,8 +117,9 @@ Partial Public Class frmCONFIG_ESPECIAIS
             Procura_Item_Combo(cboEMPRESA, tmpPadrao.EmpresaID.ToString)
             ' The positions of cboESTADO are the values of TipoEstadoPessoa (Ativo, Bloqueado, Livre, Desligado).
             cboESTADO.SelectedIndex = tmpPadrao.Estado
-            Procura_Item_Combo(cboHORARIO, tmpPadrao.HorarioID.ToString)
-            Procura_Item_Combo(cboNIVEL, tmpPadrao.NivelID.ToString)
+            ' Schedule and level only where the state's chain leaves them open (cboESTADO_SelectedIndexChanged).
+            If cboHORARIO.Enabled Then Procura_Item_Combo(cboHORARIO, tmpPadrao.HorarioID.ToString)
+            If cboNIVEL.Enabled Then Procura_Item_Combo(cboNIVEL, tmpPadrao.NivelID.ToString)
             chkMASTER.Checked = tmpPadrao.Master
             chkN_DIGITAL.Checked = tmpPadrao.SemDigital
             txtOBS.Text = tmpPadrao.Obs
