@@ -4,16 +4,10 @@ Imports Galnelia.DBA
 ''' Receivables (contas_receber): the charges of the point of sale, the monthly charges of the
 ''' people's services (pessoas_servicos) and the financial situation of a person. A person is in
 ''' debt while a receivable of his own, or of the person he depends on (a dependent's consumption
-''' is charged to the titular's account), is unpaid for more than the tolerance days after its due
-''' date.
+''' is charged to the titular's account), is unpaid after its due date.
 ''' </summary>
 Partial Public Class ContasReceber
     Private minhaSESSAO As Sessao
-
-    ''' <summary>"True" makes the online access server refuse people in debt (ConsultarAcesso).</summary>
-    Public Const CFG_CONSULTAR_FINANCEIRO_ACESSO As String = "ConsultarFinanceiroAcesso"
-    ''' <summary>Days after the due date an unpaid receivable is still tolerated (missing = 0).</summary>
-    Public Const CFG_TOLERANCIA_DIAS_VENCIMENTO As String = "ToleranciaDiasVencimento"
 
     Private Const LOG_INCLUSAO_CONTA_RECEBER As Integer = 140
 
@@ -79,15 +73,8 @@ Partial Public Class ContasReceber
         End Using
     End Function
 
-    ''' <summary>
-    ''' False when the financial check of the access is on and the person is in debt; True
-    ''' otherwise.
-    ''' </summary>
+    ''' <summary>False when the person is in debt.</summary>
     Public Function ConsultarAcesso(ByVal PessoaID As Integer) As Boolean
-        Dim consultar As Boolean
-        Boolean.TryParse(minhaSESSAO.LerConfig(CFG_CONSULTAR_FINANCEIRO_ACESSO), consultar)
-        If Not consultar Then Return True
-
         Using dt As DataTable = PessoasEmDebito(PessoaID)
             Return dt.Rows.Count = 0
         End Using
@@ -113,16 +100,13 @@ Partial Public Class ContasReceber
     ''' <summary>The ids (column id) of the people in debt; only PessoaID's when above 0.</summary>
     Private Function PessoasEmDebito(ByVal PessoaID As Integer) As DataTable
         Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
-        Dim tolerancia As Integer
-        Integer.TryParse(minhaSESSAO.LerConfig(CFG_TOLERANCIA_DIAS_VENCIMENTO), tolerancia)
-
         Dim emAtraso As String = "cr.quitado = " & cn.BooleanSQL(False) & " and cr.vencimento < @limite"
         Dim sql As String = "select cr.pessoa_id as id from contas_receber cr where " & emAtraso &
                             " union select d.dependente_id from pessoas_dependentes d inner join contas_receber cr on cr.pessoa_id = d.pessoa_id where " & emAtraso
         If PessoaID > 0 Then sql = "select id from (" & sql & ") t where id = @pessoa"
 
         cn.PreparaSelectComando(sql, 0)
-        cn.Insere_Parametro("@limite", Today.AddDays(-Math.Max(tolerancia, 0)), TiposCampos.Data)
+        cn.Insere_Parametro("@limite", Today, TiposCampos.Data)
         If PessoaID > 0 Then cn.Insere_Parametro("@pessoa", PessoaID, TiposCampos.Inteiro)
         Return cn.RetornaSelectComando()
     End Function

@@ -1,6 +1,6 @@
 Imports Galnelia.Comum
 
-''' <summary>Receivables: monthly charges of the services, the financial check of the access, the refusals of a charge.</summary>
+''' <summary>Receivables: monthly charges of the services, the refusals of a charge.</summary>
 Public Class FinanceiroTests
 
     Private Function NovaPessoa() As Integer
@@ -27,32 +27,6 @@ Public Class FinanceiroTests
             Executa("delete from pessoas_servicos where pessoa_id = " & pessoa)
             Executa("delete from servicos where id = " & servicoID)
             Executa("delete from pessoas where id = " & pessoa)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub ConsultarAcessoRecusaQuemDeveAlemDaTolerancia()
-        Dim titular As Integer = NovaPessoa()
-        Dim dependente As Integer = NovaPessoa()
-        Executa("insert into pessoas_dependentes (pessoa_id, dependente_id) values (" & titular & ", " & dependente & ")")
-        Executa("insert into contas_receber (pessoa_id, vencimento, valor, quitado) values (" & titular & ", current_date - 5, 30, false)")
-        Dim sessao As Sessao = NovaSessao()
-        Dim contas As New ContasReceber(sessao)
-        Try
-            Assert.True(contas.ConsultarAcesso(titular))
-
-            sessao.SalvarConfig(ContasReceber.CFG_CONSULTAR_FINANCEIRO_ACESSO, "True")
-            sessao.SalvarConfig(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "5")
-            Assert.True(contas.ConsultarAcesso(titular))
-
-            sessao.SalvarConfig(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "4")
-            Assert.False(contas.ConsultarAcesso(titular))
-            Assert.False(contas.ConsultarAcesso(dependente))
-        Finally
-            Executa("delete from configs where nome in ('" & ContasReceber.CFG_CONSULTAR_FINANCEIRO_ACESSO & "', '" & ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO & "')")
-            Executa("delete from contas_receber where pessoa_id = " & titular)
-            Executa("delete from pessoas_dependentes where pessoa_id = " & titular)
-            Executa("delete from pessoas where id in (" & titular & ", " & dependente & ")")
         End Try
     End Sub
 
