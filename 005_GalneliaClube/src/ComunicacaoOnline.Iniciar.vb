@@ -227,9 +227,7 @@ Partial Public Class ComunicacaoOnline
         End Try
     End Sub
 
-    ''' <summary>The reduced access control (setting UsaMiniAcesso "True"): levels give schedules, no routes.</summary>
-    Private Function UsaMiniAcesso() As Boolean
-        Return minhaSESSAO.LerConfig("UsaMiniAcesso") = "True"
-    End Function
+    ''' <summary>The reduced access control (levels give schedules, no routes): nothing in the program turns it on.</summary>
+    Private Const UsaMiniAcesso As Boolean = False
 
 End Class
