@@ -9,10 +9,7 @@ Friend Module Agendas
 
     ''' <summary>The rows whose start date (data) has come by Data; the task service picks the time itself.</summary>
     Friend Function RetornaAgendadas(ByVal SessaoAtual As Sessao, ByVal Tabela As String, ByVal Data As Date) As DataTable
-        Dim bd As IDBConnection = Cria_Database(SessaoAtual)
-        bd.PreparaSelectComando("select * from " & Tabela & " where data is null or data <= @data order by id", 0)
-        bd.Insere_Parametro("@data", Data.Date, TiposCampos.Data)
-        Return bd.RetornaSelectComando()
+        Return Consulta(SessaoAtual, "select * from " & Tabela & " where data is null or data <= @p0 order by id", Data.Date)
     End Function
 
     ''' <summary>

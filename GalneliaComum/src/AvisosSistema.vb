@@ -1,5 +1,3 @@
-Imports Galnelia.DBA
-
 ''' <summary>
 ''' The notices the main window shows at start, each switched on and tuned by its row in
 ''' avisos_sistema (id 1 birthdays, 2 overdue receivables, 3 overdue agenda entries; ativo, dias).
@@ -40,35 +38,23 @@ Public Class AvisosSistema
     ''' <summary>Receivables not paid whose due date passed more than Dias days ago.</summary>
     Public Function VerificaContasEmAtraso(ByRef Quantidade As Integer, ByRef Dias As Integer) As Boolean
         If Not LeAviso(AVISO_CONTAS_ATRASO, Dias) Then Return False
-        Quantidade = Conta("select count(*) from contas_receber where quitado = false and vencimento < @data", Dias)
+        Quantidade = CInt(Valor(minhaSESSAO, "select count(*) from contas_receber where quitado = false and vencimento < @p0", Today.AddDays(-Dias)))
         Return Quantidade > 0
     End Function
 
     ''' <summary>Agenda entries not done whose date passed more than Dias days ago.</summary>
     Public Function VerificaAgendas(ByRef Quantidade As Integer, ByRef Dias As Integer) As Boolean
         If Not LeAviso(AVISO_AGENDA_ATRASO, Dias) Then Return False
-        Quantidade = Conta("select count(*) from agenda where concluido = false and data < @data", Dias)
+        Quantidade = CInt(Valor(minhaSESSAO, "select count(*) from agenda where concluido = false and data < @p0", Today.AddDays(-Dias)))
         Return Quantidade > 0
     End Function
 
     ''' <summary>True when the notice is switched on; its days go to Dias.</summary>
     Private Function LeAviso(ByVal ID As Integer, ByRef Dias As Integer) As Boolean
-        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
-        bd.PreparaSelectComando("select ativo, dias from avisos_sistema where id = @id", 1)
-        bd.Insere_Parametro("@id", ID, TiposCampos.Inteiro)
-        Using dt As DataTable = bd.RetornaSelectComando()
+        Using dt As DataTable = Consulta(minhaSESSAO, "select ativo, dias from avisos_sistema where id = @p0", ID)
             If dt.Rows.Count = 0 OrElse Not CBool(dt.Rows(0)("ativo")) Then Return False
-            Dias = If(IsDBNull(dt.Rows(0)("dias")), 0, CInt(dt.Rows(0)("dias")))
+            Dias = LeInteiro(dt.Rows(0), "dias")
         End Using
         Return True
-    End Function
-
-    Private Function Conta(ByVal SQL As String, ByVal Dias As Integer) As Integer
-        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
-        bd.PreparaSelectComando(SQL, 0)
-        bd.Insere_Parametro("@data", Today.AddDays(-Dias), TiposCampos.Data)
-        Using dt As DataTable = bd.RetornaSelectComando()
-            Return CInt(dt.Rows(0)(0))
-        End Using
     End Function
 End Class

@@ -7,9 +7,6 @@ Public Class Bancos
     End Sub
 
     Public Function RetornaDescricao(ByVal ID As Integer) As String
-        Using dt As DataTable = Cria_Database(minhaSESSAO).RetornaTabela("select descricao from bancos where id = " & ID.ToString)
-            If dt.Rows.Count = 0 Then Return ""
-            Return dt.Rows(0)("descricao").ToString
-        End Using
+        Return DescricaoPorID(minhaSESSAO, "bancos", ID)
     End Function
 End Class

@@ -7,17 +7,11 @@ Public Class ContasCorrentes
     End Sub
 
     Public Function RetornaDescricao(ByVal ID As Integer) As String
-        Using dt As DataTable = Cria_Database(minhaSESSAO).RetornaTabela("select descricao from contas_correntes where id = " & ID.ToString)
-            If dt.Rows.Count = 0 Then Return ""
-            Return dt.Rows(0)("descricao").ToString
-        End Using
+        Return DescricaoPorID(minhaSESSAO, "contas_correntes", ID)
     End Function
 
     ''' <summary>The balance the account started with (0 when not set).</summary>
     Public Function RetornaSaldoInicial(ByVal ID As Integer) As Double
-        Using dt As DataTable = Cria_Database(minhaSESSAO).RetornaTabela("select saldo_inicial from contas_correntes where id = " & ID.ToString)
-            If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0)("saldo_inicial")) Then Return 0
-            Return CDbl(dt.Rows(0)("saldo_inicial"))
-        End Using
+        Return CDbl(If(Valor(minhaSESSAO, "select saldo_inicial from contas_correntes where id = @p0", ID), 0))
     End Function
 End Class

@@ -67,7 +67,7 @@ Partial Public Class PessoasDigitais
 
     ''' <summary>The id of the template with that code, 0 when there is none.</summary>
     Public Function RetornaID(ByVal TemplateCodigo As String) As Integer
-        Return CInt(If(Valor(minhaSESSAO, "select id from pessoas_digitais where template_codigo = @p0 order by id", If(TemplateCodigo, "")), 0))
+        Return IDPorDescricao(minhaSESSAO, "pessoas_digitais", TemplateCodigo, "template_codigo")
     End Function
 
     ''' <summary>Records that the template was sent to the equipment at DataEnvio; Nothing: it is no longer there.</summary>

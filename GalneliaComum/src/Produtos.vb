@@ -1,5 +1,3 @@
-Imports Galnelia.DBA
-
 ''' <summary>Products sold at the point of sale (produtos).</summary>
 Partial Public Class Produtos
     Private minhaSESSAO As Sessao
@@ -10,13 +8,7 @@ Partial Public Class Produtos
 
     ''' <summary>The id of the product with that code, or 0.</summary>
     Public Function RetornaID(ByVal Codigo As String) As Integer
-        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
-        cn.PreparaSelectComando("select id from produtos where codigo = @codigo", 1)
-        cn.Insere_Parametro("@codigo", Codigo, TiposCampos.Texto)
-        Using dt As DataTable = cn.RetornaSelectComando()
-            If dt.Rows.Count = 0 Then Return 0
-            Return CInt(dt.Rows(0)("id"))
-        End Using
+        Return IDPorDescricao(minhaSESSAO, "produtos", Codigo, "codigo")
     End Function
 
     ''' <summary>Fills Dados with the product: its sale price and its current stock.</summary>

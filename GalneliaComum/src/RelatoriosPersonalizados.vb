@@ -14,7 +14,7 @@ Partial Public Class RelatoriosPersonalizados
     End Sub
 
     Public Function Localizar(ByVal ID As Integer, ByVal Dados As DadosRelatorioPersonalizado) As Boolean
-        Using dt As DataTable = Cria_Database(minhaSESSAO).RetornaTabela("select id, nome, comando_sql, parametros, arquivo_mrt from rel_personalizados where id = " & ID.ToString)
+        Using dt As DataTable = Consulta(minhaSESSAO, "select id, nome, comando_sql, parametros, arquivo_mrt from rel_personalizados where id = @p0", ID)
             If dt.Rows.Count = 0 Then Return False
 
             Dados.ID = CInt(dt.Rows(0)("id"))
@@ -36,16 +36,11 @@ Partial Public Class RelatoriosPersonalizados
         If nome = "" Then Return ResultadoGravacaoRelatorioPersonalizado._1_PREENCHA_NOME
         If ContemSQLInvalido(nome) Then Return ResultadoGravacaoRelatorioPersonalizado._2_NOME_INVALIDO
 
-        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
-        bd.PreparaSelectComando("select id from rel_personalizados where lower(nome) = lower(@nome) and id <> @id", 1)
-        bd.Insere_Parametro("@nome", nome, TiposCampos.Texto)
-        bd.Insere_Parametro("@id", Dados.ID, TiposCampos.Inteiro)
-        Using dt As DataTable = bd.RetornaSelectComando()
-            If dt.Rows.Count > 0 Then Return ResultadoGravacaoRelatorioPersonalizado._3_NOME_EXISTENTE
-        End Using
+        If Valor(minhaSESSAO, "select id from rel_personalizados where lower(nome) = lower(@p0) and id <> @p1", nome, Dados.ID) IsNot Nothing Then Return ResultadoGravacaoRelatorioPersonalizado._3_NOME_EXISTENTE
         If Dados.DadosSql Is Nothing OrElse Dados.DadosSql.ComandoSql = "" Then Return ResultadoGravacaoRelatorioPersonalizado._4_PREENCHA_SQL
         If Dados.ArquivoMrt = "" Then Return ResultadoGravacaoRelatorioPersonalizado._5_PREENCHA_LAYOUT
 
+        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
         If Dados.ID = 0 Then
             bd.Inicia_Insert("rel_personalizados")
         Else
@@ -58,21 +53,12 @@ Partial Public Class RelatoriosPersonalizados
         bd.Insere_Campo("arquivo_mrt", Dados.ArquivoMrt, TiposCampos.Texto)
         If bd.Atualiza() = 0 Then Return ResultadoGravacaoRelatorioPersonalizado._6_REGISTRO_NAO_ENCONTRADO
 
-        If Dados.ID = 0 Then
-            bd.PreparaSelectComando("select max(id) from rel_personalizados where nome = @nome", 1)
-            bd.Insere_Parametro("@nome", nome, TiposCampos.Texto)
-            Using dt As DataTable = bd.RetornaSelectComando()
-                Dados.ID = CInt(dt.Rows(0)(0))
-            End Using
-        End If
+        If Dados.ID = 0 Then Dados.ID = CInt(Valor(minhaSESSAO, "select max(id) from rel_personalizados where nome = @p0", nome))
         Return ResultadoGravacaoRelatorioPersonalizado._0_OK
     End Function
 
     Public Sub Excluir(ByVal ID As Integer)
-        Dim bd As IDBConnection = Cria_Database(minhaSESSAO)
-        bd.Inicia_Delete("rel_personalizados")
-        bd.Insere_Where("id", ID, TiposCampos.Inteiro)
-        bd.Atualiza()
+        Exclui(minhaSESSAO, "rel_personalizados", "id", ID)
     End Sub
 
     ''' <summary>

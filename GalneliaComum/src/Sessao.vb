@@ -22,13 +22,7 @@ Public Class Sessao
 
     ''' <summary>The value of a setting; "" when it is missing or NULL.</summary>
     Public Function LerConfig(ByVal Nome As String) As String
-        Dim bd As IDBConnection = Cria_Database(Me)
-        bd.PreparaSelectComando("select valor from configs where nome = @nome", 1)
-        bd.Insere_Parametro("@nome", Nome, TiposCampos.Texto)
-        Using dt As DataTable = bd.RetornaSelectComando()
-            If dt.Rows.Count = 0 Then Return ""
-            Return dt.Rows(0)("valor").ToString
-        End Using
+        Return If(Valor(Me, "select valor from configs where nome = @p0", Nome), "").ToString
     End Function
 
     Public Sub SalvarConfig(ByVal Nome As String, ByVal Valor As String)

@@ -284,17 +284,11 @@ Public Module modPUBLICO
     ''' extra ones (pessoas_niveis). When none holds it, the main level; 0 when the person has none.
     ''' </summary>
     Public Function RetornaNivelIDPorPessoaEquipamento(ByVal PessoaID As Integer, ByVal EquipamentoID As Integer, ByVal SessaoAtual As Sessao) As Integer
-        Dim bd As IDBConnection = Cria_Database(SessaoAtual)
-        bd.PreparaSelectComando("select n.nivel_id, n.principal from (" &
-                                "select nivel_id, 1 as principal from pessoas where id = @pessoa and nivel_id is not null " &
-                                "union select nivel_id, 0 from pessoas_niveis where pessoa_id = @pessoa) n " &
-                                "order by (select count(*) from niveis_itens i where i.nivel_id = n.nivel_id and i.equipamento_id = @equipamento) desc, n.principal desc", 1)
-        bd.Insere_Parametro("@pessoa", PessoaID, TiposCampos.Inteiro)
-        bd.Insere_Parametro("@equipamento", EquipamentoID, TiposCampos.Inteiro)
-        Using dt As DataTable = bd.RetornaSelectComando()
-            If dt.Rows.Count = 0 Then Return 0
-            Return CInt(dt.Rows(0)("nivel_id"))
-        End Using
+        Return CInt(If(Valor(SessaoAtual, "select n.nivel_id from (" &
+                             "select nivel_id, 1 as principal from pessoas where id = @p0 and nivel_id is not null " &
+                             "union select nivel_id, 0 from pessoas_niveis where pessoa_id = @p0) n " &
+                             "order by (select count(*) from niveis_itens i where i.nivel_id = n.nivel_id and i.equipamento_id = @p1) desc, n.principal desc",
+                             PessoaID, EquipamentoID), 0))
     End Function
 
     ''' <summary>True on a SQL Server Compact base when its people plus Adicionais pass the base's limit.</summary>
