@@ -22,17 +22,9 @@ Partial Public Class ContasReceber
         If Dados.Valor <= 0 Then Return ResultadoGravacaoContaReceber.ValorInvalido
         If minhaSESSAO.DadosUsuario.ID = 0 Then Return ResultadoGravacaoContaReceber.UsuarioNaoEncontrado
 
-        cn.Inicia_Insert("contas_receber")
-        cn.Insere_Campo("pessoa_id", Dados.PessoaID, TiposCampos.Inteiro)
-        cn.Insere_Campo("produto_id", If(Dados.ProdutoID > 0, CObj(Dados.ProdutoID), DBNull.Value), TiposCampos.Inteiro)
-        cn.Insere_Campo("quantidade", Dados.Quantidade, TiposCampos.Decimal)
-        cn.Insere_Campo("valor_unitario", Dados.ValorUnitario, TiposCampos.Decimal)
-        cn.Insere_Campo("valor", Dados.Valor, TiposCampos.Decimal)
-        cn.Insere_Campo("vencimento", Dados.Vencimento.Date, TiposCampos.Data)
-        cn.Insere_Campo("quitado", Dados.Quitado, TiposCampos.Logico)
-        cn.Insere_Campo("criacao_usu_id", minhaSESSAO.DadosUsuario.ID, TiposCampos.Inteiro)
-        cn.Insere_Campo("criacao_data", Now, TiposCampos.Data)
-        If cn.Atualiza = 0 Then Return ResultadoGravacaoContaReceber.RegistroNaoEncontrado
+        If Inclui(minhaSESSAO, "contas_receber", "pessoa_id", Dados.PessoaID, "produto_id", IDOuNulo(Dados.ProdutoID), "quantidade", CDec(Dados.Quantidade),
+                  "valor_unitario", CDec(Dados.ValorUnitario), "valor", CDec(Dados.Valor), "vencimento", Dados.Vencimento.Date, "quitado", Dados.Quitado,
+                  "criacao_usu_id", minhaSESSAO.DadosUsuario.ID, "criacao_data", Now) = 0 Then Return ResultadoGravacaoContaReceber.RegistroNaoEncontrado
 
         If GravarLog Then GeraLog(minhaSESSAO, LOG_INCLUSAO_CONTA_RECEBER, "Pessoa ID " & Dados.PessoaID.ToString)
         Return ResultadoGravacaoContaReceber.OK
@@ -44,22 +36,13 @@ Partial Public Class ContasReceber
     ''' not charged. Returns how many receivables were made.
     ''' </summary>
     Public Function GerarContas() As Integer
-        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
         Dim geradas As Integer
 
         Using dt As DataTable = ServicosSemConta(0)
             For Each dr As DataRow In dt.Rows
-                cn.Inicia_Insert("contas_receber")
-                cn.Insere_Campo("pessoa_id", dr("pessoa_id"), TiposCampos.Inteiro)
-                cn.Insere_Campo("servico_id", dr("servico_id"), TiposCampos.Inteiro)
-                cn.Insere_Campo("quantidade", 1, TiposCampos.Decimal)
-                cn.Insere_Campo("valor_unitario", dr("valor"), TiposCampos.Decimal)
-                cn.Insere_Campo("valor", dr("valor"), TiposCampos.Decimal)
-                cn.Insere_Campo("vencimento", Today, TiposCampos.Data)
-                cn.Insere_Campo("quitado", False, TiposCampos.Logico)
-                cn.Insere_Campo("criacao_usu_id", If(minhaSESSAO.DadosUsuario.ID > 0, CObj(minhaSESSAO.DadosUsuario.ID), DBNull.Value), TiposCampos.Inteiro)
-                cn.Insere_Campo("criacao_data", Now, TiposCampos.Data)
-                geradas += cn.Atualiza
+                geradas += Inclui(minhaSESSAO, "contas_receber", "pessoa_id", dr("pessoa_id"), "servico_id", dr("servico_id"), "quantidade", 1D,
+                                  "valor_unitario", dr("valor"), "valor", dr("valor"), "vencimento", Today, "quitado", False,
+                                  "criacao_usu_id", IDOuNulo(minhaSESSAO.DadosUsuario.ID), "criacao_data", Now)
             Next
         End Using
 

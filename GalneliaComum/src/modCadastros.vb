@@ -56,15 +56,15 @@ Friend Module modCadastros
         Return True
     End Function
 
-    ''' <summary>Inserts one row; CamposValores holds column, value, column, value...</summary>
-    Friend Sub Inclui(ByVal SessaoAtual As Sessao, ByVal Tabela As String, ByVal ParamArray CamposValores() As Object)
+    ''' <summary>Inserts one row; CamposValores holds column, value, column, value... Returns the rows written.</summary>
+    Friend Function Inclui(ByVal SessaoAtual As Sessao, ByVal Tabela As String, ByVal ParamArray CamposValores() As Object) As Integer
         Dim bd As IDBConnection = Cria_Database(SessaoAtual)
         bd.Inicia_Insert(Tabela)
         For i = 0 To CamposValores.Length - 1 Step 2
             bd.Insere_Campo(CStr(CamposValores(i)), CamposValores(i + 1), TipoCampo(CamposValores(i + 1)))
         Next
-        bd.Atualiza()
-    End Sub
+        Return bd.Atualiza()
+    End Function
 
     ''' <summary>Deletes the rows whose Campo equals Valor (every row when Campo is "").</summary>
     Friend Sub Exclui(ByVal SessaoAtual As Sessao, ByVal Tabela As String, Optional ByVal Campo As String = "", Optional ByVal Valor As Object = Nothing)
@@ -74,14 +74,14 @@ Friend Module modCadastros
         bd.Atualiza()
     End Sub
 
-    ''' <summary>Sets one column of the row with that id.</summary>
-    Friend Sub AtualizaCampo(ByVal SessaoAtual As Sessao, ByVal Tabela As String, ByVal ID As Integer, ByVal Campo As String, ByVal Valor As Object)
+    ''' <summary>Sets one column of the row with that id; returns the rows written.</summary>
+    Friend Function AtualizaCampo(ByVal SessaoAtual As Sessao, ByVal Tabela As String, ByVal ID As Integer, ByVal Campo As String, ByVal Valor As Object) As Integer
         Dim bd As IDBConnection = Cria_Database(SessaoAtual)
         bd.Inicia_Update(Tabela)
         bd.Insere_Campo(Campo, Valor, TipoCampo(Valor))
         bd.Insere_Where("id", ID, TiposCampos.Inteiro)
-        bd.Atualiza()
-    End Sub
+        Return bd.Atualiza()
+    End Function
 
     ''' <summary>
     ''' The field type of a value; none for NULL (the database takes the column's type) and for

@@ -75,13 +75,7 @@ Public Module modPUBLICO
     End Sub
 
     Friend Sub RegistraLog(ByVal SessaoAtual As Sessao, ByVal UsuarioID As Integer, ByVal Codigo As Integer, ByVal Descricao As String)
-        Dim bd As IDBConnection = Cria_Database(SessaoAtual)
-        bd.Inicia_Insert("logs")
-        bd.Insere_Campo("data", Now, TiposCampos.Data)
-        bd.Insere_Campo("usuario_id", If(UsuarioID = 0, DBNull.Value, CObj(UsuarioID)), TiposCampos.Inteiro)
-        bd.Insere_Campo("codigo", Codigo, TiposCampos.Inteiro)
-        bd.Insere_Campo("descricao", Descricao, TiposCampos.Texto)
-        bd.Atualiza()
+        Inclui(SessaoAtual, "logs", "data", Now, "usuario_id", IDOuNulo(UsuarioID), "codigo", Codigo, "descricao", If(Descricao, CObj(DBNull.Value)))
     End Sub
 
 #End Region
