@@ -41,10 +41,6 @@ Partial Module modPUBLICO
         Return Comum.modPUBLICO.RetornaDescricaoValorEnum(Valor)
     End Function
 
-    Public Function RetornaIPLocal() As String
-        Return Comum.modPUBLICO.RetornaIPLocal()
-    End Function
-
     Public Function ServicoRodando(ByVal SessaoAtual As Comum.Sessao) As Boolean
         Return Comum.modPUBLICO.ServicoRodando(SessaoAtual)
     End Function

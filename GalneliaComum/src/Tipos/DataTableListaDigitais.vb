@@ -5,8 +5,8 @@
 Public Class DataTableListaDigitais
     Inherits DataTable
 
-    ''' <summary>Session of the caller (a Sessao); kept As Object so this type builds without it.</summary>
-    Public minhaSESSAO As Object
+    ''' <summary>Session of the caller; the callers set it, nothing here reads it.</summary>
+    Public minhaSESSAO As Sessao
 
     Public Sub New()
         MyBase.New("ListaDigitais")
