@@ -82,16 +82,11 @@ Partial Public Class ContasReceber
 
     ''' <summary>The ids (column id) of the people in debt; only PessoaID's when above 0.</summary>
     Private Function PessoasEmDebito(ByVal PessoaID As Integer) As DataTable
-        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
-        Dim emAtraso As String = "cr.quitado = " & cn.BooleanSQL(False) & " and cr.vencimento < @limite"
-        Dim sql As String = "select cr.pessoa_id as id from contas_receber cr where " & emAtraso &
-                            " union select d.dependente_id from pessoas_dependentes d inner join contas_receber cr on cr.pessoa_id = d.pessoa_id where " & emAtraso
-        If PessoaID > 0 Then sql = "select id from (" & sql & ") t where id = @pessoa"
-
-        cn.PreparaSelectComando(sql, 0)
-        cn.Insere_Parametro("@limite", Today, TiposCampos.Data)
-        If PessoaID > 0 Then cn.Insere_Parametro("@pessoa", PessoaID, TiposCampos.Inteiro)
-        Return cn.RetornaSelectComando()
+        Const EM_ATRASO As String = "cr.quitado = false and cr.vencimento < @p0"
+        Dim sql As String = "select cr.pessoa_id as id from contas_receber cr where " & EM_ATRASO &
+                            " union select d.dependente_id from pessoas_dependentes d inner join contas_receber cr on cr.pessoa_id = d.pessoa_id where " & EM_ATRASO
+        If PessoaID > 0 Then Return Consulta(minhaSESSAO, "select id from (" & sql & ") t where id = @p1", Today, PessoaID)
+        Return Consulta(minhaSESSAO, sql, Today)
     End Function
 
     ''' <summary>
