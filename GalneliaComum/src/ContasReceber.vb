@@ -16,9 +16,7 @@ Partial Public Class ContasReceber
     End Sub
 
     Public Function IncluirContaReceber(ByVal Dados As stuCONTA_RECEBER, ByVal GravarLog As Boolean) As ResultadoGravacaoContaReceber
-        Dim cn As IDBConnection = Cria_Database(minhaSESSAO)
-
-        If Dados.PessoaID <= 0 OrElse Not cn.TemRegistros("select id from pessoas where id = " & Dados.PessoaID.ToString) Then Return ResultadoGravacaoContaReceber.PessoaIDInvalido
+        If Dados.PessoaID <= 0 OrElse Valor(minhaSESSAO, "select id from pessoas where id = @p0", Dados.PessoaID) Is Nothing Then Return ResultadoGravacaoContaReceber.PessoaIDInvalido
         If Dados.Valor <= 0 Then Return ResultadoGravacaoContaReceber.ValorInvalido
         If minhaSESSAO.DadosUsuario.ID = 0 Then Return ResultadoGravacaoContaReceber.UsuarioNaoEncontrado
 
