@@ -74,8 +74,8 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         ' their designer state.
         If _configuracoesEquipamento.VeraoInicio <> Nothing Then
             chkHABILITAHORARIOVERAO.Checked = True
-            mskDATA_INI.Text = _configuracoesEquipamento.VeraoInicio.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-            mskDATA_FIM.Text = _configuracoesEquipamento.VeraoFim.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            mskDATA_INI.Text = _configuracoesEquipamento.VeraoInicio.ToString
+            mskDATA_FIM.Text = _configuracoesEquipamento.VeraoFim.ToString
         End If
 
         ' Add appends, so the list must be empty on entry. A second call would leave eight

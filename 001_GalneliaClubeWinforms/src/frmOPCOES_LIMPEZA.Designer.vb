@@ -23,7 +23,6 @@ Partial Class frmOPCOES_LIMPEZA
         Me.txtDIAS = New Galnelia.ControlsNet.secTEXT()
         Me.lblDIAS_DEBITO = New System.Windows.Forms.Label()
         Me.txtDIAS_DEBITO = New Galnelia.ControlsNet.secTEXT()
-        Me.chkMANTER_NUMEROS = New System.Windows.Forms.CheckBox()
         Me.lblPROCESSO = New System.Windows.Forms.Label()
         Me.pgbPROCESSO = New System.Windows.Forms.ProgressBar()
         Me.lblMENSAGEM = New System.Windows.Forms.Label()
@@ -60,14 +59,6 @@ Partial Class frmOPCOES_LIMPEZA
         Me.txtDIAS_DEBITO.Name = "txtDIAS_DEBITO"
         Me.txtDIAS_DEBITO.Size = New System.Drawing.Size(60, 20)
         Me.txtDIAS_DEBITO.TabIndex = 1
-        '
-        'chkMANTER_NUMEROS
-        '
-        Me.chkMANTER_NUMEROS.AutoSize = True
-        Me.chkMANTER_NUMEROS.Location = New System.Drawing.Point(12, 66)
-        Me.chkMANTER_NUMEROS.Name = "chkMANTER_NUMEROS"
-        Me.chkMANTER_NUMEROS.TabIndex = 2
-        Me.chkMANTER_NUMEROS.Text = "Manter os números das pessoas desligadas"
         '
         'lblPROCESSO
         '
@@ -134,7 +125,6 @@ Partial Class frmOPCOES_LIMPEZA
         Me.Controls.Add(Me.txtDIAS)
         Me.Controls.Add(Me.lblDIAS_DEBITO)
         Me.Controls.Add(Me.txtDIAS_DEBITO)
-        Me.Controls.Add(Me.chkMANTER_NUMEROS)
         Me.Controls.Add(Me.lblPROCESSO)
         Me.Controls.Add(Me.pgbPROCESSO)
         Me.Controls.Add(Me.lblMENSAGEM)
@@ -155,7 +145,6 @@ Partial Class frmOPCOES_LIMPEZA
     Friend WithEvents txtDIAS As Galnelia.ControlsNet.secTEXT
     Friend WithEvents lblDIAS_DEBITO As System.Windows.Forms.Label
     Friend WithEvents txtDIAS_DEBITO As Galnelia.ControlsNet.secTEXT
-    Friend WithEvents chkMANTER_NUMEROS As System.Windows.Forms.CheckBox
     Friend WithEvents lblPROCESSO As System.Windows.Forms.Label
     Friend WithEvents pgbPROCESSO As System.Windows.Forms.ProgressBar
     Friend WithEvents lblMENSAGEM As System.Windows.Forms.Label

@@ -9,7 +9,6 @@ Public Class frmOPCOES_LIMPEZA
         Dim configs As Clube.LimpezaBanco.stCONFIG = mLimpeza.ReceberConfiguracoes()
         txtDIAS.Text = configs.DesligarPessoasDias.ToString
         txtDIAS_DEBITO.Text = configs.DesligarPessoasDiasDebito.ToString
-        chkMANTER_NUMEROS.Checked = configs.ManterNumerosDePessoasDesligadas
     End Sub
 
     ''' <summary>The settings on the screen become the saved ones (the run and the scheduled task read those).</summary>
@@ -17,7 +16,6 @@ Public Class frmOPCOES_LIMPEZA
         Dim configs As New Clube.LimpezaBanco.stCONFIG
         Integer.TryParse(txtDIAS.Text, configs.DesligarPessoasDias)
         Integer.TryParse(txtDIAS_DEBITO.Text, configs.DesligarPessoasDiasDebito)
-        configs.ManterNumerosDePessoasDesligadas = chkMANTER_NUMEROS.Checked
         mLimpeza.AlterarConfiguracoes(configs)
     End Sub
 

@@ -37,7 +37,6 @@ Public Class LimpezaBanco
     Public Sub AlterarConfiguracoes(ByVal configs As stCONFIG)
         minhaSESSAO.SalvarConfig(CFG_LIMPEZA_DESLIGAR_PESSOAS_DIAS, configs.DesligarPessoasDias.ToString())
         minhaSESSAO.SalvarConfig(CFG_LIMPEZA_DESLIGAR_PESSOAS_DIAS_DEBITO, configs.DesligarPessoasDiasDebito.ToString())
-        minhaSESSAO.SalvarConfig("ManterNumerosPessoasDeligadas", configs.ManterNumerosDePessoasDesligadas.ToString())
     End Sub
     ''' <summary>
     ''' TryParse leaves a field at 0 or False when the setting is missing or not a valid number.

@@ -116,7 +116,9 @@ Public Class CadastrosClubeTests
     Private Shared Function Limpeza(ByVal d As Cenario, ByVal Dias As Integer, ByVal DiasDebito As Integer, ByVal ManterNumeros As Boolean) As LimpezaBanco
         d.AoFim("delete from configs where nome in ('CfgLimpezaDesligarPessoasDias', 'DesligarPessoasEmDebitoDias', 'ManterNumerosPessoasDeligadas')")
         Dim l As New LimpezaBanco(d.Sessao)
-        l.AlterarConfiguracoes(New LimpezaBanco.stCONFIG With {.DesligarPessoasDias = Dias, .DesligarPessoasDiasDebito = DiasDebito, .ManterNumerosDePessoasDesligadas = ManterNumeros})
+        l.AlterarConfiguracoes(New LimpezaBanco.stCONFIG With {.DesligarPessoasDias = Dias, .DesligarPessoasDiasDebito = DiasDebito})
+        ' keeping the numbers is set on the special settings screen (frmCONFIG_ESPECIAIS)
+        d.Sessao.SalvarConfig("ManterNumerosPessoasDeligadas", ManterNumeros.ToString)
         Return l
     End Function
 
