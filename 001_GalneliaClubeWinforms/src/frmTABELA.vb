@@ -51,8 +51,15 @@ Public Class frmTABELA
     Private Sub btnSALVAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSALVAR.Click
         dgvGRADE.EndEdit()
         Me.BindingContext(mDados).EndCurrentEdit()
-        ' The grid lets go of the table while its rows are checked and written.
-        dgvGRADE.DataSource = Nothing
+        ' The grid lets go of the table while its rows are checked and written; a new grid shows them again (under
+        ' Mono a grid the user typed a row into keeps that row as its new row: bound again, it would show the saved
+        ' rows one short, the last one as the empty new row).
+        Dim grade As New DataGridView With {.Name = dgvGRADE.Name, .Dock = dgvGRADE.Dock, .BackgroundColor = dgvGRADE.BackgroundColor,
+                                            .ColumnHeadersHeightSizeMode = dgvGRADE.ColumnHeadersHeightSizeMode}
+        Controls.Add(grade)
+        grade.BringToFront()
+        dgvGRADE.Dispose()
+        dgvGRADE = grade
 
         ' A row the grid opened and left as it started is not a row the user added.
         For Each linha As DataRow In mDados.Select("", "", DataViewRowState.Added)
@@ -63,6 +70,8 @@ Public Class frmTABELA
             AntesDeSalvar(mDados)
             mAdaptador.Update(mDados)
             Carrega()
+            ' As when the screen opens (under Mono the first click from the button into the grid starts no typing).
+            dgvGRADE.Focus()
         Catch ex As Exception
             dgvGRADE.DataSource = mDados
             MsgBox(DLLSessao.TraduzPalavra("Não foi possível salvar", False, False) & ": " & ex.Message, MsgBoxStyle.Exclamation)

@@ -70,14 +70,19 @@ Public Class InicioTests
 
         Using frm As New frmESTADOCIVIL
             frm.Show()
-            Dim dados As DataTable = CType(frm.dgvGRADE.DataSource, DataTable)
-            Dim linha As DataRow = dados.NewRow()
-            linha("descricao") = descricao
-            dados.Rows.Add(linha)
+            ' typed into the grid's new row, as the user does (entering the new row, Mono's grid goes to its first column)
+            frm.dgvGRADE.Focus()
+            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(frm.dgvGRADE.NewRowIndex).Cells("descricao")
+            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.CurrentRow.Cells("descricao")
+            frm.dgvGRADE.BeginEdit(True)
+            frm.dgvGRADE.EditingControl.Text = descricao
             frm.btnSALVAR.PerformClick()
             Assert.Equal(1L, conta(descricao))
+            ' the grid shows the saved row again, and a new row under the rows
+            Dim dados As DataTable = CType(frm.dgvGRADE.DataSource, DataTable)
+            Assert.Equal(dados.Rows.Count + 1, frm.dgvGRADE.Rows.Count)
+            Assert.Contains(descricao, frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("descricao").Value)))
 
-            dados = CType(frm.dgvGRADE.DataSource, DataTable)
             dados.Select("descricao = '" & descricao & "'")(0)("descricao") = descricao & " 2"
             frm.btnSALVAR.PerformClick()
             Assert.Equal(0L, conta(descricao))
