@@ -726,6 +726,3 @@ insert into avisos_sistema (id, descricao) values
     (1, 'Aniversariantes'), (2, 'Contas a receber em atraso'), (3, 'Agenda em atraso');
 -- settings edited on their own screens (frmCONFIG_FICHA_INSCRICAO, frmSO_AT_AUTOMATICAS, frmSO_BACKUP_REMOTO)
 insert into configs (nome, valor) values ('FichaInscricaoRTF', ''), ('HabilitaAtAuto', 'False'), ('HabilitaBacRemoto', 'False');
--- the names of the people's numbers, edited on frmCONFIG_ESPECIAIS (the code's own defaults all read "Nº Provisório")
-insert into configs (nome, valor) values ('CONFIG_Nome_Pessoas_NIdentificador', 'Nº Identificador'),
-    ('CONFIG_Nome_Pessoas_NFolha', 'Nº Título'), ('CONFIG_Nome_Pessoas_NProvisorio', 'Nº Provisório');

@@ -36,7 +36,7 @@ Partial Public Class frmACESSOPESSOAL
     ''' </summary>
     Private Sub btnIMP_OK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnIMP_OK.Click
 
-        Me.btnOK.Enabled = False
+        Me.btnIMP_OK.Enabled = False
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         Dim ConsultaSQL As Galnelia.Clube.Relatorios.stuRELATORIO
@@ -263,7 +263,7 @@ Partial Public Class frmACESSOPESSOAL
 
         MsgTestaSistemaRegistrado()
 
-        Me.btnOK.Enabled = True
+        Me.btnIMP_OK.Enabled = True
         Cursor.Current = Cursors.Default
 
     End Sub
@@ -398,7 +398,7 @@ Partial Public Class frmACESSOPESSOAL
         End If
 
         ' The folder must already exist. The file itself is created or opened further down.
-        If Me.txtARQUIVO.Left = 0 OrElse PastaSaida.Length = 0 OrElse Not Directory.Exists(PastaSaida) Then
+        If Me.txtARQUIVO.Text.Length = 0 OrElse PastaSaida.Length = 0 OrElse Not Directory.Exists(PastaSaida) Then
 
             MsgBox(DLLSessao.TraduzPalavra("Preencha o caminho e nome do arquivo corretamente"), MsgBoxStyle.Exclamation)
 
@@ -504,11 +504,11 @@ Partial Public Class frmACESSOPESSOAL
     End Sub
 
     Private Sub mskDATA_INI_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mskDATA_INI.TextChanged
-        If IsDate(Me.mskDATA_INI) = False Then AtivarDados(False)
+        If IsDate(Me.mskDATA_INI.Text) = False Then AtivarDados(False)
     End Sub
 
     Private Sub mskDATA_FIM_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mskDATA_FIM.TextChanged
-        If IsDate(Me.mskDATA_FIM) = False Then AtivarDados(False)
+        If IsDate(Me.mskDATA_FIM.Text) = False Then AtivarDados(False)
     End Sub
 
     Private Sub lnkCONSULTAR_IMAGENS_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCONSULTAR_IMAGENS.LinkClicked

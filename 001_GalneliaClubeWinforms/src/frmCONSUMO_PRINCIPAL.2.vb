@@ -60,8 +60,8 @@ Partial Public Class frmCONSUMO_PRINCIPAL
         lblUSUARIO_NOME.Text = DLLSessao.DadosUsuario.Nome
         btnOPCOES.Enabled = DLLSessao.DadosUsuario.Administrador
 
-        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
-        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
+        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")
+        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Título")
 
         'cria tabela dos itens
         dtITENS = New DataTable
@@ -376,7 +376,7 @@ Partial Public Class frmCONSUMO_PRINCIPAL
             txtPRODUTO_CODIGO.Focus()
             Return False
 
-        ElseIf CDbl(txtQUANTIDADE.Text) <= 0.0 Then
+        ElseIf Not IsNumeric(txtQUANTIDADE.Text) OrElse CDbl(txtQUANTIDADE.Text) <= 0.0 Then
             MsgBox(DLLSessao.TraduzPalavra("O campo", , False) & " '" & DLLSessao.TraduzPalavra("Quantidade", , False) & "' " & _
             DLLSessao.TraduzPalavra("deve ser maior que zero", , False).ToLower, MsgBoxStyle.Exclamation)
             txtQUANTIDADE.Focus()

@@ -65,9 +65,9 @@ Partial Public Class frmPESSOA_DADOS
 
         CentralizaObjeto(pnlDEPENDENTES_ACAO, pnlDEPENDENTES)
 
-        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
-        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")
-        lnkUSAR_SUGESTAO.Text = String.Concat(DLLSessao.TraduzPalavra("Novo", False, False), " ", DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório"))
+        lblN_IDENTIFICADOR.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")
+        lblN_FOLHA.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha")
+        lnkUSAR_SUGESTAO.Text = String.Concat(DLLSessao.TraduzPalavra("Novo", False, False), " ", DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador"))
 
 
         lnkPROVISORIO.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório")
@@ -175,7 +175,7 @@ Partial Public Class frmPESSOA_DADOS
         Me.dgvDEPENDENTES.DataSource = Tabela
 
         Me.dgvDEPENDENTES.Columns("id").Visible = False
-        Me.dgvDEPENDENTES.Columns("n_identificador").HeaderText = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")
+        Me.dgvDEPENDENTES.Columns("n_identificador").HeaderText = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")
         ' Widths are in sixths of the grid. At 600 pixels: identifier 100, name 200,
         ' classification 100 and the kinship combo 180, for 580 in all.
         Me.dgvDEPENDENTES.Columns("n_identificador").Width = Me.dgvDEPENDENTES.Width \ 6

@@ -310,15 +310,15 @@ Partial Public Class frmPESSOA_DADOS
             Case ResultadoGravacaoPessoa.InconsistenciaNaturalidade
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra("Naturalidade") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), True, txtNATURALIDADE)
             Case ResultadoGravacaoPessoa.InconsistenciaNFolha
-                Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), False, txtFOLHA)
+                Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha")) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), False, txtFOLHA)
             Case ResultadoGravacaoPessoa.JaExisteNFolha
-                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório"), False, txtFOLHA)
+                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha"), False, txtFOLHA)
             Case ResultadoGravacaoPessoa.InconsistenciaNIdentificador
-                Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), False, txtMATRICULA)
+                Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")) & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), False, txtMATRICULA)
             Case ResultadoGravacaoPessoa.JaExisteNIdentificador
-                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")), False, txtMATRICULA)
+                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")), False, txtMATRICULA)
             Case ResultadoGravacaoPessoa.JaExisteNIdentificadorProvisorio
-                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório") & " em " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório"), False, txtMATRICULA)
+                Mens_erro(DLLSessao.TraduzPalavra("Já existe uma pessoa cadastrada com este") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador") & " em " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório"), False, txtMATRICULA)
             Case ResultadoGravacaoPessoa.NivelNaoInformado
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") & " 'Nível'", False, cboNIVEL)
             Case ResultadoGravacaoPessoa.InconsistenciaNome
@@ -334,7 +334,7 @@ Partial Public Class frmPESSOA_DADOS
                 Mens_erro(DLLSessao.TraduzPalavra("O campo") & " '" & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório") & "' " & DLLSessao.TraduzPalavra("contém caracteres inválidos") & vbCr & MsgCaracteresInvalidos(), False, txtPROVISORIO)
             Case ResultadoGravacaoPessoa.JaExisteNProvisorioComoNIdentificador
                 pnlPROVISORIO.Visible = True
-                Mens_erro(DLLSessao.TraduzPalavra("Esse " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório").ToLower & " já está sendo utilizado") & " " & DLLSessao.TraduzPalavra("como") & " " & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório")), False, txtPROVISORIO)
+                Mens_erro(DLLSessao.TraduzPalavra("Esse " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório").ToLower & " já está sendo utilizado") & " " & DLLSessao.TraduzPalavra("como") & " " & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador")), False, txtPROVISORIO)
             Case ResultadoGravacaoPessoa.JaExisteNProvisorio
                 pnlPROVISORIO.Visible = True
                 Mens_erro(DLLSessao.TraduzPalavra("Esse " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Nº Provisório").ToLower & " já está sendo utilizado"), False, txtPROVISORIO)
@@ -371,7 +371,7 @@ Partial Public Class frmPESSOA_DADOS
             Case ResultadoGravacaoPessoa.UsuarioInvalido
             Case ResultadoGravacaoPessoa.SenhaInvalida
             Case ResultadoGravacaoPessoa.PreenchaNumeroFolha
-                Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório")) & "' " & DLLSessao.TraduzPalavra("corretamente"), True, txtFOLHA)
+                Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") & " '" & DLLSessao.TraduzPalavra(DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha")) & "' " & DLLSessao.TraduzPalavra("corretamente"), True, txtFOLHA)
             Case ResultadoGravacaoPessoa.InconsistenciaIdentificadorProvisorio
                 Mens_erro(DLLSessao.TraduzPalavra("O") & " " & lblN_IDENTIFICADOR.Text & " " & DLLSessao.TraduzPalavra("deve ser diferente de") & " " & lblPROVISORIO.Text, False, txtMATRICULA)
             Case ResultadoGravacaoPessoa.InconsistenciaCobrancaBairro
@@ -403,7 +403,7 @@ Partial Public Class frmPESSOA_DADOS
                 pnlCOBRANCA.Visible = True
                 txtCOBRANCA_ESTADO.Focus()
             Case ResultadoGravacaoPessoa.BiometriasComNumeroIdentificador
-                Mens_erro(DLLSessao.TraduzPalavra("Não é possível limpar o campo") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Provisório") & " " & DLLSessao.TraduzPalavra("enquanto houver biometrias cadastradas para esta pessoa."), False, Nothing)
+                Mens_erro(DLLSessao.TraduzPalavra("Não é possível limpar o campo") & " " & DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NIdentificador", "Nº Identificador") & " " & DLLSessao.TraduzPalavra("enquanto houver biometrias cadastradas para esta pessoa."), False, Nothing)
             Case ResultadoGravacaoPessoa.senhaInconsistenciaConsumo
                 ' The consumption panel is brought in front of the additional panel so the
                 ' password box is not covered when focused.

@@ -550,7 +550,6 @@ Public Class GerTarefas
                                         retorno = DLLSessao.TraduzPalavra("A validade do contrato do serviço para a empresa foi excedida. Entre em contato com seu revendedor para maiores informações.")
                                     Case ServicosOnline.ResultadoVerificacaoBackupRemoto.Ok
                                         ' Inicia o backup remoto
-                                        atualizarExecucao = False
                                         inicio_upload = Now()
 
                                         If arquivo.LastIndexOf("\"c) > 0 Then
@@ -719,12 +718,6 @@ Public Class GerTarefas
 
                 dtAgendaSeta.Dispose()
 
-                ' Segura o processo por 30 segundos
-                For t As Integer = 1 To 30
-                    System.Threading.Thread.Sleep(1000)
-                    If fechando Then Exit Sub
-                Next
-
             Catch ex As Exception
                 stuAvisoSeta.ResultadoExecucao = DLLSessao.TraduzPalavra("Houve um erro inesperado") & ": " & ex.Message
                 DLLSeta.AtualizaUltimaExecucao(stuAvisoSeta)
@@ -732,6 +725,12 @@ Public Class GerTarefas
                 GravaLog(DLLSessao.TraduzPalavra("Fim da tarefa"))
                 GravaErro(ex)
             End Try
+
+            ' Segura o processo por 30 segundos
+            For t As Integer = 1 To 30
+                System.Threading.Thread.Sleep(1000)
+                If fechando Then Exit Sub
+            Next
         Loop
 
     End Sub

@@ -16,7 +16,7 @@ Partial Public Class ComunicacaoOnline
     Private Sub objPROVEU_RegistroOnline(ByVal indiceProveu As Integer, ByVal idEquipamento As Integer, ByVal numeroCracha As String, ByVal periferico As TiposPerifericos, ByVal operacao As TipoSentidoProveu, ByVal dataHora As String, ByVal crachaMestre As String) Handles objPROVEU.RegistroOnline
         Dim resposta As stuRESPOSTA_ONLINE
         Dim acao As TipoAcaoAcesso
-        Dim indice As Integer
+        Dim indice As Integer = lstEQUIPAMENTOS.Count
 
         ' The fallback answer is filled in before the first Try. If the lookup or
         ' ProcessaAcessoOnline throws, the second Try still answers the device with "Sem
@@ -451,7 +451,7 @@ Partial Public Class ComunicacaoOnline
             End If
         Next
 
-        objVETRONIC(indice).ResponderAcesso(resposta, dadosAcesso.NIdentificador)
+        If indice < objVETRONIC.Count Then objVETRONIC(indice).ResponderAcesso(resposta, dadosAcesso.NIdentificador)
 
         If resposta.TempoMensagem = 0 Then
             resposta.TempoMensagem = 3

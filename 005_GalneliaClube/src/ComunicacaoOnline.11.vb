@@ -39,7 +39,7 @@ Partial Public Class ComunicacaoOnline
             If objDIMEP.Item(I).EquipamentoId = Equipamento.ID Then Exit For
         Next
 
-        objDIMEP.Item(I).ResponderAcesso(RESULTADO_ONLINE)
+        If I < objDIMEP.Count Then objDIMEP.Item(I).ResponderAcesso(RESULTADO_ONLINE)
         ' The default of 3 is applied after ResponderAcesso, so it only reaches the log line, not
         ' the reply.
         If RESULTADO_ONLINE.TempoMensagem = 0 Then RESULTADO_ONLINE.TempoMensagem = 3

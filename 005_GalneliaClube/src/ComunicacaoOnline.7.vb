@@ -538,7 +538,7 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub objSECMCANET_MudouEstadoOnline(ByVal Conectado As Boolean, ByVal EquipamentoID As Integer)
         Dim y As Integer
-        Dim EquipamentoIndice As Integer
+        Dim EquipamentoIndice As Integer = lstEQUIPAMENTOS.Count
         Dim Texto As Text.StringBuilder = New Text.StringBuilder
         Dim objPROCESSOS As Processos
 

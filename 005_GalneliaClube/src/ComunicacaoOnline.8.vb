@@ -13,7 +13,7 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub objMCANET_MudouEstadoOnline(ByVal conectado As Boolean, ByVal equipamentoId As Integer) Handles objMCANET.MudouEstadoOnline
         Try
-            Dim idx As Integer
+            Dim idx As Integer = lstEQUIPAMENTOS.Count
             Dim i As Integer
 
             Dim status As String
@@ -419,7 +419,7 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub objTEC_MudouEstadoComunicacao(ByVal Conectado As Boolean, ByVal IDEquipamento As Integer)
         Dim i As Integer
-        Dim idx As Integer
+        Dim idx As Integer = lstEQUIPAMENTOS.Count
         Dim objOffline As New ComunicacaoOffline(minhaSESSAO)
         Try
             For i = 0 To lstEQUIPAMENTOS.Count - 1

@@ -172,7 +172,7 @@ Partial Public Class ComunicacaoOnline
     ''' Stores the new connection state and runs the process configured for that state, if any.
     ''' </summary>
     Private Sub objHENRY6x_MudouEstado(ByVal Equip As Galnelia.Comum.Equipamentos.stuEQUIPAMENTO, ByVal Conectado As Boolean)
-        Dim IndexEquip As Integer
+        Dim IndexEquip As Integer = lstEQUIPAMENTOS.Count
         Dim IndexArryConf As Integer
         Dim Estado As String
 
@@ -245,7 +245,7 @@ Partial Public Class ComunicacaoOnline
                 End If
             Next
 
-            If I >= lstEQUIPAMENTOS.Count Then Exit Sub
+            If I >= objHENRY6x.Count Then Exit Sub
 
             'salva informacao do registro feito
             log_comu.SalvarLinha(Matricula, Now.Date, Now.ToString("HH:mm"), Equip.Codigo, False, Funcao, False, Saida, False, Equip.ID, 0, TiposPerifericos.Nenhum, "")
@@ -301,7 +301,7 @@ Partial Public Class ComunicacaoOnline
                 End If
             Next
 
-            If I >= lstEQUIPAMENTOS.Count Then Exit Sub
+            If I >= objPRIMME.Count Then Exit Sub
 
             'salva informacao do registro feito
             log_comu.SalvarLinha(Registro.Matricula, Now.Date, Now.ToString("HH:mm"), objPRIMME.Item(I).DadosEquipamentoOnline.Codigo, False, 0, False, Registro.EhSaida, False, Registro.EquipamentoID, 0, TiposPerifericos.Nenhum, "")
@@ -347,7 +347,7 @@ Partial Public Class ComunicacaoOnline
 
     Private Sub objPRIMME_MudouEstadoOnline(ByVal Conectado As Boolean, ByVal EquipamentoID As Integer)
 
-        Dim IndexEquip As Integer
+        Dim IndexEquip As Integer = lstEQUIPAMENTOS.Count
         Dim IndexArryConf As Integer
         Dim Estado As String
 
@@ -519,7 +519,7 @@ Partial Public Class ComunicacaoOnline
     ''' </summary>
     Private Sub objPROVEU_MudouEstadoOnline(ByVal Conectado As Boolean, ByVal EquipamentoID As Integer) Handles objPROVEU.MudouEstadoOnline
         Dim I As Integer
-        Dim IndexEquip As Integer
+        Dim IndexEquip As Integer = lstEQUIPAMENTOS.Count
         Dim Estado As String
 
         Try

@@ -222,9 +222,9 @@ Partial Public Class Relatorios
     End Enum
 
     Public Enum TipoDataBloqueiosExtras
+        Vencimento
         DataInicial
         DataFinal
-        Vencimento
     End Enum
 
     Public Enum TipoOrdenacaoContasReceber

@@ -86,21 +86,20 @@ Public Class RelatoriosPessoasTests
             d.Novo("bloqueios_extras", "pessoa_id, tipo, data_inicio", p, 1, Dia)
             d.Novo("bloqueios_extras", "pessoa_id, tipo, data_inicio, data_fim", p, 0, Dia.AddDays(-9), Dia.AddDays(1))
             Dim r As New Relatorios(d.Sessao)
-            ' the date choice as the screen passes it: its combo's position (Vencimento, Data inicial, Data final)
-            Dim Bloqueios = Function(tipo As Integer)
+            Dim Bloqueios = Function(tipo As Relatorios.TipoDataBloqueiosExtras)
                                 Dim rel As New Stimulsoft.Report.StiReport
                                 r.DtRelBloqueiosExtras(tipo, Dia, Dia.AddDays(1), "", 0, d.Nome(p), p, rel, 0)
                                 Return rel
                             End Function
 
-            Dim porVencimento = Bloqueios(0)
+            Dim porVencimento = Bloqueios(Relatorios.TipoDataBloqueiosExtras.Vencimento)
             Assert.Equal({Dia}, porVencimento.Dictionary.DataSources(0).Tabela.Rows.Cast(Of DataRow).Select(Function(l) CDate(l("data_inicio"))))
             Assert.StartsWith("Vencimento entre 10/03/2021 e 11/03/2021. ", porVencimento.Dictionary.Variables("SubTitulo").Value)
             Assert.Equal(0, porVencimento.GetComponents()("txtDATA").Width)
 
-            Dim porFim = Bloqueios(2)
+            Dim porFim = Bloqueios(Relatorios.TipoDataBloqueiosExtras.DataFinal)
             Assert.Equal({Dia.AddDays(1)}, porFim.Dictionary.DataSources(0).Tabela.Rows.Cast(Of DataRow).Select(Function(l) CDate(l("data_fim"))))
-            Assert.Empty(Bloqueios(1).Dictionary.DataSources(0).Tabela.Rows)
+            Assert.Empty(Bloqueios(Relatorios.TipoDataBloqueiosExtras.DataInicial).Dictionary.DataSources(0).Tabela.Rows)
         End Using
     End Sub
 
