@@ -33,26 +33,17 @@ export LANG=pt_BR.UTF-8
 case "$qual" in
   clube)   exec mono "$pasta/GalneliaClubeWinforms.exe" ;;
   consumo) exec mono "$pasta/GalneliaClubeWinforms.exe" -con ;;
-  online)
-    if [ -f "$pasta/ClubeNet_SOnline_Agente.exe" ]; then
-      exec mono "$pasta/ClubeNet_SOnline_Agente.exe" 1
-    fi
-    echo "O servidor online ainda não faz parte desta build (ClubeNet_SOnline_Agente.exe: issue do servidor online)." >&2
-    exit 1 ;;
+  online)  exec mono "$pasta/ClubeNet_SOnline_Agente.exe" 1 ;;
   tarefas)
     servico=002_GalneliaClubeNetGerTarefas/src/bin/Debug/GalneliaClubeNetGerTarefas.exe
-    if [ -f "$servico" ]; then
-      cp database/conexao_db.ini "$(dirname "$servico")/"
-      # the short date format Windows always has, read by the service
-      chave="/etc/mono/registry/Users/.default/control panel/international"
-      if [ ! -f "$chave/values.xml" ]; then
-        mkdir -p "$chave"
-        printf '<values>\n<value name="sShortDate"\ntype="string">dd/MM/yyyy</value>\n</values>\n' > "$chave/values.xml"
-      fi
-      exec mono-service --no-daemon -l:/tmp/GalneliaClubeNetGerTarefas.lock "$servico"
+    cp database/conexao_db.ini "$(dirname "$servico")/"
+    # the short date format Windows always has, read by the service
+    chave="/etc/mono/registry/Users/.default/control panel/international"
+    if [ ! -f "$chave/values.xml" ]; then
+      mkdir -p "$chave"
+      printf '<values>\n<value name="sShortDate"\ntype="string">dd/MM/yyyy</value>\n</values>\n' > "$chave/values.xml"
     fi
-    echo "O serviço de tarefas ainda não faz parte desta build (GerTarefas: issue do serviço de tarefas)." >&2
-    exit 1 ;;
+    exec mono-service --no-daemon -l:/tmp/GalneliaClubeNetGerTarefas.lock "$servico" ;;
   *)
     echo "uso: ./run.sh clube|consumo|online|tarefas" >&2
     exit 2 ;;
