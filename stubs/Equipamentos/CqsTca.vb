@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected; their readings and turns come from the Entrada* calls (a simulator or
-''' a test), and the replies they are sent are kept in their memory and logged.
+''' report themselves connected, and the replies they are sent are kept in their memory and logged.
+''' Nothing here reads cards or turns arms: no turn is raised, and readings only for the records collected.
 ''' </summary>
 Public Class CqsTca
     Inherits EquipamentoSimulado
@@ -29,8 +29,6 @@ Public Class CqsTca
 
     ''' <summary>True while an offline job uses this online instance.</summary>
     Public ComunicandoOfflineDuranteOnline As Boolean
-
-    Private ReadOnly mOnline As New Dictionary(Of Integer, Equipamentos.stuEQUIPAMENTO)
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -67,43 +65,23 @@ Public Class CqsTca
 #Region "Online"
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            mOnline(Equipamento.ID) = Equipamento
-        End SyncLock
+        EntraNaLinha(Equipamento)
         RaiseEvent AlterouEstadoOnline(True, Equipamento.ID)
     End Sub
 
     ''' <summary>Stops one equipment, or all of them without an id.</summary>
     Public Sub FinalizarOnline(Optional ByVal EquipamentoID As Integer = 0)
-        Dim parados As List(Of Integer)
-        SyncLock mOnline
-            parados = mOnline.Keys.Where(Function(id) EquipamentoID = 0 OrElse id = EquipamentoID).ToList
-            parados.ForEach(Sub(id) mOnline.Remove(id))
-        End SyncLock
-        For Each id As Integer In parados
-            RaiseEvent AlterouEstadoOnline(False, id)
+        For Each equipamento In SaemDaLinha(EquipamentoID)
+            RaiseEvent AlterouEstadoOnline(False, equipamento.ID)
         Next
     End Sub
 
     ''' <summary>Sends the reply to the equipment with this code.</summary>
     Public Sub EnviarRespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal EquipamentoCodigo As String)
-        Dim linha As String = String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem)
-        SyncLock mOnline
-            For Each equipamento In mOnline.Values.Where(Function(e) e.Codigo = EquipamentoCodigo)
-                Registra(equipamento.ID, linha)
-            Next
-        End SyncLock
-        RaiseEvent GerouLog(TipoPacoteRegistro.Enviados, EquipamentoCodigo & " " & linha)
-    End Sub
-
-    ''' <summary>A card was read on the equipment.</summary>
-    Public Sub EntradaAcesso(ByVal EquipamentoID As Integer, ByVal Matricula As String, ByVal SentidoSaida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
-        RaiseEvent RecebeuDadosOnline(New DadosAcesso With {.EquipamentoID = EquipamentoID, .EquipamentoCodigo = mOnline(EquipamentoID).Codigo,
-                                      .Matricula = Matricula, .DataHora = Now, .SentidoSaida = SentidoSaida, .Periferico = Periferico})
-    End Sub
-
-    Public Sub EntradaGiro(ByVal EquipamentoID As Integer, ByVal Sentido As Char)
-        RaiseEvent GirouBracoCatraca(New DadosGiro With {.EquipamentoID = EquipamentoID, .Sentido = Sentido})
+        For Each equipamento In NaLinha(Function(e) e.Codigo = EquipamentoCodigo)
+            Registra(equipamento.ID, LinhaResposta(Resposta))
+        Next
+        RaiseEvent GerouLog(TipoPacoteRegistro.Enviados, EquipamentoCodigo & " " & LinhaResposta(Resposta))
     End Sub
 
 #End Region

@@ -3,8 +3,8 @@
 ''' <summary>
 ''' Offline and maintenance jobs of the controllers (commands, firmware, lists, status, access backup), their
 ''' settings (DadosConfiguracoes, kept as text in equipamentos.config), and the online link one object keeps with
-''' every controller given to IniciarOnline. Online, what happens at a controller comes in through
-''' EntradaRegistroOnline, EntradaGiro and AcionaEntradaDigital; answers, releases and commands are kept in Enviados.
+''' every controller given to IniciarOnline. Online, answers, releases and commands are kept in Enviados; nothing
+''' here reads cards, turns arms or fires inputs, so no passage, turn or process is ever raised.
 ''' </summary>
 Public Class DigiconMcaNet
     Inherits EquipamentoSimulado
@@ -100,18 +100,6 @@ Public Class DigiconMcaNet
         Public CadastrarBiometriasOnline, CadastrarBiometriasExigeCartaoMestre As Boolean
     End Class
 
-    ''' <summary>One row of the status table.</summary>
-    Public Class InformacaoStatus
-        Public Informacao, Valor As String
-    End Class
-
-    ''' <summary>One row of the table of the lists a controller holds.</summary>
-    Public Class ListaStatus
-        Public Lista As TipoLista
-        Public Quantidade, Tamanho As Integer
-        Public UltimoEnvio As String
-    End Class
-
     ''' <summary>A passage asked online at one reader of a controller.</summary>
     Public Structure DadosAcessoOnline
         Public EquipamentoDados As Equipamentos.stuEQUIPAMENTO
@@ -134,9 +122,6 @@ Public Class DigiconMcaNet
     Public Event ExecutarProcesso(ByVal ProcessoId As Integer)
     Public Event MensagemColetaBiometrias(ByVal Texto As String)
     Public Event RecebeuRegistrosOffline(ByVal EquipamentosOnline As List(Of Integer))
-
-    ''' <summary>Controllers on the online link, by equipment code.</summary>
-    Private ReadOnly mOnline As New Dictionary(Of String, Equipamentos.stuEQUIPAMENTO)
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -265,37 +250,31 @@ Public Class DigiconMcaNet
     ''' <summary>What the controller holds: the date and time it was given, its lists, its records, its last firmware and command.</summary>
     Public Function ReceberStatusEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As DataTable
         Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
-        Dim linhas As New List(Of InformacaoStatus) From {
-            New InformacaoStatus With {.Informacao = "Data e hora", .Valor = If(memoria.DataHora = Date.MinValue, "", memoria.DataHora.ToString)},
-            New InformacaoStatus With {.Informacao = "Pessoas", .Valor = memoria.Pessoas.Count.ToString},
-            New InformacaoStatus With {.Informacao = "Biometrias", .Valor = memoria.Digitais.Count.ToString},
-            New InformacaoStatus With {.Informacao = "Registros não coletados", .Valor = memoria.Registros.Count.ToString},
-            New InformacaoStatus With {.Informacao = "Firmware", .Valor = UltimoEnviado(memoria, "Firmware ")},
-            New InformacaoStatus With {.Informacao = "Comando", .Valor = UltimoEnviado(memoria, "Comando ")}}
         Dim tabela As New DataTable
         tabela.Columns.Add("Informação")
         tabela.Columns.Add("Valor")
-        For Each linha In linhas
-            tabela.Rows.Add(minhaSESSAO.TraduzPalavra(linha.Informacao, False, False), linha.Valor)
-        Next
+        Dim Linha = Sub(informacao As String, valor As String) tabela.Rows.Add(minhaSESSAO.TraduzPalavra(informacao, False, False), valor)
+        Linha("Data e hora", If(memoria.DataHora = Date.MinValue, "", memoria.DataHora.ToString))
+        Linha("Pessoas", memoria.Pessoas.Count.ToString)
+        Linha("Biometrias", memoria.Digitais.Count.ToString)
+        Linha("Registros não coletados", memoria.Registros.Count.ToString)
+        Linha("Firmware", UltimoEnviado(memoria, "Firmware "))
+        Linha("Comando", UltimoEnviado(memoria, "Comando "))
         Return tabela
     End Function
 
     ''' <summary>The lists the controller holds: how many entries, their size in characters and when each was last sent.</summary>
     Public Function RetornarListaEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As DataTable
         Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(Equipamento)
-        Dim linhas As New List(Of ListaStatus) From {
-            New ListaStatus With {.Lista = TipoLista.ListaAcesso, .Quantidade = memoria.Pessoas.Count, .Tamanho = memoria.Pessoas.Sum(Function(p) p.Key.Length + p.Value.Length)},
-            New ListaStatus With {.Lista = TipoLista.Biometrias, .Quantidade = memoria.Digitais.Count, .Tamanho = memoria.Digitais.Sum(Function(d) d.Key.Length + d.Value.Length)},
-            New ListaStatus With {.Lista = TipoLista.Feriados}}
         Dim tabela As New DataTable
         tabela.Columns.Add("Lista")
         tabela.Columns.Add("Quantidade", GetType(Integer))
         tabela.Columns.Add("Tamanho", GetType(Integer))
         tabela.Columns.Add("UltimoEnvio")
-        For Each linha In linhas
-            tabela.Rows.Add(linha.Lista.ToString, linha.Quantidade, linha.Tamanho, UltimoEnviado(memoria, "Lista " & linha.Lista.ToString & " "))
-        Next
+        Dim Linha = Sub(lista As TipoLista, quantidade As Integer, tamanho As Integer) tabela.Rows.Add(lista.ToString, quantidade, tamanho, UltimoEnviado(memoria, "Lista " & lista.ToString & " "))
+        Linha(TipoLista.ListaAcesso, memoria.Pessoas.Count, memoria.Pessoas.Sum(Function(p) p.Key.Length + p.Value.Length))
+        Linha(TipoLista.Biometrias, memoria.Digitais.Count, memoria.Digitais.Sum(Function(d) d.Key.Length + d.Value.Length))
+        Linha(TipoLista.Feriados, 0, 0)
         Return tabela
     End Function
 
@@ -317,58 +296,22 @@ Public Class DigiconMcaNet
 
     ''' <summary>Puts a controller on the online link: it reports itself connected and hands over the records it holds.</summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            mOnline(Equipamento.Codigo) = Equipamento
-        End SyncLock
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstadoOnline(True, Equipamento.ID)
         If ColetaRegistros(Equipamento).RegistrosProcessados > 0 Then RaiseEvent RecebeuRegistrosOffline(New List(Of Integer) From {Equipamento.ID})
     End Sub
 
     Public Sub FinalizarOnline()
-        Dim lista As List(Of Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            lista = mOnline.Values.ToList
-            mOnline.Clear()
-        End SyncLock
-        For Each equipamento In lista
+        For Each equipamento In SaemDaLinha()
             RaiseEvent MudouEstadoOnline(False, equipamento.ID)
         Next
     End Sub
 
-    ''' <summary>A person presents a card at a reader of a controller on the link; an unknown code is not on it.</summary>
-    Public Sub EntradaRegistroOnline(ByVal Codigo As String, ByVal Matricula As String, ByVal Sentido As TiposRegistroAcesso,
-                                     Optional ByVal LeitoraId As Integer = 1, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Relogio,
-                                     Optional ByVal Urna As Boolean = False)
-        Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        If Not NoLink(Codigo, equipamento) Then Exit Sub
-        RaiseEvent RecebeuRegistroOnline(New DadosAcessoOnline With {.EquipamentoDados = equipamento, .Matricula = Matricula, .LeitoraId = LeitoraId,
-                                         .Periferico = Periferico, .Sentido = Sentido, .Urna = Urna})
-    End Sub
-
-    ''' <summary>The turnstile arm of a controller on the link turned.</summary>
-    Public Sub EntradaGiro(ByVal Codigo As String, ByVal Sentido As TiposRegistroAcesso)
-        Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        If NoLink(Codigo, equipamento) Then RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoID = equipamento.ID, .Sentido = Sentido})
-    End Sub
-
-    ''' <summary>A digital input of a controller on the link fired: the process its settings give to it is run.</summary>
-    Public Sub AcionaEntradaDigital(ByVal Codigo As String, ByVal Numero As Integer)
-        Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        If Not NoLink(Codigo, equipamento) Then Exit Sub
-        Dim processo As Integer = RetornarConfig(equipamento).EntradasDigitais(Numero).ProcessoId
-        If processo <> 0 Then RaiseEvent ExecutarProcesso(processo)
-    End Sub
-
-    Private Function NoLink(ByVal Codigo As String, ByRef Equipamento As Equipamentos.stuEQUIPAMENTO) As Boolean
-        SyncLock mOnline
-            Return mOnline.TryGetValue(Codigo, Equipamento)
-        End SyncLock
-    End Function
-
     Public Sub ResponderAcessoOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As String, ByVal LeitoraId As Integer,
                                      ByVal Periferico As TiposPerifericos, ByVal Matricula As String)
-        Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        If NoLink(Codigo, equipamento) Then Registra(equipamento.ID, "Resposta " & Matricula & " leitora " & LeitoraId & " " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+        For Each equipamento In NaLinha(Function(e) e.Codigo = Codigo)
+            Registra(equipamento.ID, LinhaResposta(Resposta) & ";" & Matricula & ";" & LeitoraId)
+        Next
     End Sub
 
     Public Function LiberarAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE

@@ -1,10 +1,11 @@
 ' Stand-in for an online access controller (network protocol not available here).
 
 ''' <summary>
-''' IniciarOnline ties it to one equipment and reports it connected; its readings come from
-''' EntradaAcesso (a simulator or a test) and the replies it is sent are kept in its memory.
+''' IniciarOnline ties it to one equipment and reports it connected; the replies it is sent are kept in
+''' its memory. Nothing here reads cards, so no access is ever raised online.
 ''' </summary>
 Public Class Dimep
+    Inherits EquipamentoSimulado
 
     Public Structure DadosAcesso
         Public NIdentificador As String
@@ -17,9 +18,9 @@ Public Class Dimep
     Public Event MudouEstado(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal conectado As Boolean)
 
     Private mEquipamento As Equipamentos.stuEQUIPAMENTO
-    Private mConectado As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
+        MyBase.New(SessaoAtual)
     End Sub
 
     Public ReadOnly Property EquipamentoId As Integer
@@ -30,23 +31,18 @@ Public Class Dimep
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamento = Equipamento
-        mConectado = True
-        RaiseEvent MudouEstado(mEquipamento, True)
+        EntraNaLinha(Equipamento)
+        RaiseEvent MudouEstado(Equipamento, True)
     End Sub
 
     Public Sub Desconectar()
-        If Not mConectado Then Return
-        mConectado = False
-        RaiseEvent MudouEstado(mEquipamento, False)
+        For Each equipamento In SaemDaLinha()
+            RaiseEvent MudouEstado(equipamento, False)
+        Next
     End Sub
 
     Public Sub ResponderAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)
-        EquipamentoSimulado.Registra(mEquipamento.ID, String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
-    End Sub
-
-    ''' <summary>A card was read on the equipment.</summary>
-    Public Sub EntradaAcesso(ByVal NIdentificador As String, ByVal Saida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
-        RaiseEvent RegistroOnline(mEquipamento, New DadosAcesso With {.NIdentificador = NIdentificador, .DataHora = Now, .Saida = Saida, .Periferico = Periferico})
+        Registra(mEquipamento.ID, LinhaResposta(Resposta))
     End Sub
 
 End Class

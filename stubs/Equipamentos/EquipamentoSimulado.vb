@@ -5,6 +5,7 @@
 ''' A device that keeps what it is sent in the memory of its equipment id and answers from it: date/time,
 ''' people read from the database as the real device would, configuration, messages, fingerprint templates.
 ''' Every job is reported by Mensagem and ends without a communication error, as a reachable device's would.
+''' Online it keeps the equipments on its link; no reading ever comes in from them (no reader is wired here).
 ''' </summary>
 Public MustInherit Class EquipamentoSimulado
 
@@ -37,6 +38,11 @@ Public MustInherit Class EquipamentoSimulado
             enviados.Add(Linha)
         End SyncLock
     End Sub
+
+    ''' <summary>The line kept for a reply sent online: liberacao;mensagem;tempo.</summary>
+    Friend Shared Function LinhaResposta(ByVal Resposta As stuRESPOSTA_ONLINE) As String
+        Return String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem)
+    End Function
 
     Protected Function GravaDataHora(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
         Avisa("Enviando data e hora")
@@ -99,6 +105,37 @@ Public MustInherit Class EquipamentoSimulado
             If EquipamentoID = 0 Then listasOffline.Clear() Else listasOffline.Remove(EquipamentoID)
         End SyncLock
     End Sub
+
+#End Region
+
+#Region "Online"
+
+    ''' <summary>The equipments on this object's online link, in the order they joined it.</summary>
+    Private ReadOnly emLinha As New List(Of Equipamentos.stuEQUIPAMENTO)
+
+    ''' <summary>Puts the equipment on the online link (in its own place again when it is already there).</summary>
+    Protected Sub EntraNaLinha(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
+        SyncLock emLinha
+            Dim lugar As Integer = emLinha.FindIndex(Function(e) e.ID = Equipamento.ID)
+            If lugar < 0 Then emLinha.Add(Equipamento) Else emLinha(lugar) = Equipamento
+        End SyncLock
+    End Sub
+
+    ''' <summary>Takes one equipment (all of them with 0) off the link; returns those that were on it.</summary>
+    Protected Function SaemDaLinha(Optional ByVal EquipamentoID As Integer = 0) As List(Of Equipamentos.stuEQUIPAMENTO)
+        SyncLock emLinha
+            Dim saem As List(Of Equipamentos.stuEQUIPAMENTO) = emLinha.Where(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID).ToList
+            emLinha.RemoveAll(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID)
+            Return saem
+        End SyncLock
+    End Function
+
+    ''' <summary>The equipments on the link (those that meet the condition, when one is given).</summary>
+    Protected Function NaLinha(Optional ByVal Condicao As Func(Of Equipamentos.stuEQUIPAMENTO, Boolean) = Nothing) As List(Of Equipamentos.stuEQUIPAMENTO)
+        SyncLock emLinha
+            Return emLinha.Where(If(Condicao, Function(e) True)).ToList
+        End SyncLock
+    End Function
 
 #End Region
 

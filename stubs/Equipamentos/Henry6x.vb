@@ -1,8 +1,8 @@
 ' Stand-in for a 6x-series turnstile/reader controller (network protocol not available here).
 
 ''' <summary>
-''' Offline jobs of a 6x controller and its online polling. Online, what a person does at the controller comes
-''' in through EntradaRegistroOnline and EntradaGiro; the answers sent back are kept in Enviados.
+''' Offline jobs of a 6x controller and its online polling. Online, the answers sent back are kept in Enviados;
+''' nothing here reads cards or turns arms, so no passage or turn is ever raised.
 ''' </summary>
 Public Class Henry6x
     Inherits EquipamentoSimulado
@@ -70,18 +70,8 @@ Public Class Henry6x
         RaiseEvent MudouEstado(mEquipamento, False)
     End Sub
 
-    ''' <summary>A person presents a card or finger at the controller.</summary>
-    Public Sub EntradaRegistroOnline(ByVal Matricula As String, ByVal Saida As Boolean, Optional ByVal Master As Boolean = False, Optional ByVal Funcao As Byte = 0)
-        RaiseEvent RegistroOnline(mEquipamento, Matricula, Saida, Master, Funcao)
-    End Sub
-
-    ''' <summary>The turnstile arm turned.</summary>
-    Public Sub EntradaGiro(ByVal Saida As Boolean)
-        RaiseEvent GirouBraco(mEquipamento, Saida)
-    End Sub
-
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
-        Registra(mEquipamento.ID, "Resposta " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)
+        Registra(mEquipamento.ID, LinhaResposta(Resposta))
     End Sub
 
 #End Region

@@ -2,9 +2,9 @@
 
 ''' <summary>
 ''' Offline jobs, settings, standard messages and status of a Primme terminal, and its online link. The settings
-''' are sDadosConfigs, kept as text in equipamentos.config (RetornaStringConfig / RetornaConfig). Online, what a
-''' person does at the terminal comes in through EntradaRegistroOnline and EntradaEventoOnline; the answers and
-''' releases sent back are kept in Enviados.
+''' are sDadosConfigs, kept as text in equipamentos.config (RetornaStringConfig / RetornaConfig). Online, the
+''' answers and releases sent back are kept in Enviados; nothing here reads cards or fingers, so no passage or
+''' event is ever raised.
 ''' </summary>
 Public Class HenryPrimmeAcesso
     Inherits EquipamentoSimulado
@@ -89,7 +89,6 @@ Public Class HenryPrimmeAcesso
 
     Public Property DadosEquipamentoOnline As Equipamentos.stuEQUIPAMENTO
     Private mColetaOffEmEspera As Boolean
-    Private mPausado As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -211,31 +210,15 @@ Public Class HenryPrimmeAcesso
         RaiseEvent MudouEstadoOnline(False, DadosEquipamentoOnline.ID)
     End Sub
 
-    ''' <summary>While paused (an offline job on the same terminal) passages are not asked online.</summary>
+    ''' <summary>No passage comes in here, so there is none to hold while an offline job runs.</summary>
     Public Sub PausarComunicacaoOnline()
-        mPausado = True
     End Sub
 
     Public Sub ContinuarComunicacaoOnline()
-        mPausado = False
-    End Sub
-
-    ''' <summary>A person presents a card (or a finger, with its template) at the terminal.</summary>
-    Public Sub EntradaRegistroOnline(ByVal Matricula As String, ByVal EhSaida As Boolean, Optional ByVal Biometria As Byte() = Nothing,
-                                     Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Relogio)
-        If mPausado Then Exit Sub
-        RaiseEvent RegistroOnline(New sAcessoOnline With {.EquipamentoID = DadosEquipamentoOnline.ID, .Matricula = Matricula, .Biometria = Biometria,
-                                  .EhSaida = EhSaida, .Periferico = Periferico,
-                                  .IgnorarAmbosLadosVisitante = RetornaConfig(DadosEquipamentoOnline.Config).IgnorarAmbosLadosVisitantes})
-    End Sub
-
-    ''' <summary>An event line of the terminal, as it sends them (e.g. a turn of the arm).</summary>
-    Public Sub EntradaEventoOnline(ByVal Dados As String)
-        RaiseEvent EventoOnline(DadosEquipamentoOnline.ID, Dados)
     End Sub
 
     Public Sub RespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Periferico As TiposPerifericos)
-        Registra(DadosEquipamentoOnline.ID, "Resposta " & Resposta.Liberacao.ToString & " " & Periferico.ToString & ": " & Resposta.Mensagem)
+        Registra(DadosEquipamentoOnline.ID, LinhaResposta(Resposta) & ";" & Periferico.ToString)
     End Sub
 
     Public Sub EnviarLiberacaoCatracaUnica()

@@ -1,8 +1,8 @@
 ' Stand-in for a hand-geometry reader (network protocol not available here).
 
 ''' <summary>
-''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment,
-''' whose readings come from EntradaAcesso (a simulator or a test); the replies are kept in its memory.
+''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
+''' replies are kept in its memory; nothing here reads hands, so no reading is ever raised online.
 ''' </summary>
 Public Class IRHandKey
     Inherits EquipamentoSimulado
@@ -11,7 +11,6 @@ Public Class IRHandKey
     Public Event RegistroOn(ByVal NIdentificador As String, ByVal EquipID As Integer)
 
     Private mEquipamentoID As Integer
-    Private mConsultando As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -62,27 +61,20 @@ Public Class IRHandKey
         Return RemoveDigitais(Equipamento)
     End Function
 
-    ''' <summary>Starts polling the equipment for readings.</summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamentoID = Equipamento.ID
-        mConsultando = True
     End Sub
 
+    ''' <summary>No reading comes in here, so there is no polling to stop.</summary>
     Public Sub PararPooling()
-        mConsultando = False
-    End Sub
-
-    ''' <summary>A hand was read on the equipment; nothing is reported once polling stopped.</summary>
-    Public Sub EntradaAcesso(ByVal NIdentificador As String)
-        If mConsultando Then RaiseEvent RegistroOn(NIdentificador, mEquipamentoID)
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
-        Registra(mEquipamentoID, String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
+        Registra(mEquipamentoID, LinhaResposta(Resposta))
     End Sub
 
+    ''' <summary>The stand-in keeps no link to the equipment, so there is nothing to close.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        mConsultando = False
     End Sub
 
 End Class

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline jobs of an Inner terminal, and the online link that one object keeps with every terminal given to
-''' IniciarOnline. Online, what a person does at a terminal comes in through EntradaRegistroOnline; the answers
-''' sent back are kept in Enviados and logged through SalvarLog.
+''' IniciarOnline. Online, the answers sent back are kept in Enviados and logged through SalvarLog; nothing here
+''' reads cards, so no passage is ever raised online.
 ''' </summary>
 Public Class Inner
     Inherits EquipamentoSimulado
@@ -22,9 +22,6 @@ Public Class Inner
                                 ByVal Master As Boolean, ByVal Funcao As Byte, ByVal GravarGiro As Boolean, ByVal Origem As TipoOrigemDados,
                                 ByVal Periferico As TiposPerifericos, ByVal IgnorarAmbosVisitantes As Boolean)
     Public Event SalvarLog(ByVal Tipo As TipoPacoteRegistro, ByVal Linha As String)
-
-    ''' <summary>Terminals on the online link, by equipment code.</summary>
-    Private ReadOnly mOnline As New Dictionary(Of String, Equipamentos.stuEQUIPAMENTO)
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -89,9 +86,7 @@ Public Class Inner
     ''' Puts a terminal on the online link: it reports itself connected and hands over the records it holds.
     ''' </summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            mOnline(Equipamento.Codigo) = Equipamento
-        End SyncLock
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstado(Equipamento.Codigo, EstadoOnline.Conectado)
         Dim registros As List(Of stuDADOSOFFLINE) = Memoria(Equipamento).ColetaRegistros(minhaSESSAO, Equipamento)
         If registros.Count > 0 Then RaiseEvent ReceberRegistrosOff(registros)
@@ -99,47 +94,20 @@ Public Class Inner
 
     ''' <summary>Takes one terminal off the online link.</summary>
     Public Sub PausarComunicacao(ByVal IDEquipamento As Integer)
-        Dim parados As List(Of Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            parados = mOnline.Values.Where(Function(e) e.ID = IDEquipamento).ToList
-            For Each equipamento In parados
-                mOnline.Remove(equipamento.Codigo)
-            Next
-        End SyncLock
-        For Each equipamento In parados
+        For Each equipamento In SaemDaLinha(IDEquipamento)
             RaiseEvent MudouEstado(equipamento.Codigo, EstadoOnline.Parado)
         Next
     End Sub
 
     Public Sub FinalizarOnline()
-        Dim codigos As List(Of String)
-        SyncLock mOnline
-            codigos = mOnline.Keys.ToList
-            mOnline.Clear()
-        End SyncLock
-        For Each codigo In codigos
-            RaiseEvent MudouEstado(codigo, EstadoOnline.Desconectado)
+        For Each equipamento In SaemDaLinha()
+            RaiseEvent MudouEstado(equipamento.Codigo, EstadoOnline.Desconectado)
         Next
-    End Sub
-
-    ''' <summary>
-    ''' A person presents a card at a terminal on the link (GravarGiro: the arm turned instead). An unknown code
-    ''' is not on the link and nothing happens.
-    ''' </summary>
-    Public Sub EntradaRegistroOnline(ByVal Codigo As String, ByVal Cracha As String, ByVal Tipo As TipoRegistroOnline,
-                                     Optional ByVal Origem As TipoOrigemDados = TipoOrigemDados.Entrada, Optional ByVal GravarGiro As Boolean = False,
-                                     Optional ByVal Master As Boolean = False, Optional ByVal Funcao As Byte = 0,
-                                     Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Relogio)
-        Dim equipamento As Equipamentos.stuEQUIPAMENTO
-        SyncLock mOnline
-            If Not mOnline.TryGetValue(Codigo, equipamento) Then Exit Sub
-        End SyncLock
-        RaiseEvent RegistroOnline(equipamento, Cracha, Tipo, Master, Funcao, GravarGiro, Origem, Periferico, False)
     End Sub
 
     Public Sub ResponderOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Resposta As stuRESPOSTA_ONLINE, ByVal ComFuncao As Boolean,
                                Optional ByVal Visitante As Boolean = False)
-        Dim linha As String = "Resposta " & Resposta.Liberacao.ToString & If(Visitante, " (visitante)", "") & ": " & Resposta.Mensagem
+        Dim linha As String = LinhaResposta(Resposta) & If(Visitante, ";visitante", "")
         Registra(Equipamento.ID, linha)
         RaiseEvent SalvarLog(TipoPacoteRegistro.Resposta, Equipamento.ID.ToString("00000") & " " & linha)
     End Sub

@@ -1,8 +1,8 @@
 ' Stand-in for a card access controller (network protocol not available here).
 
 ''' <summary>
-''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment,
-''' whose card readings come from EntradaAcesso (a simulator or a test); the replies are kept in its memory.
+''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
+''' replies are kept in its memory; nothing here reads cards, so no reading is ever raised online.
 ''' </summary>
 Public Class MaxtelUTRM
     Inherits EquipamentoSimulado
@@ -10,7 +10,6 @@ Public Class MaxtelUTRM
     Public Event RegistroOn(ByVal Cartao As String, ByVal EquipamentoID As Integer, ByVal Saida As Boolean)
 
     Private mEquipamentoID As Integer
-    Private mOnline As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -46,20 +45,14 @@ Public Class MaxtelUTRM
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamentoID = Equipamento.ID
-        mOnline = True
     End Sub
 
+    ''' <summary>No reading comes in here, so there is nothing to stop.</summary>
     Public Sub PararOnline()
-        mOnline = False
-    End Sub
-
-    ''' <summary>A card was read on the equipment; nothing is reported once it stopped.</summary>
-    Public Sub EntradaAcesso(ByVal Cartao As String, ByVal Saida As Boolean)
-        If mOnline Then RaiseEvent RegistroOn(Cartao, mEquipamentoID, Saida)
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
-        Registra(mEquipamentoID, String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
+        Registra(mEquipamentoID, LinhaResposta(Resposta))
     End Sub
 
 End Class

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected; their readings, turn states and stored records come from the Entrada*
-''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
+''' report themselves connected, and the replies and releases they are sent are kept in their memory.
+''' Nothing here reads cards, turns arms or stores records, so none of these is ever raised.
 ''' </summary>
 Public Class ProveuAcesso
     Inherits EquipamentoSimulado
@@ -37,9 +37,6 @@ Public Class ProveuAcesso
 
     ''' <summary>True while an offline job uses this online instance.</summary>
     Public ComunicandoOffineDuranteOnline As Boolean
-
-    ''' <summary>The online equipments; a reading's indiceProveu is its place here.</summary>
-    Private ReadOnly mOnline As New List(Of Equipamentos.stuEQUIPAMENTO)
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -87,20 +84,13 @@ Public Class ProveuAcesso
 #Region "Online"
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            mOnline.Add(Equipamento)
-        End SyncLock
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstadoOnline(True, Equipamento.ID)
     End Sub
 
     ''' <summary>Stops one equipment, or all of them with 0.</summary>
     Public Sub FinalizaOnline(ByVal EquipamentoID As Integer)
-        Dim parados As List(Of Equipamentos.stuEQUIPAMENTO)
-        SyncLock mOnline
-            parados = mOnline.Where(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID).ToList
-            mOnline.RemoveAll(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID)
-        End SyncLock
-        For Each equipamento In parados
+        For Each equipamento In SaemDaLinha(EquipamentoID)
             RaiseEvent MudouEstadoOnline(False, equipamento.ID)
         Next
     End Sub
@@ -113,48 +103,27 @@ Public Class ProveuAcesso
         Using digitais As DataTable = New Consultas(minhaSESSAO).RetornaTabela(
                 "select d.template_codigo, d.template from pessoas_digitais d left join pessoas p on p.id = d.pessoa_id" &
                 " where (p.estado is null or p.estado <> 3) and (d.tipo_biometria is null or d.tipo_biometria in (0, 6)) and d.template is not null")
-            SyncLock mOnline
-                For Each equipamento In mOnline
-                    Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(equipamento.ID)
-                    SyncLock memoria.Digitais
-                        For Each digital As DataRow In digitais.Rows
-                            memoria.Digitais(digital("template_codigo").ToString) = Convert.ToBase64String(CType(digital("template"), Byte()))
-                        Next
-                    End SyncLock
-                Next
-            End SyncLock
+            For Each equipamento In NaLinha()
+                Dim memoria As MemoriaEquipamento = EquipamentoSimulado.Memoria(equipamento)
+                SyncLock memoria.Digitais
+                    For Each digital As DataRow In digitais.Rows
+                        memoria.Digitais(digital("template_codigo").ToString) = Convert.ToBase64String(CType(digital("template"), Byte()))
+                    Next
+                End SyncLock
+            Next
         End Using
     End Sub
 
     Public Function LiberarAcesso(ByVal EquipamentoID As Integer, ByVal Tempo As Integer) As Boolean
-        SyncLock mOnline
-            If Not mOnline.Any(Function(e) e.ID = EquipamentoID) Then Return False
-        End SyncLock
+        If NaLinha(Function(e) e.ID = EquipamentoID).Count = 0 Then Return False
         Registra(EquipamentoID, "liberar;" & Tempo.ToString)
         Return True
     End Function
 
-    ''' <summary>Answers the reading raised with this indiceProveu: two 16-character lines and the time they show.</summary>
+    ''' <summary>Answers the reading of the equipment in that place of the link: two 16-character lines and the time they show.</summary>
     Public Sub RespondeOnline(ByVal IndiceProveu As Integer, ByVal Acao As TipoAcaoAcesso, ByVal Biometria As TipoAcaoBiometria,
                               ByVal Linha1 As String, ByVal Linha2 As String, ByVal Tempo As Integer)
-        Registra(mOnline(IndiceProveu).ID, String.Format("resposta;{0};{1};{2};{3}", Acao, Linha1, Linha2, Tempo))
-    End Sub
-
-    ''' <summary>A card (or finger) was read on the equipment.</summary>
-    Public Sub EntradaAcesso(ByVal EquipamentoID As Integer, ByVal NumeroCracha As String, ByVal Operacao As TipoSentidoProveu, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
-        Dim indice As Integer = mOnline.FindIndex(Function(e) e.ID = EquipamentoID)
-        RaiseEvent RegistroOnline(indice, EquipamentoID, NumeroCracha, Periferico, Operacao, Now.ToString("dd/MM/yyyy HH:mm:ss"), "")
-    End Sub
-
-    ''' <summary>The turnstile reports a turn, a give-up or a failed fingerprint.</summary>
-    Public Sub EntradaStatus(ByVal EquipamentoID As Integer, ByVal Status As TipoStatusProveu)
-        RaiseEvent StatusOnline(EquipamentoID, Status)
-    End Sub
-
-    ''' <summary>The equipment tells it holds offline records: they are collected and ExistemRegistrosOffline follows.</summary>
-    Public Sub EntradaRegistrosOffline(ByVal EquipamentoID As Integer)
-        ColetaRegistros(mOnline.Find(Function(e) e.ID = EquipamentoID))
-        RaiseEvent ExistemRegistrosOffline(EquipamentoID)
+        Registra(NaLinha()(IndiceProveu).ID, String.Format("resposta;{0};{1};{2};{3}", Acao, Linha1, Linha2, Tempo))
     End Sub
 
 #End Region

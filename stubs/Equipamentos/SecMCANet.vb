@@ -1,9 +1,8 @@
 ' Stand-in for an MCA-Net LAN controller (network protocol not available here).
 
 ''' <summary>
-''' Offline jobs of the controller and its online link. Online, what a person does at the controller comes in
-''' through EntradaRegistroOnline and EntradaGiro; the answers sent back are kept in Enviados and logged through
-''' LogComunicacao.
+''' Offline jobs of the controller and its online link. Online, the answers sent back are kept in Enviados and
+''' logged through LogComunicacao; nothing here reads cards or turns arms, so no passage or turn is ever raised.
 ''' </summary>
 Public Class SecMCANet
     Inherits EquipamentoSimulado
@@ -109,18 +108,8 @@ Public Class SecMCANet
         RaiseEvent MudouEstadoOnline(False, mEquipamento.ID)
     End Sub
 
-    ''' <summary>A person presents a card, finger or code at the controller.</summary>
-    Public Sub EntradaRegistroOnline(ByVal NIdentificador As String, ByVal EhSaida As Boolean, Optional ByVal Periferico As McaNetTipoPeriferico = McaNetTipoPeriferico.Leitora)
-        RaiseEvent RegistroOnline(New McaNetRegistro With {.EquipamentoID = mEquipamento.ID, .NIdentificador = NIdentificador, .EhSaida = EhSaida, .Periferico = Periferico})
-    End Sub
-
-    ''' <summary>The turnstile arm turned.</summary>
-    Public Sub EntradaGiro(ByVal EhSaida As Boolean)
-        RaiseEvent SensorGiroCatraca(mEquipamento.ID, EhSaida)
-    End Sub
-
     Public Sub EnviaRespostaOnline(ByVal Liberacao As TiposRespostaOnline, ByVal Mensagem As String, ByVal TempoMensagem As Byte)
-        Dim linha As String = "Resposta " & Liberacao.ToString & " " & TempoMensagem.ToString & "s: " & Mensagem
+        Dim linha As String = LinhaResposta(New stuRESPOSTA_ONLINE With {.Liberacao = Liberacao, .Mensagem = Mensagem, .TempoMensagem = TempoMensagem})
         Registra(mEquipamento.ID, linha)
         RaiseEvent LogComunicacao(mEquipamento.ID.ToString("00000") & " " & linha)
     End Sub

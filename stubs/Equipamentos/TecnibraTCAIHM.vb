@@ -3,7 +3,8 @@
 ''' <summary>
 ''' One terminal, given by InformaEquipamento, with Conectar/Desconectar around each job. Its settings
 ''' (ParametrosConfiguracao) are read from the equipment's config text. For online biometrics it holds the
-''' templates loaded by BioOn_CarregaTemplate and matches a finger against them byte by byte.
+''' templates loaded by BioOn_CarregaTemplate and matches a finger against them byte by byte. Nothing here turns
+''' arms or takes cards, so neither is ever raised.
 ''' </summary>
 Public Class TecnibraTCAIHM
     Inherits EquipamentoSimulado
@@ -96,11 +97,6 @@ Public Class TecnibraTCAIHM
 #End Region
 
 #Region "Online"
-
-    ''' <summary>The turnstile arm turned to side "E" or "S".</summary>
-    Public Sub EntradaGiro(ByVal Lado As Char)
-        RaiseEvent Girou(Lado, mEquipamento.ID)
-    End Sub
 
     Public Sub LiberarAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamento.ID, "Liberação " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected; their readings, turns and stored records come from the Entrada*
-''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
+''' report themselves connected, and the replies and releases they are sent are kept in their memory.
+''' Nothing here reads cards, turns arms or stores records, so none of these is ever raised.
 ''' </summary>
 Public Class TrixXTM
     Inherits EquipamentoSimulado
@@ -34,16 +34,12 @@ Public Class TrixXTM
     Public Event ColetouOff(ByVal equipamentoId As Integer)
     Public Event SalvarLog(ByVal Tipo As TipoPacoteRegistro, ByVal Linha As String)
 
-    Private ReadOnly mEquipamentos As New Dictionary(Of Integer, Equipamentos.stuEQUIPAMENTO)
-
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
     End Sub
 
     Public Sub AdicionaEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        SyncLock mEquipamentos
-            mEquipamentos(Equipamento.ID) = Equipamento
-        End SyncLock
+        EntraNaLinha(Equipamento)
     End Sub
 
 #Region "Offline"
@@ -93,57 +89,31 @@ Public Class TrixXTM
 #Region "Online"
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        AdicionaEquipamento(Equipamento)
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstado(True, Equipamento.ID)
     End Sub
 
     ''' <summary>Stops one equipment, or all of them with 0.</summary>
     Public Sub FinalizarOnline(Optional ByVal EquipamentoID As Integer = 0)
-        Dim parados As List(Of Integer)
-        SyncLock mEquipamentos
-            parados = mEquipamentos.Keys.Where(Function(id) EquipamentoID = 0 OrElse id = EquipamentoID).ToList
-            parados.ForEach(Sub(id) mEquipamentos.Remove(id))
-        End SyncLock
-        For Each id As Integer In parados
-            RaiseEvent MudouEstado(False, id)
+        For Each equipamento In SaemDaLinha(EquipamentoID)
+            RaiseEvent MudouEstado(False, equipamento.ID)
         Next
     End Sub
 
     ''' <summary>Sends the reply to the equipment with this code.</summary>
     Public Sub EnviarRespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As Byte)
-        Dim linha As String = String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem)
-        SyncLock mEquipamentos
-            For Each equipamento In mEquipamentos.Values.Where(Function(e) Val(e.Codigo) = Codigo)
-                Registra(equipamento.ID, linha)
-            Next
-        End SyncLock
-        RaiseEvent SalvarLog(TipoPacoteRegistro.Enviados, linha)
+        For Each equipamento In NaLinha(Function(e) Val(e.Codigo) = Codigo)
+            Registra(equipamento.ID, LinhaResposta(Resposta))
+        Next
+        RaiseEvent SalvarLog(TipoPacoteRegistro.Enviados, LinhaResposta(Resposta))
     End Sub
 
     ''' <summary>Releases the turnstile of an online equipment; False when it is not online here.</summary>
     Public Function LiberarAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Tipo As TipoLiberacao) As Boolean
-        SyncLock mEquipamentos
-            If Not mEquipamentos.ContainsKey(Equipamento.ID) Then Return False
-        End SyncLock
+        If NaLinha(Function(e) e.ID = Equipamento.ID).Count = 0 Then Return False
         Registra(Equipamento.ID, "liberar;" & Tipo.ToString)
         Return True
     End Function
-
-    ''' <summary>A card was read on the equipment.</summary>
-    Public Sub EntradaAcesso(ByVal EquipamentoID As Integer, ByVal Matricula As String, ByVal EhSaida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
-        RaiseEvent RegistroOnline(New stDadosAcesso With {.Equipamento_id = EquipamentoID, .Equipamento_codigo = mEquipamentos(EquipamentoID).Codigo,
-                                  .Matricula = Matricula, .DataHora = Now, .EhSaida = EhSaida, .Periferico = Periferico})
-    End Sub
-
-    Public Sub EntradaGiro(ByVal EquipamentoID As Integer, ByVal Sentido As Char)
-        RaiseEvent Girou(New stDadosGiro With {.id_Equip = EquipamentoID, .Sentido = Sentido})
-    End Sub
-
-    ''' <summary>The equipment tells it holds offline records: they are collected and ColetouOff follows.</summary>
-    Public Sub EntradaRegistrosOffline(ByVal EquipamentoID As Integer)
-        ColetaRegistros(mEquipamentos(EquipamentoID))
-        RaiseEvent ColetouOff(EquipamentoID)
-    End Sub
 
 #End Region
 

@@ -2,16 +2,13 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline reports the equipment
-''' connected, and each reading given to EntradaAcesso (a simulator or a test) is reported as a record.
+''' connected; nothing here reads cards or fingers, so no record is ever reported online.
 ''' </summary>
 Public Class TrixZK
     Inherits EquipamentoSimulado
 
     Public Event ReportarEventoOnline(ByVal dadosAcesso As stuDADOSOFFLINE)
     Public Event MudouEstadoConexao(ByVal dadosEquip As Equipamentos.stuEQUIPAMENTO, ByVal conectado As Boolean)
-
-    Private mEquipamento As Equipamentos.stuEQUIPAMENTO
-    Private mConectado As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -60,23 +57,14 @@ Public Class TrixZK
     End Function
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        mEquipamento = Equipamento
-        mConectado = True
-        RaiseEvent MudouEstadoConexao(mEquipamento, True)
+        EntraNaLinha(Equipamento)
+        RaiseEvent MudouEstadoConexao(Equipamento, True)
     End Sub
 
     Public Sub Desconectar()
-        If Not mConectado Then Return
-        mConectado = False
-        RaiseEvent MudouEstadoConexao(mEquipamento, False)
-    End Sub
-
-    ''' <summary>A card or finger was read on the online equipment.</summary>
-    Public Sub EntradaAcesso(ByVal Matricula As String, ByVal EhSaida As Boolean)
-        RaiseEvent ReportarEventoOnline(New stuDADOSOFFLINE With {
-            .EquipamentoID = mEquipamento.ID, .EquipamentoCodigo = mEquipamento.Codigo, .Matricula = Matricula,
-            .Data = Today, .Hora = Now.ToString("HH:mm:ss"), .Confirmado = True,
-            .TipoRegistro = If(EhSaida, TiposRegistroAcesso.Saida, TiposRegistroAcesso.Entrada)})
+        For Each equipamento In SaemDaLinha()
+            RaiseEvent MudouEstadoConexao(equipamento, False)
+        Next
     End Sub
 
 End Class

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment and
-''' reports it connected; its readings, turns and stored records come from the Entrada* calls (a
-''' simulator or a test), and the replies it is sent are kept in its memory.
+''' reports it connected, and the replies it is sent are kept in its memory. Nothing here reads cards,
+''' turns arms or stores records, so none of these is ever raised.
 ''' </summary>
 Public Class Vetronic
     Inherits EquipamentoSimulado
@@ -27,7 +27,6 @@ Public Class Vetronic
     Public Event RecebeuRegistrosOffline(ByVal registrosOff As List(Of stuDADOSOFFLINE))
 
     Private mEquipamento As Equipamentos.stuEQUIPAMENTO
-    Private mConectado As Boolean
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         MyBase.New(SessaoAtual)
@@ -63,32 +62,18 @@ Public Class Vetronic
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamento = Equipamento
-        mConectado = True
-        RaiseEvent MudouEstado(mEquipamento, True)
+        EntraNaLinha(Equipamento)
+        RaiseEvent MudouEstado(Equipamento, True)
     End Sub
 
     Public Sub FinalizarOnline()
-        If Not mConectado Then Return
-        mConectado = False
-        RaiseEvent MudouEstado(mEquipamento, False)
+        For Each equipamento In SaemDaLinha()
+            RaiseEvent MudouEstado(equipamento, False)
+        Next
     End Sub
 
     Public Sub ResponderAcesso(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal NIdentificador As String)
-        Registra(mEquipamento.ID, String.Format("resposta;{0};{1};{2};{3}", NIdentificador, CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem))
-    End Sub
-
-    ''' <summary>A card was read on the equipment.</summary>
-    Public Sub EntradaAcesso(ByVal NIdentificador As String, ByVal Saida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
-        RaiseEvent RegistroOnline(mEquipamento, New DadosAcesso With {.NIdentificador = NIdentificador, .DataHora = Now, .Saida = Saida, .Periferico = Periferico})
-    End Sub
-
-    Public Sub EntradaGiro(ByVal Sentido As Char)
-        RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoId = mEquipamento.ID, .Sentido = Sentido})
-    End Sub
-
-    ''' <summary>The equipment hands over the records it stored: they are collected and delivered.</summary>
-    Public Sub EntradaRegistrosOffline()
-        RaiseEvent RecebeuRegistrosOffline(MemoriaEquipamento.DoEquipamento(mEquipamento.ID).ColetaRegistros(minhaSESSAO, mEquipamento))
+        Registra(mEquipamento.ID, LinhaResposta(Resposta) & ";" & NIdentificador)
     End Sub
 
 End Class
