@@ -4,7 +4,7 @@
 ''' A capture gives what the scanner's input holds: the folder scanner beside the program, with the
 ''' template in digital.bin, the image in digital.png, .jpg or .bmp (its bytes are the template when
 ''' there is no digital.bin) and, when measured, the quality in qualidade.txt. An empty folder is a
-''' failed capture.
+''' failed capture; without the folder the scanner is not plugged in.
 ''' </summary>
 Public Class ScannersDigitais
 
@@ -100,8 +100,9 @@ Public Class ScannersDigitais
         Return DigitalCadastrada(minhaSESSAO, Tipo, Template, CInt(DigitalID))
     End Function
 
+    ''' <summary>The scanner is plugged in while its input folder is there.</summary>
     Public Function ScannerConectado(ByVal Tipo As TiposBiometrias) As Boolean
-        Return True
+        Return IO.Directory.Exists(IO.Path.Combine(minhaSESSAO.CaminhoApp, "scanner"))
     End Function
 
     Friend Shared Function LeEntrada(ByVal Sessao As Sessao) As TemplateScanner

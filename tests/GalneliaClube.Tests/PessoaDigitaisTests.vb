@@ -23,7 +23,9 @@ Public Class PessoaDigitaisTests
         modPRINCIPAL.DLLSessao.TipoSistema = TiposSistema.CONSUMO
         mPessoaID = c.Pessoa("n_identificador", mNumero)
         c.AoFim("delete from pessoas_digitais where pessoa_id = " & mPessoaID)
+        ' The desk scanner is plugged in (its input folder is there), empty until a finger is put on it.
         mPasta = IO.Path.Combine(c.Sessao.CaminhoApp, "scanner")
+        IO.Directory.CreateDirectory(mPasta)
     End Sub
 
     Private Function NovoEquipamento(ByVal Tipo As Integer) As Integer
@@ -42,7 +44,6 @@ Public Class PessoaDigitaisTests
 
     ''' <summary>A finger on the scanner: a template of its own and its picture.</summary>
     Private Sub PoeDedo()
-        IO.Directory.CreateDirectory(mPasta)
         IO.File.WriteAllBytes(IO.Path.Combine(mPasta, "digital.bin"), Guid.NewGuid.ToByteArray)
         Using imagem As New Drawing.Bitmap(8, 10)
             imagem.Save(IO.Path.Combine(mPasta, "digital.png"), Drawing.Imaging.ImageFormat.Png)
