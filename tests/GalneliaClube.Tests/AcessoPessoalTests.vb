@@ -21,18 +21,13 @@ Public Class AcessoPessoalTests
         Return frm
     End Function
 
-    ''' <summary>Runs a handler the designer joins (links have no PerformClick; btnGERAR stays disabled unregistered).</summary>
-    Private Shared Sub Clica(ByVal frm As Form, ByVal Handler As String)
-        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing})
-    End Sub
-
     Private Shared Function Grade(ByVal frm As frmACESSOPESSOAL) As DataTable
         Return DirectCast(frm.dgvGRADE.DataSource, DataTable)
     End Function
 
     <Fact>
     Public Sub ListaOsAcessosDaPessoaNoPeriodo()
-        Using d As New Cenario, janelas As New Janelas
+        Using d As New Cenario, j As New Janelas
             Dim p = d.Pessoa(), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia, "17:30", Negado:=True)
@@ -49,7 +44,7 @@ Public Class AcessoPessoalTests
                 Assert.Equal("10/03/2021;11/03/2021", Galnelia.ClubeWinforms.My.MySettings.Default.UltimoPeriodoAcessoPessoal)
                 Assert.True(frm.btnIMPRIMIR.Enabled)
 
-                Clica(frm, "lnkCONSULTA_CADASTRO_LinkClicked")
+                Janelas.Invoca(frm, "lnkCONSULTA_CADASTRO_LinkClicked", Nothing, Nothing)
                 Dim ficha = Application.OpenForms.OfType(Of frmPESSOA_DADOS).Last
                 Assert.Equal(d.Nome(p), ficha.txtNOME.Text)
                 ficha.Close()
@@ -63,17 +58,17 @@ Public Class AcessoPessoalTests
 
     <Fact>
     Public Sub SemPessoaOuSemPeriodoNadaELista()
-        Using d As New Cenario, janelas As New Janelas
+        Using d As New Cenario, j As New Janelas
             Dim p = d.Pessoa()
             d.Acesso(p, d.Equipamento(), Dia, "08:00")
             Using frm = Tela(d, "10/03/2021", "10/03/2021")
                 frm.btnATUALIZAR.PerformClick()
-                Assert.Contains("Selecione uma pessoa corretamente", janelas.Textos.Last)
+                Assert.Contains("Selecione uma pessoa corretamente", j.Textos.Last)
 
                 frm.mskDATA_INI.Text = ""
                 frm.cboNOME.SelectedValue = p
                 frm.btnATUALIZAR.PerformClick()
-                Assert.Contains("Você deve informar a data de início corretamente", janelas.Textos.Last)
+                Assert.Contains("Você deve informar a data de início corretamente", j.Textos.Last)
                 Assert.Null(frm.dgvGRADE.DataSource)
                 Assert.False(frm.btnEXPORTAR.Enabled)
             End Using
@@ -82,13 +77,13 @@ Public Class AcessoPessoalTests
 
     <Fact>
     Public Sub IncluiAlteraEExcluiAcessoManual()
-        Using d As New Cenario, janelas As New Janelas(DialogResult.Yes)
+        Using d As New Cenario, j As New Janelas(DialogResult.Yes)
             Dim p = d.Pessoa(), e = d.Equipamento()
             d.AoFim("delete from eventos_acessos where pessoa_id = " & p)
             Using frm = Tela(d, "10/03/2021", "10/03/2021")
                 frm.cboNOME.SelectedValue = p
 
-                Clica(frm, "lnkINCLUIR_LinkClicked")
+                Janelas.Invoca(frm, "lnkINCLUIR_LinkClicked", Nothing, Nothing)
                 frm.mskDATA.Text = "10/03/2021"
                 frm.mskHORA.Text = "07:45:00"
                 frm.cboEQUIPAMENTO.SelectedValue = e
@@ -99,7 +94,7 @@ Public Class AcessoPessoalTests
                 Assert.Equal({"07:45:00"}, Cenario.Coluna(Grade(frm), "hora_c"))
 
                 frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(0).Cells("data")
-                Clica(frm, "lnkALTERAR_LinkClicked")
+                Janelas.Invoca(frm, "lnkALTERAR_LinkClicked", Nothing, Nothing)
                 Assert.Equal("Manual", frm.txtDESC.Text)
                 frm.mskHORA.Text = "07:50:00"
                 frm.cboREG_SENTIDO.SelectedValue = 2
@@ -108,7 +103,7 @@ Public Class AcessoPessoalTests
                 Assert.Equal(2, CInt(Valor("select tipo_acesso from eventos_acessos where pessoa_id = " & p)))
 
                 frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(0).Cells("data")
-                Clica(frm, "lnkEXCLUIR_LinkClicked")
+                Janelas.Invoca(frm, "lnkEXCLUIR_LinkClicked", Nothing, Nothing)
                 Assert.Equal(0L, Valor("select count(*) from eventos_acessos where pessoa_id = " & p))
                 Assert.True(frm.pnlVAZIO.Visible)
             End Using
@@ -119,7 +114,7 @@ Public Class AcessoPessoalTests
     Public Sub ExportaOsAcessosNoLayoutConfigurado()
         Dim pasta = IO.Path.Combine(IO.Path.GetTempPath, Unico("export").Replace(" ", ""))
         IO.Directory.CreateDirectory(pasta)
-        Using d As New Cenario, janelas As New Janelas
+        Using d As New Cenario, j As New Janelas
             Dim p = d.Pessoa("n_identificador", "4321"), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:05")
             d.Acesso(p, e, Dia, "09:00", Negado:=True)
@@ -145,9 +140,9 @@ Public Class AcessoPessoalTests
 
                 frm.txtARQUIVO.Text = pasta & "\acessos.txt"
                 frm.chkARQ_PESSOA.Checked = True
-                Clica(frm, "btnGERAR_Click")
+                Janelas.Invoca(frm, "btnGERAR_Click", Nothing, Nothing)
                 Assert.Equal("INICIO" & vbLf & "004321;10032021", IO.File.ReadAllText(IO.Path.Combine(pasta, "acessos.txt")).Replace(vbCr, "").TrimEnd)
-                Assert.Contains("Arquivo gerado com êxito", janelas.Textos.Last)
+                Assert.Contains("Arquivo gerado com êxito", j.Textos.Last)
             End Using
         End Using
         IO.Directory.Delete(pasta, True)
@@ -155,7 +150,7 @@ Public Class AcessoPessoalTests
 
     <Fact>
     Public Sub ImprimeListagemEPresencasDaPessoa()
-        Using d As New Cenario, janelas As New Janelas
+        Using d As New Cenario, j As New Janelas
             Dim p = d.Pessoa(), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia, "10:30")
@@ -165,57 +160,15 @@ Public Class AcessoPessoalTests
 
                 frm.optLISTAGEM.Checked = True
                 frm.btnIMP_OK.PerformClick()
-                Dim dados = Relatorio()
+                Dim dados = Janelas.Relatorio()
                 Assert.Equal({d.Nome(p), d.Nome(p)}, Cenario.Coluna(dados("datatable"), "nome"))
                 Assert.StartsWith("De: 10/03/2021 até 10/03/2021", CStr(dados("Variáveis").Select("[Variável] = 'subtitulo'")(0)("Valor")))
                 Assert.True(frm.btnIMP_OK.Enabled)
 
                 frm.optREL_PRESENCA.Checked = True
                 frm.btnIMP_OK.PerformClick()
-                Assert.Equal({"02:30:00"}, Cenario.Coluna(Relatorio()("datatable"), "Total"))
+                Assert.Equal({"02:30:00"}, Cenario.Coluna(Janelas.Relatorio()("datatable"), "Total"))
             End Using
         End Using
     End Sub
-
-    ''' <summary>The tables of the report window the stand-in opened last (by tab), which is closed.</summary>
-    Private Shared Function Relatorio() As Dictionary(Of String, DataTable)
-        Dim janela = Application.OpenForms.Cast(Of Form).Last(Function(f) TypeOf f.Controls(0) Is TabControl)
-        Dim abas = DirectCast(janela.Controls(0), TabControl).TabPages.Cast(Of TabPage)
-        Dim tabelas = abas.ToDictionary(Function(a) a.Text, Function(a) DirectCast(DirectCast(a.Controls(0), DataGridView).DataSource, DataTable))
-        janela.Close()
-        Return tabelas
-    End Function
-
-    ''' <summary>
-    ''' Answers the message boxes a handler opens: a timer on the test's thread gives each one, once,
-    ''' the answer and keeps what it said in Textos.
-    ''' </summary>
-    Private Class Janelas
-        Implements IDisposable
-
-        Private WithEvents mTimer As New Timer With {.Interval = 50}
-        Private ReadOnly mResposta As DialogResult
-        Private ReadOnly mVistas As New List(Of Form)
-        Public ReadOnly Textos As New List(Of String)
-
-        Public Sub New(Optional ByVal Resposta As DialogResult = DialogResult.OK)
-            mResposta = Resposta
-            mTimer.Start()
-        End Sub
-
-        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If f.Modal AndAlso f.Visible AndAlso Not mVistas.Contains(f) Then
-                    mVistas.Add(f)
-                    Dim campos = f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                    Textos.Add(String.Join(" ", campos.Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(f)))))
-                    f.DialogResult = mResposta
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mTimer.Dispose()
-        End Sub
-    End Class
 End Class

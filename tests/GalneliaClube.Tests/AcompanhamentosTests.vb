@@ -17,17 +17,10 @@ Public Class AcompanhamentosTests
         modPRINCIPAL.DLLSessao.TipoSistema = Galnelia.Comum.TiposSistema.CONSUMO
         Dim frm As New frmACOMP_ACESSOS()
         frm.Show()
-        For i = 0 To frm.clbEQUIPAMENTOS.Items.Count - 1
-            If CInt(DirectCast(frm.clbEQUIPAMENTOS.Items(i), DataRowView)("id")) = EquipamentoID Then frm.clbEQUIPAMENTOS.SetItemChecked(i, True)
-        Next
+        Janelas.Marca(frm.clbEQUIPAMENTOS, EquipamentoID)
         frm.btnATUALIZAR.PerformClick()
         Return frm
     End Function
-
-    ''' <summary>Runs a handler of the form as its timer or grid runs it.</summary>
-    Private Shared Sub Dispara(ByVal frm As Form, ByVal Handler As String, ByVal e As EventArgs)
-        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, e})
-    End Sub
 
     Private Shared Function Grade(ByVal frm As frmACOMP_ACESSOS) As DataTable
         Return DirectCast(frm.dgvACESSOS.DataSource, DataTable)
@@ -46,10 +39,10 @@ Public Class AcompanhamentosTests
                 Assert.Equal(0, frm.dgvACESSOS.Rows.Count)
                 d.Acesso(p, e, Dia, "08:00", Negado:=True)
 
-                Dispara(frm, "tmrACESSOS_Tick", EventArgs.Empty)
+                Janelas.Invoca(frm, "tmrACESSOS_Tick", frm, EventArgs.Empty)
                 Assert.Equal({d.Nome(p)}, Cenario.Coluna(Grade(frm), "nome"))
 
-                Dispara(frm, "dgvACESSOS_CellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+                Janelas.Invoca(frm, "dgvACESSOS_CellDoubleClick", frm, New DataGridViewCellEventArgs(0, 0))
                 Using dados = Aberta(Of frmACOMP_ACESSOS_DADOS)()
                     Assert.Equal(d.Nome(p), dados.txtNOME.Text)
                     Assert.Equal("10/03/2021 - 08:00:00", dados.txtDATA_HORA.Text)
@@ -72,8 +65,8 @@ Public Class AcompanhamentosTests
                 d.Acesso(q, e, Dia, "08:00")
                 d.Acesso(p, e, Dia, "08:01")
 
-                Dispara(frm, "tmrACESSOS_Tick", EventArgs.Empty)
-                Dispara(frm, "tmrACESSOS_Tick", EventArgs.Empty)
+                Janelas.Invoca(frm, "tmrACESSOS_Tick", frm, EventArgs.Empty)
+                Janelas.Invoca(frm, "tmrACESSOS_Tick", frm, EventArgs.Empty)
                 Assert.Equal({d.Nome(p), d.Nome(q), d.Nome(q)}, Cenario.Coluna(Grade(frm), "nome"))
                 Using aviso = Aberta(Of frmACOMP_ACESSOS_AVISO)()
                     Assert.Equal(d.Nome(p), aviso.lblORIGEM.Text)
@@ -90,10 +83,10 @@ Public Class AcompanhamentosTests
             Using frm = Monitor(d, e)
                 d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo, equipamento_id, pessoa_id", Dia, Galnelia.Comum.Segundos("08:30"), "777", "Cartão bloqueado", 0, e, p)
 
-                Dispara(frm, "tmrACESSOS_Tick", EventArgs.Empty)
+                Janelas.Invoca(frm, "tmrACESSOS_Tick", frm, EventArgs.Empty)
                 Assert.Equal({"Cartão bloqueado"}, Cenario.Coluna(Grade(frm), "tipo"))
 
-                Dispara(frm, "dgvACESSOS_CellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+                Janelas.Invoca(frm, "dgvACESSOS_CellDoubleClick", frm, New DataGridViewCellEventArgs(0, 0))
                 Using dados = Aberta(Of frmACOMP_ACESSOS_DADOS)()
                     Assert.Equal("777", dados.txtN_IDENTIFICADOR.Text)
                     Assert.Equal(d.Nome(p), dados.txtNOME.Text)
@@ -116,7 +109,8 @@ Public Class AcompanhamentosTests
                 frm.cboTURMA.SelectedValue = t
                 frm.mskDATA_INI.Text = "10/03/2021"
                 frm.mskDATA_FIM.Text = "12/03/2021"
-                Using j As New RelatoriosTelasTests.Janelas(frm, frm.btnOK)
+                Using j As New Janelas
+                    frm.btnOK.PerformClick()
                     Assert.Equal({d.Nome(p), d.Nome(q)}.OrderBy(Function(n) n), Cenario.Coluna(j.Tabelas("datatable"), "nome"))
                     Dim variaveis = j.Tabelas("Variáveis").Rows.Cast(Of DataRow).ToDictionary(Function(l) CStr(l(0)), Function(l) CStr(l(1)))
                     Assert.Equal("Período: De 10/03/2021 até 12/03/2021. Turma: " & turma, variaveis("Subtitulo"))

@@ -38,14 +38,10 @@ Public Class ConsumoTests
     ''' <summary>Types the code, leaves the box, types the quantity, leaves it and adds the item.</summary>
     Private Shared Sub Vende(ByVal frm As frmCONSUMO_PRINCIPAL, ByVal Codigo As String, ByVal Quantidade As String)
         frm.txtPRODUTO_CODIGO.Text = Codigo
-        Sai(frm, "txtPRODUTO_CODIGO_LostFocus")
+        Janelas.Invoca(frm, "txtPRODUTO_CODIGO_LostFocus", Nothing, EventArgs.Empty)
         frm.txtQUANTIDADE.Text = Quantidade
-        Sai(frm, "txtQUANTIDADE_LostFocus")
+        Janelas.Invoca(frm, "txtQUANTIDADE_LostFocus", Nothing, EventArgs.Empty)
         frm.btnADICIONAR.PerformClick()
-    End Sub
-
-    Private Shared Sub Sai(ByVal frm As Form, ByVal Handler As String)
-        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, EventArgs.Empty})
     End Sub
 
     ''' <summary>Disposes the screen, its message timer stopped (closing it would end the application).</summary>
@@ -72,7 +68,7 @@ Public Class ConsumoTests
                 Vende(frm, agua, "1")
                 Assert.Equal("13,00", frm.lblTOTAL.Text)
                 ' The question comes with the default (cash) chosen; OK keeps it.
-                Using New PessoaDadosTests.Dialogos(Sub(f) If TypeOf f Is frmCONSUMO_PERGUNTA_FORMA_PAGTO Then DirectCast(f, frmCONSUMO_PERGUNTA_FORMA_PAGTO).btnOK.PerformClick())
+                Using New Janelas(Sub(f) If TypeOf f Is frmCONSUMO_PERGUNTA_FORMA_PAGTO Then DirectCast(f, frmCONSUMO_PERGUNTA_FORMA_PAGTO).btnOK.PerformClick())
                     frm.btnFECHAR_VENDA.PerformClick()
                 End Using
                 Assert.Equal(0, frm.dgvITENS.Rows.Count)
@@ -114,7 +110,7 @@ Public Class ConsumoTests
                     Vende(frm, refri, If(caso.Item1 = socioPessoa, "2", "1"))
                     ' A wrong password keeps the password window open, saying so, until it is closed.
                     Dim senhaDita As String = ""
-                    Using j As New PessoaDadosTests.Dialogos(Sub(f)
+                    Using j As New Janelas(Sub(f)
                                                                  Dim senha = TryCast(f, frmCONSUMO_SENHA)
                                                                  If senha Is Nothing Then Exit Sub
                                                                  senha.txtSENHA.Text = "4321"

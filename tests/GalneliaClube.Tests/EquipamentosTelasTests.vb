@@ -33,13 +33,6 @@ Public Class EquipamentosTelasTests
         Return DirectCast(dgv.DataSource, DataTable)
     End Function
 
-    ''' <summary>Checks the device in a list of devices (rows with an id).</summary>
-    Private Shared Sub Marca(ByVal Lista As CheckedListBox, ByVal EquipamentoID As Integer)
-        For i = 0 To Lista.Items.Count - 1
-            If CInt(DirectCast(Lista.Items(i), DataRowView)("id")) = EquipamentoID Then Lista.SetItemChecked(i, True)
-        Next
-    End Sub
-
     <Fact>
     Public Sub DigiconEnviaConfiguracaoEMostraStatusEListas()
         Using d As New Cenario
@@ -51,7 +44,7 @@ Public Class EquipamentosTelasTests
             frm.txtMENSAGEM.Text = "Bem-vindo"
             frm.nudFUSOHORARIO.Value = -2
 
-            Using dialogos As New PessoaDadosTests.Dialogos
+            Using dialogos As New Janelas
                 frm.btnENVIAR.PerformClick()
                 frm.tcCONFIGS.SelectedTab = frm.tabSTATUS
                 frm.btnRECEBER_STATUS.PerformClick()
@@ -90,7 +83,7 @@ Public Class EquipamentosTelasTests
             frm.txtMSG_DISPLAY.Text = "Bom dia"
             frm.trkBIO_QUALIDADE.Value = 50
 
-            Using dialogos As New PessoaDadosTests.Dialogos
+            Using dialogos As New Janelas
                 frm.btnENVIAR.PerformClick()
                 Assert.Contains(dialogos.Textos, Function(t) t.Contains("As configurações foram enviadas com êxito"))
 
@@ -137,12 +130,12 @@ Public Class EquipamentosTelasTests
 
             Using frm As New frmENVIAR_RECEBER
                 frm.Show()
-                Using dialogos As New PessoaDadosTests.Dialogos
+                Using dialogos As New Janelas
                     frm.btnEXECUTAR.PerformClick()
                     Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
                 End Using
 
-                Marca(frm.lstEQUIPAMENTOS, id)
+                Janelas.Marca(frm.lstEQUIPAMENTOS, id)
                 frm.chkDATA_HORA.Checked = True
                 frm.chkPESSOAS.Checked = True
                 frm.chkREGISTROS.Checked = True
@@ -186,12 +179,12 @@ Public Class EquipamentosTelasTests
             Try
                 Assert.True(servidor.Iniciar(0))
 
-                Using frm As New frmLIBERA_CATRACA, dialogos As New PessoaDadosTests.Dialogos
+                Using frm As New frmLIBERA_CATRACA, dialogos As New Janelas
                     frm.Show()
                     frm.btnLIBERAR.PerformClick()
                     Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
 
-                    Marca(frm.lstEQUIPAMENTOS, id)
+                    Janelas.Marca(frm.lstEQUIPAMENTOS, id)
                     frm.rbtLIBERA_UM_ACESSO.Checked = True
                     frm.btnLIBERAR.PerformClick()
                     Assert.Contains(dialogos.Textos, Function(t) t.Contains("Acesso liberado com sucesso"))
@@ -217,7 +210,7 @@ Public Class EquipamentosTelasTests
         Using d As New Cenario
             Sessao(d)
             Dim id = Equipamento(d, PRIMME)
-            Using frm As New frmEQUIPAMENTOS, dialogos As New PessoaDadosTests.Dialogos
+            Using frm As New frmEQUIPAMENTOS, dialogos As New Janelas
                 frm.Show()
                 frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = id).Cells("codigo")
                 frm.btnCONFIGURACOES.PerformClick()

@@ -52,11 +52,6 @@ Public Class PessoaDadosTests
         frm.cboNIVEL.SelectedValue = mNivelID
     End Sub
 
-    ''' <summary>Runs a handler the designer joins to a link (a link has no PerformClick).</summary>
-    Private Shared Sub Clica(ByVal frm As Form, ByVal Handler As String)
-        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing})
-    End Sub
-
     <Fact>
     Public Sub Inclui_pessoa_com_dois_numeros_e_foto()
         Dim nome As String = Unico("Ana")
@@ -67,7 +62,7 @@ Public Class PessoaDadosTests
 
         ' No capture program beside the test: the photo comes from frmFOTO, where the user picks a picture.
         frm.btnALTERAR.PerformClick()
-        Using New Dialogos(Sub(f)
+        Using New Janelas(Sub(f)
                                Dim foto = DirectCast(f, frmFOTO)
                                foto.picFOTO.Image = New Drawing.Bitmap(16, 12)
                                foto.DialogResult = DialogResult.OK
@@ -110,7 +105,7 @@ Public Class PessoaDadosTests
         Dim frm As frmPESSOA_DADOS = Ficha()
         Preenche(frm, Unico("Outra Carla"), numero)
 
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             frm.btnCONCLUIR.PerformClick()
             Assert.Contains(msg.Textos, Function(t) t.Contains("Já existe uma pessoa cadastrada com este Nº Identificador"))
         End Using
@@ -127,12 +122,12 @@ Public Class PessoaDadosTests
         Dim frm As frmPESSOA_DADOS = Ficha()
         frm.Carrega_dados(titular)
 
-        Clica(frm, "lnkDEPENDENTES_LinkClicked")
+        Janelas.Invoca(frm, "lnkDEPENDENTES_LinkClicked", Nothing, Nothing)
         Assert.True(frm.pnlDEPENDENTES.Visible)
         frm.btnDEPENDENTES_INCLUIR.PerformClick()
         frm.optDEPENDENTE_INCLUIR.Checked = True
         ' The new dependent is filled and saved in the record the button opens over this one.
-        Using New Dialogos(Sub(f)
+        Using New Janelas(Sub(f)
                                Dim dependente = DirectCast(f, frmPESSOA_DADOS)
                                Preenche(dependente, nomeDependente, NovoNumero())
                                dependente.btnCONCLUIR.PerformClick()
@@ -156,8 +151,8 @@ Public Class PessoaDadosTests
             Dim frm As frmPESSOA_DADOS = Ficha()
             frm.Carrega_dados(NovaPessoa(nome, NovoNumero()))
 
-            Using relatorio As New Dialogos()
-                Clica(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked")
+            Using relatorio As New Janelas()
+                Janelas.Invoca(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked", Nothing, Nothing)
                 Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & nome & " - Clube"))
             End Using
             frm.Close()
@@ -165,55 +160,4 @@ Public Class PessoaDadosTests
             modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", anterior)
         End Try
     End Sub
-
-    ''' <summary>
-    ''' Answers the modal windows a handler opens (message boxes, dialogs, the report window): a
-    ''' timer on the test's thread hands each one, once, to Responde and then closes it if still
-    ''' open. Textos keeps what each showed: a message box's text, a grid's rows.
-    ''' </summary>
-    Friend Class Dialogos
-        Implements IDisposable
-
-        Private WithEvents mTimer As New Timer With {.Interval = 100}
-        Private ReadOnly mResponde As Action(Of Form)
-        Private ReadOnly mVistos As New List(Of Form)
-        Public ReadOnly Textos As New List(Of String)
-
-        Public Sub New(Optional ByVal Responde As Action(Of Form) = Nothing)
-            mResponde = Responde
-            mTimer.Start()
-        End Sub
-
-        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If f.Modal AndAlso f.Visible AndAlso Not mVistos.Contains(f) Then
-                    mVistos.Add(f)
-                    Textos.Add(Texto(f))
-                    If mResponde IsNot Nothing Then mResponde(f)
-                    If f.Visible Then f.Close()
-                End If
-            Next
-        End Sub
-
-        Private Shared Function Texto(ByVal c As Control) As String
-            Dim partes As New List(Of String) From {c.Text}
-            For Each campo In c.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If campo.FieldType Is GetType(String) Then partes.Add(CStr(campo.GetValue(c)))
-            Next
-            Dim grade = TryCast(c, DataGridView)
-            If grade IsNot Nothing AndAlso TypeOf grade.DataSource Is DataTable Then
-                For Each linha As DataRow In DirectCast(grade.DataSource, DataTable).Rows
-                    partes.Add(String.Join(" ", linha.ItemArray))
-                Next
-            End If
-            For Each filho As Control In c.Controls
-                partes.Add(Texto(filho))
-            Next
-            Return String.Join(" ", partes)
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mTimer.Dispose()
-        End Sub
-    End Class
 End Class

@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 Imports Galnelia.Comum
-Imports Dialogos = Galnelia.Tests.PessoaDadosTests.Dialogos
 
 ''' <summary>
 ''' Issue 15: the fingerprints of a person (frmPESSOA_DIGITAIS) through its own handlers, as its
@@ -79,7 +78,7 @@ Public Class PessoaDigitaisTests
         Dim frm As frmPESSOA_DIGITAIS = Tela()
         Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(equip)
 
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             IncluiDigital(frm)
             IncluiDigital(frm)
             Assert.Equal({"A", "B"}, frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Select(Function(l) l.Cells("dedo_nome").Value.ToString))
@@ -118,7 +117,7 @@ Public Class PessoaDigitaisTests
         frm.btnINCLUIR.PerformClick()
         Assert.True(frm.pnlSELECIONAR_EQUIP.Visible)
         frm.cmbSEL_EQUIP.SelectedIndex = frm.cmbSEL_EQUIP.FindStringExact("Anviz")
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             frm.cmdOK_SEL_EQUIP.PerformClick()
             Assert.Contains(msg.Textos, Function(t) t.Contains("limite máximo permitido pelo equipamento foi atingido"))
         End Using

@@ -26,60 +26,23 @@ Public Class RelatoriosTelasTests
         Fim.Text = DataFim.ToString("dd/MM/yyyy")
     End Sub
 
-    ''' <summary>Checks the device in the list.</summary>
-    Private Shared Sub Marca(ByVal Lista As CheckedListBox, ByVal EquipamentoID As Integer)
-        For i = 0 To Lista.Items.Count - 1
-            If CInt(DirectCast(Lista.Items(i), DataRowView)("id")) = EquipamentoID Then Lista.SetItemChecked(i, True)
-        Next
-    End Sub
-
     Private Shared Function Nomes(ByVal dt As DataTable) As IEnumerable(Of String)
         Return Cenario.Coluna(dt, "nome").OrderBy(Function(n) n)
     End Function
 
+    ''' <summary>Presses the screen's OK with the windows it opens answered.</summary>
+    Private Shared Function Ok(ByVal frm As Form) As Janelas
+        Dim j As New Janelas
+        frm.AcceptButton.PerformClick()
+        Return j
+    End Function
+
     ''' <summary>Presses OK and returns the rows the report window got as "datatable".</summary>
     Private Shared Function Relatorio(ByVal frm As Form) As DataTable
-        Using j As New Janelas(frm)
+        Using j = Ok(frm)
             Return j.Tabelas("datatable")
         End Using
     End Function
-
-    ''' <summary>
-    ''' Presses the screen's OK (or the button given); a timer on the test's thread reads each modal
-    ''' window the button opens and closes it: the report window's tables by tab, a message box's texts.
-    ''' </summary>
-    Friend Class Janelas
-        Implements IDisposable
-
-        Private WithEvents mTimer As New Timer With {.Interval = 50}
-        Public ReadOnly Tabelas As New Dictionary(Of String, DataTable)
-        Public ReadOnly Mensagens As New List(Of String)
-
-        Public Sub New(ByVal frm As Form, Optional ByVal Botao As IButtonControl = Nothing)
-            mTimer.Start()
-            Call If(Botao, frm.AcceptButton).PerformClick()
-        End Sub
-
-        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If Not f.Modal OrElse Not f.Visible Then Continue For
-                Dim abas = f.Controls.OfType(Of TabControl).FirstOrDefault
-                If abas Is Nothing Then
-                    Mensagens.AddRange(f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                        .Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(f))))
-                Else
-                    For Each aba As TabPage In abas.TabPages
-                        Tabelas(aba.Text) = DirectCast(DirectCast(aba.Controls(0), DataGridView).DataSource, DataTable)
-                    Next
-                End If
-                f.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mTimer.Dispose()
-        End Sub
-    End Class
 
     <Fact>
     Public Sub ContasEmAtrasoDaPessoa()
@@ -120,7 +83,7 @@ Public Class RelatoriosTelasTests
             Using frm = Tela(Of frmACESSODIARIO)(d)
                 frm.mskDATA.Text = DiaTexto
                 frm.cboPESSOA.SelectedValue = p
-                Marca(frm.clbEQUIPAMENTOS, e)
+                Janelas.Marca(frm.clbEQUIPAMENTOS, e)
                 Assert.Equal({"08:00:00", "12:00:00"}, Cenario.Coluna(Relatorio(frm), "hora_c"))
             End Using
         End Using
@@ -156,8 +119,8 @@ Public Class RelatoriosTelasTests
     Public Sub ValidadeInvertidaRecusadaNaListagemDePessoas()
         Using d As New Cenario, frm = Tela(Of frmREL_PESSOAS)(d)
             Periodo(frm.mskVALIDADE_INI, frm.mskVALIDADE_FIM, Dia, Dia.AddDays(-1))
-            Using j As New Janelas(frm)
-                Assert.Contains("A validade inicial deve ser menor do que a final", j.Mensagens)
+            Using j = Ok(frm)
+                Assert.Contains(j.Textos, Function(t) t.Contains("A validade inicial deve ser menor do que a final"))
                 Assert.Empty(j.Tabelas)
             End Using
         End Using
@@ -178,8 +141,8 @@ Public Class RelatoriosTelasTests
     Public Sub PeriodoComFimAntesDoInicioRecusado()
         Using d As New Cenario, frm = Tela(Of frmREL_NUMEROS_NAO_ENCONTRADOS)(d)
             Periodo(frm.mskDATA_INI, frm.mskDATA_FIM, Dia, Dia.AddDays(-1))
-            Using j As New Janelas(frm)
-                Assert.Contains("A data inicial deve ser menor do que a data final", j.Mensagens)
+            Using j = Ok(frm)
+                Assert.Contains(j.Textos, Function(t) t.Contains("A data inicial deve ser menor do que a data final"))
                 Assert.Empty(j.Tabelas)
             End Using
         End Using
@@ -266,7 +229,7 @@ Public Class RelatoriosTelasTests
             Using frm = Tela(Of frmREL_RESUMO_ACESSOS)(d)
                 Periodo(frm.mskDATA_INI, frm.mskDATA_FIM, Dia, Dia)
                 frm.cboCLASSIFICACAO.SelectedValue = c
-                Using j As New Janelas(frm)
+                Using j = Ok(frm)
                     Assert.Equal({d.Nome(p), d.Nome(faltou)}.OrderBy(Function(n) n), Nomes(j.Tabelas("datatable")))
                     Assert.Contains("03:30:00", j.Tabelas("Variáveis").Select("Variável = 'TempoGeral'")(0)("Valor"))
                 End Using
@@ -428,10 +391,10 @@ Public Class RelatoriosTelasTests
             d.Novo("liberacoes_manuais", "data, hora, equipamento_id, usuario_id, tipo_liberacao", Dia, Segundos("11:00"), d.Equipamento(), 1, 0)
             Using frm = Tela(Of frmREL_LIBERACOES_MANUAIS)(d)
                 Periodo(frm.mskDATA_INI, frm.mskDATA_FIM, Dia, Dia)
-                Using j As New Janelas(frm)
-                    Assert.Contains("Selecione ao menos um equipamento", j.Mensagens)
+                Using j = Ok(frm)
+                    Assert.Contains(j.Textos, Function(t) t.Contains("Selecione ao menos um equipamento"))
                 End Using
-                Marca(frm.clbEQUIPAMENTOS, e)
+                Janelas.Marca(frm.clbEQUIPAMENTOS, e)
                 Assert.Equal({"10:15:00"}, Cenario.Coluna(Relatorio(frm), "hora_formatada"))
             End Using
         End Using
