@@ -11,9 +11,7 @@ Public Class AcessoPessoalTests
 
     ''' <summary>The screen, loaded, for the session of the scenario, with the period typed in.</summary>
     Private Shared Function Tela(ByVal d As Cenario, ByVal Inicio As String, ByVal Fim As String) As frmACESSOPESSOAL
-        modPRINCIPAL.DLLSessao = d.Sessao
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = Galnelia.Comum.TiposSistema.CONSUMO
+        d.Telas()
         Dim frm As New frmACESSOPESSOAL()
         frm.Show()
         frm.mskDATA_INI.Text = Inicio

@@ -12,9 +12,7 @@ Public Class AcompanhamentosTests
 
     ''' <summary>The monitor, loaded for the scenario's session, with only the device checked and the filter applied.</summary>
     Private Shared Function Monitor(ByVal d As Cenario, ByVal EquipamentoID As Integer) As frmACOMP_ACESSOS
-        modPRINCIPAL.DLLSessao = d.Sessao
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = Galnelia.Comum.TiposSistema.CONSUMO
+        d.Telas()
         Dim frm As New frmACOMP_ACESSOS()
         frm.Show()
         Janelas.Marca(frm.clbEQUIPAMENTOS, EquipamentoID)

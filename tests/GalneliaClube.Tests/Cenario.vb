@@ -59,8 +59,12 @@ Public Class Cenario
         Return id
     End Function
 
-    Public Function Equipamento() As Integer
-        Return Novo("equipamentos", "codigo, descricao", Unico("E"), Unico("Equipamento"))
+    ''' <summary>A device with a unique code; Extras: column, value pairs. The accesses and events the program writes for it go too.</summary>
+    Public Function Equipamento(ByVal ParamArray Extras() As Object) As Integer
+        Dim id As Integer = NovoCom("equipamentos", "codigo, descricao", {Unico("E"), Unico("Equipamento")}, Extras)
+        AoFim("delete from eventos_registros where equipamento_id = " & id)
+        AoFim("delete from eventos_acessos where equipamento_id = " & id)
+        Return id
     End Function
 
     ''' <summary>A confirmed access (entry unless told) at Hora ("HH:mm") of Data.</summary>
@@ -83,6 +87,15 @@ Public Class Cenario
     ''' <summary>Runs the SQL on Dispose (for rows the code under test writes).</summary>
     Public Sub AoFim(ByVal SQL As String)
         limpeza.Push(SQL)
+    End Sub
+
+    ''' <summary>
+    ''' The screens run on this scenario's session, not in the club's mode: Abre_Form shows them on their own, without
+    ''' the main window.
+    ''' </summary>
+    Public Sub Telas()
+        Galnelia.ClubeWinforms.modPRINCIPAL.DLLSessao = Sessao
+        Sessao.TipoSistema = TiposSistema.CONSUMO
     End Sub
 
     Public Sub Config(ByVal NomeConfig As String, ByVal ValorConfig As String)

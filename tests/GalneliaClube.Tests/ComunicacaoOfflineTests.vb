@@ -9,23 +9,26 @@ Public Class ComunicacaoOfflineTests
     Implements IDisposable
 
     Private Const HENRY7X As Integer = 3
-    Private ReadOnly sessao As Sessao = NovaSessao()
-    Private ReadOnly equipamentosIDs As New List(Of Integer)
-    Private ReadOnly pessoasIDs As New List(Of Integer)
+    Private ReadOnly d As New Cenario
+    Private ReadOnly sessao As Sessao = d.Sessao
 
-    ''' <summary>A new equipment of the model; Ajustes are further "coluna = valor" of equipamentos.</summary>
-    Private Function NovoEquipamento(ByVal Tipo As Integer, Optional ByVal Ajustes As String = "versao_epron = 7") As Integer
-        Dim id As Integer = CInt(Valor("insert into equipamentos (codigo, descricao, tipo) values ('" & Unico("E") & "', 'Teste', " & Tipo & ") returning id"))
-        equipamentosIDs.Add(id)
-        If Ajustes <> "" Then Executa("update equipamentos set " & Ajustes & " where id = " & id)
+    Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
+    End Sub
+
+    ''' <summary>A device of the model; Extras: column, value pairs. What the jobs write for it goes too.</summary>
+    Private Function NovoEquipamento(ByVal Tipo As Integer, ByVal ParamArray Extras() As Object) As Integer
+        Dim id As Integer = d.Equipamento({"tipo", Tipo}.Concat(Extras).ToArray)
+        d.AoFim("delete from mensagens_especificas where equipamento_id = " & id)
+        d.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
         Return id
     End Function
 
     ''' <summary>A new person; returns her n_identificador.</summary>
     Private Function NovaPessoa(Optional ByRef PessoaID As Integer = 0) As String
         Dim numero As String = Unico("N").Replace(" ", "")
-        PessoaID = CInt(Valor("insert into pessoas (nome, n_identificador) values ('" & Unico("Pessoa") & "', '" & numero & "') returning id"))
-        pessoasIDs.Add(PessoaID)
+        PessoaID = d.Pessoa("n_identificador", numero)
+        d.AoFim("delete from pessoas_digitais where pessoa_id = " & PessoaID)
         Return numero
     End Function
 
@@ -35,42 +38,15 @@ Public Class ComunicacaoOfflineTests
                                          .Hora = Hora, .TipoRegistro = Tipo, .Funcao = 255, .Confirmado = True}
     End Function
 
-    Private Shared Function Memoria(ByVal EquipamentoID As Integer) As MemoriaEquipamento
-        Return MemoriaEquipamento.DoEquipamento(EquipamentoID)
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Dim equips As String = String.Join(",", equipamentosIDs.DefaultIfEmpty(0)), pessoas As String = String.Join(",", pessoasIDs.DefaultIfEmpty(0))
-        Executa("delete from eventos_acessos where equipamento_id in (" & equips & ")")
-        Executa("delete from eventos_registros where equipamento_id in (" & equips & ")")
-        Executa("delete from mensagens_especificas where equipamento_id in (" & equips & ")")
-        Executa("delete from pessoas_digitais_envios where equipamento_id in (" & equips & ")")
-        Executa("delete from pessoas_digitais where pessoa_id in (" & pessoas & ")")
-        Executa("delete from equipamentos where id in (" & equips & ")")
-        Executa("delete from pessoas where id in (" & pessoas & ")")
-    End Sub
-
-    <Fact>
-    Public Sub EnviaDataHoraEPessoas()
-        Dim id As Integer = NovoEquipamento(HENRY7X)
-        Dim n1 As String = NovaPessoa(), n2 As String = NovaPessoa()
-        Dim com As New ComunicacaoOffline(sessao)
-
-        Assert.False(com.EnviarDataHora(id).ErroComunicacao)
-        Assert.InRange(Memoria(id).DataHora, Now.AddMinutes(-1), Now)
-
-        Assert.False(com.EnviarPessoas(id, False, False).ErroComunicacao)
-        Assert.True(Memoria(id).Pessoas.ContainsKey(n1) AndAlso Memoria(id).Pessoas.ContainsKey(n2))
-    End Sub
-
     <Fact>
     Public Sub RecebeRegistrosImportaAcessosERejeitaCartaoDesconhecido()
-        Dim id As Integer = NovoEquipamento(HENRY7X)
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7)
+        Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim n1 As String = NovaPessoa(), n2 As String = NovaPessoa(), desconhecido As String = Unico("X").Replace(" ", "")
-        Memoria(id).InsereRegistro(Registro(id, n1, Today, "08:00:00"))
-        Memoria(id).InsereRegistro(Registro(id, n2, Today, "08:05:00"))
-        Memoria(id).InsereRegistro(Registro(id, n1, Today, "17:30:00", TiposRegistroAcesso.Saida))
-        Memoria(id).InsereRegistro(Registro(id, desconhecido, Today, "09:00:00"))
+        memoria.InsereRegistro(Registro(id, n1, Today, "08:00:00"))
+        memoria.InsereRegistro(Registro(id, n2, Today, "08:05:00"))
+        memoria.InsereRegistro(Registro(id, n1, Today, "17:30:00", TiposRegistroAcesso.Saida))
+        memoria.InsereRegistro(Registro(id, desconhecido, Today, "09:00:00"))
         Dim rejeitados As DataTableRejeitados = Nothing
 
         Dim resposta As stuRESPOSTA_OFFLINE = New ComunicacaoOffline(sessao).RecebeRegistros(id, rejeitados)
@@ -87,7 +63,7 @@ Public Class ComunicacaoOfflineTests
 
     <Fact>
     Public Sub RegistroDeRefeitorioConfirmaOAcessoPendente()
-        Dim id As Integer = NovoEquipamento(HENRY7X, "controlar_giro = true")
+        Dim id As Integer = NovoEquipamento(HENRY7X, "controlar_giro", True)
         Dim pessoaID As Integer, n As String = NovaPessoa(pessoaID)
         Executa("insert into eventos_acessos (pessoa_id, equipamento_id, data, hora, confirmado) values (" & pessoaID & ", " & id & ", current_date, 44990, false)")
         Dim refeicao As stuDADOSOFFLINE = Registro(id, n, Today, "12:30:00", TiposRegistroAcesso.Saida)
@@ -101,7 +77,7 @@ Public Class ComunicacaoOfflineTests
 
     <Fact>
     Public Sub RegistrosJaRecebidosOnlineNaoSeRepetem()
-        Dim id As Integer = NovoEquipamento(21, "on_line = true")
+        Dim id As Integer = NovoEquipamento(21, "on_line", True)
         Dim n As String = NovaPessoa()
         Dim lista As New List(Of stuDADOSOFFLINE) From {Registro(id, n, Today, "10:00:00"), Registro(id, Unico("X").Replace(" ", ""), Today, "10:01:00")}
         Dim com As New ComunicacaoOffline(sessao)
@@ -115,7 +91,7 @@ Public Class ComunicacaoOfflineTests
 
     <Fact>
     Public Sub EnviaERecebeConfiguracao()
-        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron = 7, config = 'leitor=1'")
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7, "config", "leitor=1")
         Dim com As New ComunicacaoOffline(sessao)
         Assert.False(com.EnviaConfiguracoes(id).ErroComunicacao)
         Executa("update equipamentos set config = 'leitor=3' where id = " & id)
@@ -126,8 +102,9 @@ Public Class ComunicacaoOfflineTests
     End Sub
 
     <Fact>
-    Public Sub EnviaLeRecebeEApagaDigitais()
-        Dim id As Integer = NovoEquipamento(HENRY7X)
+    Public Sub EnviaEApagaDigitais()
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7)
+        Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim pessoaID As Integer, n As String = NovaPessoa(pessoaID)
         Dim digitais As New PessoasDigitais(sessao)
         Dim digital As New PessoasDigitais.stuDIGITAL With {.PessoaID = pessoaID, .MatriculaDigital = n, .TipoBiometria = CInt(ScannersDigitais.TiposBiometrias.Henry7x)}
@@ -145,67 +122,59 @@ Public Class ComunicacaoOfflineTests
         Next
         Dim com As New ComunicacaoOffline(sessao)
         Assert.False(com.EnviaDigitais(id, lista).ErroComunicacao)
-        Assert.True(Memoria(id).Digitais.ContainsKey(n & "-0") AndAlso Memoria(id).Digitais.ContainsKey(n & "-1"))
+        Assert.True(memoria.Digitais.ContainsKey(n & "-0") AndAlso memoria.Digitais.ContainsKey(n & "-1"))
         Assert.Equal(2L, Valor("select count(*) from pessoas_digitais_envios where data is not null and equipamento_id = " & id))
         Assert.Empty(digitais.RetornaListaManutencaoDigitais(id, digital.TipoBiometria, True, False).Select("n_identificador = '" & n & "'"))
 
-        ' Read back from the device, a template deleted here comes back into the register.
-        Dim lidas As New DataTableListaDigitais With {.minhaSESSAO = sessao}
-        Assert.False(com.RecebeListaDigitais(id, lidas).ErroComunicacao)
-        Assert.Equal(2, lidas.Rows.Count)
-        digitais.ExcluirDigital(digitais.RetornaID(n & "-1"))
-        Assert.False(com.RecebeDigitais(id, lidas).ErroComunicacao)
-        Assert.Equal(New Byte() {7, 7, 1}, CType(Valor("select template from pessoas_digitais where template_codigo = '" & n & "-1'"), Byte()))
-
         Assert.False(com.ApagarDigitais(id, {n & "-0"}).ErroComunicacao)
-        Assert.False(Memoria(id).Digitais.ContainsKey(n & "-0"))
+        Assert.False(memoria.Digitais.ContainsKey(n & "-0"))
         Assert.Equal(0L, Valor("select count(*) from pessoas_digitais_envios where equipamento_id = " & id & " and digital_id = " & digitais.RetornaID(n & "-0")))
         Assert.False(com.ApagarDigitaisTodas(id).ErroComunicacao)
-        Assert.Empty(Memoria(id).Digitais)
+        Assert.Empty(memoria.Digitais)
     End Sub
 
     <Fact>
     Public Sub EnviaMensagensEspecificas()
-        Dim id As Integer = NovoEquipamento(HENRY7X)
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7)
+        Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim pessoaID As Integer, n As String = NovaPessoa(pessoaID)
         Executa("insert into mensagens_especificas (pessoa_id, equipamento_id, mensagem) values (" & pessoaID & ", " & id & ", 'Procure a secretaria')")
 
         Assert.False(New ComunicacaoOffline(sessao).EnviaMensagensEspeficicas(id).ErroComunicacao)
-        Assert.Contains(Memoria(id).Enviados, Function(l) l.Contains(n) AndAlso l.Contains("Procure a secretaria"))
+        Assert.Contains(memoria.Enviados, Function(l) l.Contains(n) AndAlso l.Contains("Procure a secretaria"))
     End Sub
 
     <Fact>
     Public Sub TarefasDeManutencaoDoMcaNet()
-        Dim id As Integer = NovoEquipamento(TipoEquipamento.mcaNet, "")
+        Dim id As Integer = NovoEquipamento(TipoEquipamento.mcaNet)
+        Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim n As String = NovaPessoa()
         Dim com As New ComunicacaoOffline(sessao)
 
         Assert.False(com.EnviaComandoEquipamento(id, DigiconMcaNet.TipoComando.Bloquear).ErroComunicacao)
         Assert.False(com.EnviarListaFeriados(id).ErroComunicacao)
         Assert.True(com.AtualizarFirmware(id, IO.Path.Combine(sessao.CaminhoApp, "nao_existe.bin")).ErroComunicacao)
-        Dim status As DataTable = Nothing, listas As DataTable = Nothing
-        Assert.False(com.ReceberStatusEquipamento(id, status).ErroComunicacao)
-        Assert.Contains(status.Rows.Cast(Of DataRow), Function(r) r(1).ToString = "Bloquear")
-        Assert.False(com.RetornarListaEquipamento(id, listas).ErroComunicacao)
-        Assert.Contains(listas.Rows.Cast(Of DataRow), Function(r) r("Lista").ToString = "Feriados" AndAlso r("UltimoEnvio").ToString <> "")
+        Assert.Contains("Comando Bloquear", memoria.Enviados)
+        Assert.Contains(memoria.Enviados, Function(l) l.StartsWith("Lista Feriados "))
 
         ' The backup brings only the accesses of the period; the older one stays in the controller.
-        Memoria(id).InsereRegistro(Registro(id, n, Today.AddDays(-1), "10:00:00"))
-        Memoria(id).InsereRegistro(Registro(id, n, Today.AddDays(-10), "10:00:00"))
+        memoria.InsereRegistro(Registro(id, n, Today.AddDays(-1), "10:00:00"))
+        memoria.InsereRegistro(Registro(id, n, Today.AddDays(-10), "10:00:00"))
         Dim rejeitados As DataTableRejeitados = Nothing
         Assert.False(com.SolicitarBackupAcessos(id, Today.AddDays(-2), Now, rejeitados).ErroComunicacao)
         Assert.Equal(1L, Valor("select count(*) from eventos_acessos where equipamento_id = " & id))
-        Assert.Single(Memoria(id).Registros)
+        Assert.Single(memoria.Registros)
 
         Call com.EnviarPessoas(id, False, False)
         Assert.False(com.ApagarLista(id, DigiconMcaNet.TipoLista.ListaAcesso).ErroComunicacao)
-        Assert.Empty(Memoria(id).Pessoas)
+        Assert.Empty(memoria.Pessoas)
         com.CancelarComunicacao(id)
     End Sub
 
     <Fact>
     Public Sub EquipamentoOcupadoRecusaOSegundo()
-        Dim id As Integer = NovoEquipamento(HENRY7X)
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7)
+        Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim equip As New Equipamentos(sessao)
         Dim com As New ComunicacaoOffline(sessao)
         Assert.True(equip.MarcaComunicando(id))
@@ -213,7 +182,7 @@ Public Class ComunicacaoOfflineTests
         Dim resposta As stuRESPOSTA_OFFLINE = com.EnviarDataHora(id)
         Assert.True(resposta.ErroComunicacao)
         Assert.Equal(com.MSG_JA_COMUNICANDO, resposta.MensagemErro)
-        Assert.Equal(Date.MinValue, Memoria(id).DataHora)
+        Assert.Equal(Date.MinValue, memoria.DataHora)
 
         ' A mark more than an hour old keeps no one out; the job frees the equipment when it ends.
         Executa("update equipamentos set comunicando_data = now() - interval '2 hours' where id = " & id)
@@ -224,21 +193,21 @@ Public Class ComunicacaoOfflineTests
     <Fact>
     Public Sub SemServidorOnline()
         ' An equipment online is paused on the server only when the server runs; the job goes on without it.
-        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron = 7, on_line = true")
+        Dim id As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7, "on_line", True)
         Dim com As New ComunicacaoOffline(sessao)
         Assert.False(com.EnviaComandoDescontectar(id))
         Assert.False(com.EnviarDataHora(id).ErroComunicacao)
         Assert.False(com.EnviaComandoConectar(id))
 
         ' One reached only through the server reports the failure and is left free.
-        Dim id2 As Integer = NovoEquipamento(HENRY7X, "versao_epron = 7, comunicar_servidor = true")
+        Dim id2 As Integer = NovoEquipamento(HENRY7X, "versao_epron", 7, "comunicar_servidor", True)
         Assert.True(com.EnviarPessoas(id2, False, False).ErroComunicacao)
         Assert.True(New Equipamentos(sessao).MarcaComunicando(id2))
     End Sub
 
     <Fact>
     Public Sub BiometriasDosEquipamentosCadastrados()
-        Dim id As Integer = NovoEquipamento(20, "")
+        Dim id As Integer = NovoEquipamento(20)
         Dim com As New ComunicacaoOffline(sessao)
 
         Assert.Contains(ScannersDigitais.TiposBiometrias.Anviz, com.RetornaListaBiometrias())

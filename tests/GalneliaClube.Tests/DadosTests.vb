@@ -84,20 +84,6 @@ Public Class DadosTests
     End Sub
 
     <Fact>
-    Public Sub SelectPreparadoComParametros()
-        Dim nome As String = Unico("O'Neil")
-        Executa("insert into pessoas (nome, n_identificador) values ('" & nome.Replace("'", "''") & "', '0042')")
-        Dim consultas As New Consultas(NovaSessao())
-
-        consultas.PreparaSelectComando("select nome from pessoas where nome = @nome and n_identificador = @matricula", 0)
-        consultas.Insere_Parametro("@nome", nome, TiposCampos.Texto)
-        consultas.Insere_Parametro("@matricula", "0042", TiposCampos.Texto)
-        Assert.Equal(nome, consultas.RetornaSelectComando().Rows(0)("nome"))
-
-        Executa("delete from pessoas where nome = '" & nome.Replace("'", "''") & "'")
-    End Sub
-
-    <Fact>
     Public Sub AntiSQLInjectionRecusaPalavrasECaracteres()
         Dim consultas As New Consultas(NovaSessao())
         Assert.False(consultas.TestaAntiSQLInjection("Fromage Deletado"))

@@ -10,25 +10,6 @@ Imports Galnelia.Comum
 Public Class EquipamentosTelasTests
     Private Const TOPDATA As Integer = 5, HENRY7X As Integer = 3, PRIMME As Integer = 17, MCANET As Integer = 22
 
-    ''' <summary>The session of the scenario for the screens, not in the club's mode (no main window).</summary>
-    Private Shared Sub Sessao(ByVal d As Cenario)
-        modPRINCIPAL.DLLSessao = d.Sessao
-        modPRINCIPAL.DLLSessao.TipoSistema = TiposSistema.CONSUMO
-    End Sub
-
-    Private Shared Function Equipamento(ByVal d As Cenario, ByVal Tipo As Integer, ByVal ParamArray Extras() As Object) As Integer
-        Dim id As Integer = d.Novo("equipamentos", "codigo, descricao, tipo", Unico("E"), Unico("Equipamento"), Tipo)
-        For i = 0 To Extras.Length - 1 Step 2
-            Executa("update equipamentos set " & CStr(Extras(i)) & " = " & Cenario.L(Extras(i + 1)) & " where id = " & id)
-        Next
-        d.AoFim("delete from eventos_acessos where equipamento_id = " & id)
-        Return id
-    End Function
-
-    Private Shared Function Memoria(ByVal EquipamentoID As Integer) As MemoriaEquipamento
-        Return MemoriaEquipamento.DoEquipamento(EquipamentoID)
-    End Function
-
     Private Shared Function Grade(ByVal dgv As DataGridView) As DataTable
         Return DirectCast(dgv.DataSource, DataTable)
     End Function
@@ -36,8 +17,9 @@ Public Class EquipamentosTelasTests
     <Fact>
     Public Sub DigiconEnviaConfiguracaoEMostraStatusEListas()
         Using d As New Cenario
-            Sessao(d)
-            Dim id = Equipamento(d, MCANET)
+            d.Telas()
+            Dim id = d.Equipamento("tipo", MCANET)
+            Dim memoria = MemoriaEquipamento.DoEquipamento(id)
             Dim frm As New frmCONFIG_DIGICON_MCANET
             frm.AbrirConfiguracoes(id)
             frm.Show()
@@ -55,7 +37,7 @@ Public Class EquipamentosTelasTests
 
             ' The device holds what the register holds, and the screen opened again reads it back.
             Dim config As String = CStr(Valor("select config from equipamentos where id = " & id))
-            Assert.Equal(config, Memoria(id).Configuracao)
+            Assert.Equal(config, memoria.Configuracao)
             Assert.Contains("Data e hora", Cenario.Coluna(Grade(frm.dgvSTATUSEQUIPAMENTO), "Informação"))
             Assert.Equal("Valor", frm.dgvSTATUSEQUIPAMENTO.Columns(1).HeaderText)
             Assert.Equal({"ListaAcesso", "Biometrias", "Feriados"}, Cenario.Coluna(Grade(frm.dgvSTATUSLISTA), "Lista"))
@@ -73,9 +55,10 @@ Public Class EquipamentosTelasTests
     <Fact>
     Public Sub PrimmeEnviaERecebeConfiguracaoEStatus()
         Using d As New Cenario
-            Sessao(d)
+            d.Telas()
             Dim terminal As New HenryPrimmeAcesso(d.Sessao)
-            Dim id = Equipamento(d, PRIMME, "config", terminal.RetornaStringConfig(New HenryPrimmeAcesso.sDadosConfigs With {.Modelo = HenryPrimmeAcesso.TiposModelo.Argos, .PortaTCP = 3000}))
+            Dim id = d.Equipamento("tipo", PRIMME, "config", terminal.RetornaStringConfig(New HenryPrimmeAcesso.sDadosConfigs With {.Modelo = HenryPrimmeAcesso.TiposModelo.Argos, .PortaTCP = 3000}))
+            Dim memoria = MemoriaEquipamento.DoEquipamento(id)
             Dim frm As New frmCONFIG_PRIMMEACESSO
             frm.AbrirConfiguracoes(id)
             frm.Show()
@@ -88,11 +71,11 @@ Public Class EquipamentosTelasTests
                 Assert.Contains(dialogos.Textos, Function(t) t.Contains("As configurações foram enviadas com êxito"))
 
                 ' What the device holds comes back to the screen.
-                Dim noEquipamento = terminal.RetornaConfig(Memoria(id).Configuracao)
+                Dim noEquipamento = terminal.RetornaConfig(memoria.Configuracao)
                 Assert.Equal("Bom dia", noEquipamento.MsgDisplay)
                 Assert.Equal(CByte(50), noEquipamento.BioQualidade)
                 noEquipamento.MsgDisplay = "Alterada no equipamento"
-                Memoria(id).Configuracao = terminal.RetornaStringConfig(noEquipamento)
+                memoria.Configuracao = terminal.RetornaStringConfig(noEquipamento)
                 frm.btnRECEBER.PerformClick()
                 Assert.Equal("Alterada no equipamento", frm.txtMSG_DISPLAY.Text)
                 Assert.Equal("50", frm.lblBIO_QUALIDADE.Text)
@@ -107,7 +90,7 @@ Public Class EquipamentosTelasTests
                 frm.btnENVIAR.PerformClick()
                 Assert.Contains(dialogos.Textos, Function(t) t.Contains("'IP do Servidor' contém caracteres inválidos"))
             End Using
-            Assert.Equal("Alterada no equipamento", terminal.RetornaConfig(Memoria(id).Configuracao).MsgDisplay)
+            Assert.Equal("Alterada no equipamento", terminal.RetornaConfig(memoria.Configuracao).MsgDisplay)
             frm.Close()
         End Using
     End Sub
@@ -115,8 +98,9 @@ Public Class EquipamentosTelasTests
     <Fact>
     Public Sub EnviarReceberComunicaOsEquipamentosMarcados()
         Using d As New Cenario
-            Sessao(d)
-            Dim id = Equipamento(d, HENRY7X, "versao_epron", 7)
+            d.Telas()
+            Dim id = d.Equipamento("tipo", HENRY7X, "versao_epron", 7)
+            Dim memoria = MemoriaEquipamento.DoEquipamento(id)
             Dim numero As String = Unico("N").Replace(" ", "")
             Dim pessoa = d.Pessoa("n_identificador", numero)
             Dim digital As New PessoasDigitais.stuDIGITAL With {.PessoaID = pessoa, .MatriculaDigital = numero, .Dedo = 0, .Template = {1, 2, 3},
@@ -125,7 +109,7 @@ Public Class EquipamentosTelasTests
             d.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
             d.AoFim("delete from pessoas_digitais where pessoa_id = " & pessoa)
             d.AoFim("delete from configs where nome like 'EnviarReceber_%'")
-            Memoria(id).InsereRegistro(New stuDADOSOFFLINE With {.EquipamentoID = id, .EquipamentoCodigo = "1", .Matricula = numero, .Data = Today,
+            memoria.InsereRegistro(New stuDADOSOFFLINE With {.EquipamentoID = id, .EquipamentoCodigo = "1", .Matricula = numero, .Data = Today,
                                                                  .Hora = "08:00:00", .TipoRegistro = TiposRegistroAcesso.Entrada, .Funcao = 255, .Confirmado = True})
 
             Using frm As New frmENVIAR_RECEBER
@@ -143,9 +127,9 @@ Public Class EquipamentosTelasTests
                 frm.chkIGNORAR_BLOQUEADOS.Checked = True
                 frm.btnEXECUTAR.PerformClick()
 
-                Assert.InRange(Memoria(id).DataHora, Now.AddMinutes(-1), Now)
-                Assert.True(Memoria(id).Pessoas.ContainsKey(numero))
-                Assert.True(Memoria(id).Digitais.ContainsKey(numero & "-0"))
+                Assert.InRange(memoria.DataHora, Now.AddMinutes(-1), Now)
+                Assert.True(memoria.Pessoas.ContainsKey(numero))
+                Assert.True(memoria.Digitais.ContainsKey(numero & "-0"))
                 Assert.Equal(1L, Valor("select count(*) from eventos_acessos where equipamento_id = " & id & " and pessoa_id = " & pessoa))
                 Assert.Equal("True", d.Sessao.LerConfig("EnviarReceber_IgnorarBloqueados"))
 
@@ -166,11 +150,11 @@ Public Class EquipamentosTelasTests
     <Fact>
     Public Sub LiberaCatracaPeloServidorOnlineEMostraStatus()
         Using d As New Cenario
-            Sessao(d)
+            d.Telas()
             Dim sorteio As New Random
             Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
             Dim ipAnterior As String = d.Sessao.LerConfig("IPServidorOnline")
-            Dim id = Equipamento(d, TOPDATA, "on_line", True, "catraca", True)
+            Dim id = d.Equipamento("tipo", TOPDATA, "on_line", True, "catraca", True)
             d.AoFim("delete from liberacoes_manuais where equipamento_id = " & id)
             d.AoFim("delete from eventos_registros where equipamento_id = " & id)
             d.Sessao.SalvarConfig("IPServidorOnline", ip)
@@ -208,8 +192,8 @@ Public Class EquipamentosTelasTests
     <Fact>
     Public Sub CadastroAbreAsConfiguracoesDoModelo()
         Using d As New Cenario
-            Sessao(d)
-            Dim id = Equipamento(d, PRIMME)
+            d.Telas()
+            Dim id = d.Equipamento("tipo", PRIMME)
             Using frm As New frmEQUIPAMENTOS, dialogos As New Janelas
                 frm.Show()
                 frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = id).Cells("codigo")

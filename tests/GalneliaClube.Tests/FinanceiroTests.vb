@@ -1,79 +1,43 @@
 Imports Galnelia.Comum
 
-''' <summary>Receivables: monthly charges of the services, the financial check of the access, the refusals of a charge.</summary>
+''' <summary>Receivables: the financial check of the access, the refusals of a charge.</summary>
 Public Class FinanceiroTests
-
-    Private Function NovaPessoa() As Integer
-        Dim nome As String = Unico("Pessoa")
-        Executa("insert into pessoas (nome) values ('" & nome & "')")
-        Return CInt(Valor("select id from pessoas where nome = '" & nome & "'"))
-    End Function
-
-    <Fact>
-    Public Sub GerarContasCobraCadaServicoUmaVezNoMes()
-        Dim pessoa As Integer = NovaPessoa()
-        Dim servico As String = Unico("Natação")
-        Executa("insert into servicos (descricao, valor) values ('" & servico & "', 80)")
-        Dim servicoID As Integer = CInt(Valor("select id from servicos where descricao = '" & servico & "'"))
-        Executa("insert into pessoas_servicos (pessoa_id, servico_id) values (" & pessoa & ", " & servicoID & ")")
-        Try
-            Dim contas As New ContasReceber(NovaSessao())
-            contas.GerarContas()
-            contas.GerarContas()
-
-            Assert.Equal(1L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & pessoa & " and servico_id = " & servicoID & " and valor = 80 and not quitado")))
-        Finally
-            Executa("delete from contas_receber where pessoa_id = " & pessoa)
-            Executa("delete from pessoas_servicos where pessoa_id = " & pessoa)
-            Executa("delete from servicos where id = " & servicoID)
-            Executa("delete from pessoas where id = " & pessoa)
-        End Try
-    End Sub
 
     <Fact>
     Public Sub ConsultarAcessoRecusaQuemDeveAlemDaTolerancia()
-        Dim titular As Integer = NovaPessoa()
-        Dim dependente As Integer = NovaPessoa()
-        Executa("insert into pessoas_dependentes (pessoa_id, dependente_id) values (" & titular & ", " & dependente & ")")
-        Executa("insert into contas_receber (pessoa_id, vencimento, valor, quitado) values (" & titular & ", current_date - 5, 30, false)")
-        Dim sessao As Sessao = NovaSessao()
-        Dim contas As New ContasReceber(sessao)
-        Try
+        Using d As New Cenario
+            Dim titular = d.Pessoa(), dependente = d.Pessoa()
+            d.Liga("pessoas_dependentes", "pessoa_id, dependente_id", titular, dependente)
+            d.Conta(titular, Today.AddDays(-5), 30)
+            Dim contas As New ContasReceber(d.Sessao)
             Assert.True(contas.ConsultarAcesso(titular))
 
-            sessao.SalvarConfig(ContasReceber.CFG_CONSULTAR_FINANCEIRO_ACESSO, "True")
-            sessao.SalvarConfig(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "5")
+            d.Config(ContasReceber.CFG_CONSULTAR_FINANCEIRO_ACESSO, "True")
+            d.Config(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "5")
             Assert.True(contas.ConsultarAcesso(titular))
 
-            sessao.SalvarConfig(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "4")
+            d.Config(ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO, "4")
             Assert.False(contas.ConsultarAcesso(titular))
             Assert.False(contas.ConsultarAcesso(dependente))
-        Finally
-            Executa("delete from configs where nome in ('" & ContasReceber.CFG_CONSULTAR_FINANCEIRO_ACESSO & "', '" & ContasReceber.CFG_TOLERANCIA_DIAS_VENCIMENTO & "')")
-            Executa("delete from contas_receber where pessoa_id = " & titular)
-            Executa("delete from pessoas_dependentes where pessoa_id = " & titular)
-            Executa("delete from pessoas where id in (" & titular & ", " & dependente & ")")
-        End Try
+        End Using
     End Sub
 
     <Fact>
     Public Sub IncluirContaReceberRecusaPessoaValorEUsuario()
-        Dim pessoa As Integer = NovaPessoa()
-        Dim sessao As Sessao = NovaSessao()
-        Dim conta As New ContasReceber.stuCONTA_RECEBER With {.PessoaID = pessoa, .Valor = 0, .Vencimento = Today}
-        Try
-            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.ValorInvalido, New ContasReceber(sessao).IncluirContaReceber(conta, False))
+        Using d As New Cenario
+            Dim pessoa = d.Pessoa()
+            Dim conta As New ContasReceber.stuCONTA_RECEBER With {.PessoaID = pessoa, .Valor = 0, .Vencimento = Today}
+            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.ValorInvalido, New ContasReceber(d.Sessao).IncluirContaReceber(conta, False))
 
             conta.Valor = 10
-            sessao.DadosUsuario = New Usuarios.stuUSUARIOS
-            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.UsuarioNaoEncontrado, New ContasReceber(sessao).IncluirContaReceber(conta, False))
+            Dim semUsuario As Sessao = NovaSessao()
+            semUsuario.DadosUsuario = New Usuarios.stuUSUARIOS
+            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.UsuarioNaoEncontrado, New ContasReceber(semUsuario).IncluirContaReceber(conta, False))
 
             conta.PessoaID = CInt(Valor("select max(id) + 1000 from pessoas"))
-            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.PessoaIDInvalido, New ContasReceber(NovaSessao()).IncluirContaReceber(conta, False))
+            Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.PessoaIDInvalido, New ContasReceber(d.Sessao).IncluirContaReceber(conta, False))
             Assert.Equal(0L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & pessoa)))
-        Finally
-            Executa("delete from pessoas where id = " & pessoa)
-        End Try
+        End Using
     End Sub
 
 End Class

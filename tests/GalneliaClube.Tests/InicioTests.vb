@@ -33,6 +33,8 @@ Public Class InicioTests
         Assert.Contains("Database=" & NomeBanco, DLLSessao.ConexaoBancoDeDados)
         Assert.Equal("Clube.Net", DLLSessao.TituloAplicacao)
         Assert.Equal("Galnelia Clube.Net", NomePrograma)
+        ' Unregistered, the start counts one more run.
+        Assert.False(DLLSessao.EhSistemaRegistrado())
         Assert.Equal(antes + 1, CInt(Valor("select acessos from registro_sistema_config")))
         Assert.False(VerificaFormAberto("frmSPLASH"))
     End Sub

@@ -170,7 +170,7 @@ Public Class ManutencaoTests
     End Sub
 
     <Fact>
-    Public Sub ContasGeradasDosServicos()
+    Public Sub ContasGeradasDosServicosUmaVezNoMes()
         Using d As New Cenario
             DLLSessao = d.Sessao
             Dim p = d.Pessoa(), s = d.Novo("servicos", "descricao, valor", Unico("Natação"), 80)
@@ -181,8 +181,9 @@ Public Class ManutencaoTests
                 frm.Show()
                 frm.btnGERAR.PerformClick()
                 Assert.StartsWith("Geração de Contas a Receber concluída com êxito. Contas geradas: ", frm.lblMENSAGEM.Text)
+                frm.btnGERAR.PerformClick()
             End Using
-            Assert.Equal(1L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & p & " and servico_id = " & s)))
+            Assert.Equal(1L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & p & " and servico_id = " & s & " and valor = 80 and not quitado")))
         End Using
     End Sub
 End Class

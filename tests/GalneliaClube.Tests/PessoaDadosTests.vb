@@ -6,18 +6,24 @@ Imports Galnelia.ClubeWinforms
 ''' them, on a screen under Xvfb. Each test uses a classification and a level of its own.
 ''' </summary>
 Public Class PessoaDadosTests
-    Private ReadOnly mClassifID As Integer
-    Private ReadOnly mNivelID As Integer
+    Implements IDisposable
+
+    Private ReadOnly d As New Cenario
+    Private ReadOnly mClassifID As Integer = d.Novo("classificacoes", "descricao", Unico("Sócio"))
+    Private ReadOnly mNivelID As Integer = d.Novo("niveis", "descricao", Unico("Nível"))
     Private Shared ReadOnly mSorteio As New Random
 
     Public Sub New()
-        modPRINCIPAL.DLLSessao = NovaSessao()
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = Comum.TiposSistema.CONSUMO
-        Executa("insert into classificacoes (descricao) values ('" & Unico("Sócio") & "')")
-        mClassifID = CInt(Valor("select max(id) from classificacoes"))
-        Executa("insert into niveis (descricao) values ('" & Unico("Nível") & "')")
-        mNivelID = CInt(Valor("select max(id) from niveis"))
+        d.Telas()
+        ' The people the screen saves in this test's classification, and what it writes about them.
+        d.AoFim("delete from pessoas where classificacao_id = " & mClassifID)
+        For Each tabela In {"numeros_historico", "classificacao_historico", "pessoas_fotos", "pessoas_dependentes"}
+            d.AoFim("delete from " & tabela & " where pessoa_id in (select id from pessoas where classificacao_id = " & mClassifID & ")")
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
     End Sub
 
     Private Shared Function NovoNumero() As String
@@ -26,13 +32,9 @@ Public Class PessoaDadosTests
         End SyncLock
     End Function
 
-    ''' <summary>A person saved directly, to be found by the screen.</summary>
-    Private Function NovaPessoa(ByVal Nome As String, ByVal NIdentificador As String) As Integer
-        Dim pessoas As New Comum.Pessoas(modPRINCIPAL.DLLSessao)
-        Dim dados As New Comum.Pessoas.stuPESSOA With {.Nome = Nome, .NIdentificador = NIdentificador, .ClassificacaoID = mClassifID,
-            .EmpresaID = 1, .HorarioID = 1, .NivelID = mNivelID, .EstadoCivilID = Integer.MinValue}
-        Assert.Equal(Comum.Pessoas.ResultadoGravacaoPessoa.Sucesso, pessoas.IncluirPessoa(dados))
-        Return pessoas.RetornaUltimoID
+    ''' <summary>A person of this test's classification and level, to be found by the screen.</summary>
+    Private Function NovaPessoa(ByVal NIdentificador As String) As Integer
+        Return d.Pessoa("classificacao_id", mClassifID, "nivel_id", mNivelID, "n_identificador", NIdentificador)
     End Function
 
     ''' <summary>The record on screen, its Load run.</summary>
@@ -84,7 +86,7 @@ Public Class PessoaDadosTests
     <Fact>
     Public Sub Localiza_e_altera_pessoa()
         Dim numero As String = NovoNumero()
-        Dim id As Integer = NovaPessoa(Unico("Bruno"), numero)
+        Dim id As Integer = NovaPessoa(numero)
         Dim frm As frmPESSOA_DADOS = Ficha()
         frm.Carrega_dados(id)
         Assert.Equal(numero, frm.txtMATRICULA.Text)
@@ -101,7 +103,7 @@ Public Class PessoaDadosTests
     <Fact>
     Public Sub Numero_repetido_recusado()
         Dim numero As String = NovoNumero()
-        NovaPessoa(Unico("Carla"), numero)
+        NovaPessoa(numero)
         Dim frm As frmPESSOA_DADOS = Ficha()
         Preenche(frm, Unico("Outra Carla"), numero)
 
@@ -117,7 +119,7 @@ Public Class PessoaDadosTests
 
     <Fact>
     Public Sub Dependente_incluido_fica_ligado_ao_titular()
-        Dim titular As Integer = NovaPessoa(Unico("Titular"), NovoNumero())
+        Dim titular As Integer = NovaPessoa(NovoNumero())
         Dim nomeDependente As String = Unico("Dependente")
         Dim frm As frmPESSOA_DADOS = Ficha()
         frm.Carrega_dados(titular)
@@ -144,20 +146,15 @@ Public Class PessoaDadosTests
 
     <Fact>
     Public Sub Ficha_de_inscricao_com_os_dados_da_pessoa()
-        Dim anterior As String = modPRINCIPAL.DLLSessao.LerConfig("FichaInscricaoRTF")
-        modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")
-        Try
-            Dim nome As String = Unico("Diana")
-            Dim frm As frmPESSOA_DADOS = Ficha()
-            frm.Carrega_dados(NovaPessoa(nome, NovoNumero()))
+        d.Config("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")
+        Dim id As Integer = NovaPessoa(NovoNumero())
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        frm.Carrega_dados(id)
 
-            Using relatorio As New Janelas()
-                Janelas.Invoca(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked", Nothing, Nothing)
-                Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & nome & " - Clube"))
-            End Using
-            frm.Close()
-        Finally
-            modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", anterior)
-        End Try
+        Using relatorio As New Janelas()
+            Janelas.Invoca(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked", Nothing, Nothing)
+            Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & d.Nome(id) & " - Clube"))
+        End Using
+        frm.Close()
     End Sub
 End Class

@@ -17,9 +17,7 @@ Public Class PessoaDigitaisTests
     Private ReadOnly mPasta As String
 
     Public Sub New()
-        modPRINCIPAL.DLLSessao = c.Sessao
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = TiposSistema.CONSUMO
+        c.Telas()
         mPessoaID = c.Pessoa("n_identificador", mNumero)
         c.AoFim("delete from pessoas_digitais where pessoa_id = " & mPessoaID)
         ' The desk scanner is plugged in (its input folder is there), empty until a finger is put on it.
@@ -28,7 +26,7 @@ Public Class PessoaDigitaisTests
     End Sub
 
     Private Function NovoEquipamento(ByVal Tipo As Integer) As Integer
-        Dim id As Integer = c.Novo("equipamentos", "codigo, descricao, tipo", Unico("E"), "Digitais", Tipo)
+        Dim id As Integer = c.Equipamento("tipo", Tipo)
         c.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
         Return id
     End Function

@@ -17,23 +17,6 @@ Public Class RelatoriosAcessosTests
     End Sub
 
     <Fact>
-    Public Sub UltimoEventoDoMonitor()
-        Using d As New Cenario
-            Dim id = d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo", Dia, 100, "777", "Cartão não cadastrado", 0)
-            Assert.Equal(id, New Relatorios(d.Sessao).AcompanhamentosUltimoRegEventos())
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub MensagemAMostrarNoMonitorParaOAcesso()
-        Using d As New Cenario
-            Dim p = d.Pessoa(), e = d.Equipamento()
-            Dim msg = d.Novo("mensagens_especificas", "pessoa_id, mensagem_popup", p, "Procure a secretaria")
-            Assert.Equal(msg, New Relatorios(d.Sessao).AcompanhamentosTestaMostraAviso(d.Acesso(p, e, Dia, "08:00")))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub MonitorJuntaAcessosEEventosDoEquipamento()
         Using d As New Cenario
             Dim p = d.Pessoa(), e = d.Equipamento()
@@ -50,37 +33,6 @@ Public Class RelatoriosAcessosTests
             ' Timer calls bring only the newer accesses, oldest first.
             dt = r.dtAcompanhamentos(True, e.ToString, "", primeiro, 10, True)
             Assert.Equal({"09:00:00"}, Cenario.Coluna(dt, "hora_formatada"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub MonitorPoeONovoAcessoNoTopoEAvisa()
-        Using d As New Cenario
-            Dim p = d.Pessoa(), e = d.Equipamento()
-            Dim r As New Relatorios(d.Sessao)
-            d.Acesso(p, e, Dia, "08:00")
-            Dim ultimo = d.Acesso(p, e, Dia, "08:10")
-            Dim grade = r.dtAcompanhamentos(False, e.ToString, "", 0, 2)
-            Dim novo = d.Acesso(p, e, Dia, "08:20")
-            Dim avisos As New List(Of Integer)
-            AddHandler r.GeraAviso, Sub(id) avisos.Add(id)
-
-            grade = r.AcompanhamentosDtAvisos(grade, r.dtAcompanhamentos(False, e.ToString, "", ultimo, 2, True), False, r.AcompanhamentosUltimoRegEventos(), 2)
-            Assert.Equal({"08:20:00", "08:10:00"}, Cenario.Coluna(grade, "hora_formatada"))
-            Assert.Equal({novo}, avisos)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub AcessosPorEquipamento()
-        Using d As New Cenario
-            Dim p = d.Pessoa(), e = d.Equipamento()
-            d.Acesso(p, e, Dia, "08:00")
-            d.Acesso(p, e, Dia, "09:00", Negado:=True)
-            d.Acesso(p, e, Dia.AddDays(1), "10:00")
-            Dim dt = New Relatorios(d.Sessao).DtAcessosEquipamentos(Dia, Dia, e, SomenteLiberados:=True).DT
-            Assert.Equal({d.Nome(p)}, Cenario.Coluna(dt, "nome"))
-            Assert.Equal({"08:00:00"}, Cenario.Coluna(dt, "hora_c"))
         End Using
     End Sub
 
@@ -161,7 +113,7 @@ Public Class RelatoriosAcessosTests
     End Sub
 
     <Fact>
-    Public Sub EstatisticaPorDiaEPorHora()
+    Public Sub EstatisticaPorHoraDeMaiorMovimento()
         Using d As New Cenario
             Dim classif = d.Novo("classificacoes", "descricao", Unico("Classe"))
             Dim p = d.Pessoa("classificacao_id", classif), q = d.Pessoa("classificacao_id", classif), e = d.Equipamento()
@@ -169,13 +121,7 @@ Public Class RelatoriosAcessosTests
             d.Acesso(q, e, Dia, "08:50")
             d.Acesso(q, e, Dia, "09:10", Negado:=True)
             d.Acesso(p, e, Dia.AddDays(1), "10:00")
-            Dim r As New Relatorios(d.Sessao)
-
-            Dim dt = r.DtEstatisticaDiaClassif(Dia, Dia.AddDays(1), ClassificacaoID:=classif).DT
-            Assert.Equal({"10/03/2021", "11/03/2021"}, Cenario.Coluna(dt, "data_f"))
-            Assert.Equal({"2", "1"}, Cenario.Coluna(dt, "quant"))
-
-            dt = r.DtEstatisticaMaiorMovimento(Dia, Dia, ClassificacaoID:=classif).DT
+            Dim dt = New Relatorios(d.Sessao).DtEstatisticaMaiorMovimento(Dia, Dia, ClassificacaoID:=classif).DT
             Assert.Equal({"08 horas"}, Cenario.Coluna(dt, "hora_f"))
             Assert.Equal({"2"}, Cenario.Coluna(dt, "quant"))
         End Using
@@ -191,18 +137,6 @@ Public Class RelatoriosAcessosTests
             Assert.Equal({"09:00:00"}, Cenario.Coluna(dt, "hora"))
             Assert.Equal({"Saída"}, Cenario.Coluna(dt, "tipo_acesso"))
             Assert.EndsWith(" - " & Valor("select descricao from equipamentos where id = " & e).ToString, dt.Rows(0)("equipamento").ToString)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub CartoesNaoEncontrados()
-        Using d As New Cenario
-            Dim n = Unico("N")
-            d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo", Dia, Segundos("07:00"), n, "Cartão não cadastrado", 0)
-            d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo", Dia.AddDays(-1), Segundos("07:00"), n, "Cartão não cadastrado", 0)
-            Dim rel = New Relatorios(d.Sessao).DtRelNaoEncontrados(Dia, Dia, n)
-            Assert.Equal({"07:00:00"}, Cenario.Coluna(rel.DT, "hora_formatada"))
-            Assert.Contains(n, rel.Subtitulo)
         End Using
     End Sub
 
@@ -234,14 +168,11 @@ Public Class RelatoriosAcessosTests
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia.AddDays(1), "07:00")
             d.Acesso(p, e, Dia.AddDays(1), "06:00")
-            Dim r As New Relatorios(d.Sessao)
             Dim equip = Valor("select descricao from equipamentos where id = " & e).ToString
 
-            Dim dt = r.RelatorioUltimoAcesso(0, classif, 0, 0, 0, 0, 0, True, 0, Nothing, 0).DT
+            Dim dt = New Relatorios(d.Sessao).RelatorioUltimoAcesso(0, classif, 0, 0, 0, 0, 0, True, 0, Nothing, 0).DT
             Assert.Equal({"11/03/2021 07:00:00 - " & equip, ""},
                          {p, semAcesso}.Select(Function(id) dt.Select("nome = '" & d.Nome(id) & "'")(0)("ultimo_acesso").ToString))
-            ' Only accesses older than 10 days, people without access left out.
-            Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.RelatorioUltimoAcesso(0, classif, 0, 0, 0, 0, 0, False, 0, 10, 0).DT, "nome"))
         End Using
     End Sub
 

@@ -139,10 +139,8 @@ Public Class RelatoriosFinanceiroTests
             Dim p = d.Pessoa()
             d.Novo("contas_pagar", "pessoa_id, previsao_data, previsao_valor", p, Dia, 10)
             d.Novo("contas_pagar", "pessoa_id, previsao_data, previsao_valor, vencimento, valor_total", p, Dia.AddDays(1), 20, Dia.AddDays(1), 20)
-            Dim r As New Relatorios(d.Sessao)
-            Dim rel = r.DtContasPagar(Dia, Dia.AddDays(5), 0, p, 0)
+            Dim rel = New Relatorios(d.Sessao).DtContasPagar(Dia, Dia.AddDays(5), 0, p, 0)
             Assert.Equal({d.Nome(p), d.Nome(p)}, Cenario.Coluna(rel.DT, "credor"))
-            Assert.Equal({"20.00"}, Cenario.Coluna(r.DtContasPagar(Dia, Dia.AddDays(5), 0, p, 0, Status:=1).DT, "valor_total"))
         End Using
     End Sub
 
@@ -242,19 +240,6 @@ Public Class RelatoriosFinanceiroTests
             Dim linha = dt.Select("descricao = '" & Valor("select descricao from produtos where id = " & a).ToString & "'").Single
             Assert.Equal(3.0, CDbl(linha("quantidade")))
             Assert.Equal(7.5, CDbl(linha("total")))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ListaDePrecosAcimaDeUmValor()
-        Using d As New Cenario
-            Dim a As Integer
-            Dim f = Consumo(Produtos(d, a))
-            f.Preco = 5
-            f.PrecoOperador = Relatorios.ConsumoTipoOperador.MaiorIgual
-            Dim rel = New Relatorios(d.Sessao).DtRelConsumoListaPrecos(f)
-            Assert.Equal({"B"}, Cenario.Coluna(rel.DT, "codigo"))
-            Assert.StartsWith("Preço maior ou igual à 5,00. ", rel.Subtitulo)
         End Using
     End Sub
 

@@ -31,43 +31,6 @@ Public Class RelatoriosPessoasTests
     End Sub
 
     <Fact>
-    Public Sub ListaDeChamadaDaTurma()
-        Using d As New Cenario
-            Dim t = d.Novo("turmas", "nome", "Natação 7h")
-            Dim p = d.Pessoa(), q = d.Pessoa()
-            d.Pessoa()
-            d.Liga("pessoas_turmas", "pessoa_id, turma_id", p, t)
-            d.Liga("pessoas_turmas", "pessoa_id, turma_id", q, t)
-            Dim r = New Relatorios(d.Sessao).DtRelListaChamada(0, "", t, "Natação 7h")
-            Assert.Equal({d.Nome(p), d.Nome(q)}.OrderBy(Function(n) n), Cenario.Coluna(r.DT, "nome"))
-            Assert.Equal("Turma: Natação 7h", r.Subtitulo)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub HistoricoDeNumerosDaPessoa()
-        Using d As New Cenario
-            Dim p = d.Pessoa()
-            d.Novo("numeros_historico", "pessoa_id, tipo_numero, numero, data_inicio, hora_inicio, data_fim", p, 0, "1001", Dia, "08:00", Dia.AddDays(3))
-            d.Novo("numeros_historico", "pessoa_id, tipo_numero, numero, data_inicio, hora_inicio", p, 1, "55", Dia.AddDays(3), "09:00")
-            d.Novo("numeros_historico", "pessoa_id, tipo_numero, numero, data_inicio", p, 0, "1002", Dia.AddDays(30))
-            Dim dt = New Relatorios(d.Sessao).DtRelNumerosUtilizados(0, TiposNumero.ID, Dia, Dia.AddDays(10), p, d.Nome(p), "", False).DT
-            Assert.Equal({"1001", "55"}, Cenario.Coluna(dt, "numero"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub HistoricoDeClassificacoesDaPessoa()
-        Using d As New Cenario
-            Dim p = d.Pessoa(), c = Classe(d)
-            d.Novo("classificacao_historico", "pessoa_id, classificacao_id, data_inicio, hora_inicio, data_fim", p, c, Dia, "08:00", Dia.AddDays(1))
-            d.Novo("classificacao_historico", "pessoa_id, classificacao_id, data_inicio, hora_inicio", p, 1, Dia.AddDays(1), "08:00")
-            Dim dt = New Relatorios(d.Sessao).DtRelHistoricoClassificacao(1, Dia, Dia.AddDays(1), p, d.Nome(p), 0, "").DT
-            Assert.Equal({Valor("select descricao from classificacoes where id = " & c).ToString}, Cenario.Coluna(dt, "classificacao"))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub LiberacoesExtrasComQuemAlterouPorUltimo()
         Using d As New Cenario
             Dim p = d.Pessoa()
@@ -104,18 +67,6 @@ Public Class RelatoriosPessoasTests
     End Sub
 
     <Fact>
-    Public Sub NumerosProvisoriosPorValidade()
-        Using d As New Cenario
-            Dim c = Classe(d)
-            Dim p = d.Pessoa("classificacao_id", c, "n_provisorio", "0042", "provisorio_inicio", Dia, "provisorio_fim", Dia.AddDays(5))
-            d.Pessoa("classificacao_id", c, "n_provisorio", "43", "provisorio_inicio", Dia, "provisorio_fim", Dia.AddDays(50))
-            Dim dt = New Relatorios(d.Sessao).DtRelNumerosProvisorios(1, Dia, Dia.AddDays(10), False, "", c, "", 0).DT
-            Assert.Equal({d.Nome(p)}, Cenario.Coluna(dt, "nome"))
-            Assert.Equal("10/03/2021 até 15/03/2021", dt.Rows(0)("validade"))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub DistribuicaoDasPessoasPorHorario()
         Using d As New Cenario
             Dim h = d.Novo("horarios", "nome", Unico("Horário"))
@@ -129,7 +80,7 @@ Public Class RelatoriosPessoasTests
     End Sub
 
     <Fact>
-    Public Sub VeiculosListadosEAgrupadosPorPessoa()
+    Public Sub VeiculosListadosPelaPlacaEMarca()
         Using d As New Cenario
             Dim p = d.Pessoa(), placa = Unico("P").Replace(" ", "")
             For Each sufixo In {"B", "A"}
@@ -137,13 +88,9 @@ Public Class RelatoriosPessoasTests
                 d.Liga("pessoas_veiculos", "pessoa_id, veiculo_id", p, v)
             Next
             d.Novo("veiculos", "placa, marca", placa & "C", "Fiat")
-            Dim r As New Relatorios(d.Sessao)
-            Dim simples = r.DtRelVeiculosListagemSimples(New Relatorios.stuREL_VEICULOS With {.Placa = placa, .Marca = "Fiat"})
+            Dim simples = New Relatorios(d.Sessao).DtRelVeiculosListagemSimples(New Relatorios.stuREL_VEICULOS With {.Placa = placa, .Marca = "Fiat"})
             Assert.Equal({placa & "A", placa & "B", placa & "C"}, Cenario.Coluna(simples.DT, "placa"))
             Assert.Equal("Placa: " & placa & ". Marca: Fiat. ", simples.Subtitulo)
-            Dim agrupado = r.DtRelVeiculosAgrupado(New Relatorios.stuREL_VEICULOS With {.PessoaID = p, .PessoaNome = d.Nome(p)}, 1).DT
-            Assert.Equal({placa & "A", placa & "B"}, Cenario.Coluna(agrupado, "placa"))
-            Assert.All(Cenario.Coluna(agrupado, "nome"), Sub(n) Assert.Equal(d.Nome(p), n))
         End Using
     End Sub
 

@@ -131,6 +131,7 @@ Public Class RelatoriosTelasTests
         Using d As New Cenario, frm = Tela(Of frmREL_NUMEROS_NAO_ENCONTRADOS)(d)
             Dim n = Unico("N")
             d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo", Dia, Segundos("07:00"), n, "Cartão não cadastrado", 0)
+            d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo", Dia.AddDays(-1), Segundos("08:00"), n, "Cartão não cadastrado", 0)
             Periodo(frm.mskDATA_INI, frm.mskDATA_FIM, Dia, Dia)
             frm.txtNUMERO.Text = n
             Assert.Equal({n}, Cenario.Coluna(Relatorio(frm), "n_identificador"))
