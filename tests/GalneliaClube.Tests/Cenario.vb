@@ -14,6 +14,7 @@ Public Class Cenario
     Public ReadOnly Nome As New Dictionary(Of Integer, String)
     Private ReadOnly limpeza As New Stack(Of String)
     Private ReadOnly cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+    Private servidor As Galnelia.Clube.ComunicacaoOnline
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
@@ -98,6 +99,21 @@ Public Class Cenario
         Sessao.TipoSistema = TiposSistema.CONSUMO
     End Sub
 
+    ''' <summary>
+    ''' Starts the online access server (Iniciar(0)) on an address of its own in the loopback range, so that its fixed
+    ''' port is free whatever other test runs on this machine do; returns the address. Stopped, and the address
+    ''' saved before put back, on Dispose.
+    ''' </summary>
+    Public Function ServidorOnline() As String
+        Dim sorteio As New Random
+        Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
+        limpeza.Push("update configs set valor = " & L(Sessao.LerConfig("IPServidorOnline")) & " where nome = 'IPServidorOnline'")
+        Sessao.SalvarConfig("IPServidorOnline", ip)
+        servidor = New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
+        Assert.True(servidor.Iniciar(0))
+        Return ip
+    End Function
+
     Public Sub Config(ByVal NomeConfig As String, ByVal ValorConfig As String)
         limpeza.Push("delete from configs where nome = " & L(NomeConfig))
         Sessao.SalvarConfig(NomeConfig, ValorConfig)
@@ -117,6 +133,7 @@ Public Class Cenario
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If servidor IsNot Nothing Then servidor.Finalizar(0)
         While limpeza.Count > 0
             Executa(limpeza.Pop())
         End While

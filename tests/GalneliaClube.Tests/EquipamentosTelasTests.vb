@@ -151,41 +151,29 @@ Public Class EquipamentosTelasTests
     Public Sub LiberaCatracaPeloServidorOnlineEMostraStatus()
         Using d As New Cenario
             d.Telas()
-            Dim sorteio As New Random
-            Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
-            Dim ipAnterior As String = d.Sessao.LerConfig("IPServidorOnline")
             Dim id = d.Equipamento("tipo", TOPDATA, "on_line", True, "catraca", True)
             d.AoFim("delete from liberacoes_manuais where equipamento_id = " & id)
-            d.AoFim("delete from eventos_registros where equipamento_id = " & id)
-            d.Sessao.SalvarConfig("IPServidorOnline", ip)
+            d.ServidorOnline()
 
-            Dim servidor As New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
-            Try
-                Assert.True(servidor.Iniciar(0))
+            Using frm As New frmLIBERA_CATRACA, dialogos As New Janelas
+                frm.Show()
+                frm.btnLIBERAR.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
 
-                Using frm As New frmLIBERA_CATRACA, dialogos As New Janelas
-                    frm.Show()
-                    frm.btnLIBERAR.PerformClick()
-                    Assert.Contains(dialogos.Textos, Function(t) t.Contains("Nenhum equipamento foi selecionado"))
+                Janelas.Marca(frm.lstEQUIPAMENTOS, id)
+                frm.rbtLIBERA_UM_ACESSO.Checked = True
+                frm.btnLIBERAR.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("Acesso liberado com sucesso"))
+            End Using
+            Assert.Equal(CInt(LiberacoesManuais.TipoLiberacao.Unica), Valor("select tipo_liberacao from liberacoes_manuais where equipamento_id = " & id))
 
-                    Janelas.Marca(frm.lstEQUIPAMENTOS, id)
-                    frm.rbtLIBERA_UM_ACESSO.Checked = True
-                    frm.btnLIBERAR.PerformClick()
-                    Assert.Contains(dialogos.Textos, Function(t) t.Contains("Acesso liberado com sucesso"))
-                End Using
-                Assert.Equal(CInt(LiberacoesManuais.TipoLiberacao.Unica), Valor("select tipo_liberacao from liberacoes_manuais where equipamento_id = " & id))
-
-                Using frm As New frmSTATUS_COMUNICACAO
-                    frm.Show()
-                    Assert.EndsWith("em execução", frm.lblSERVIDOR.Text)
-                    Dim linha = Grade(frm.dgvEQUIPAMENTOS).Select("Código = '" & CStr(Valor("select codigo from equipamentos where id = " & id)) & "'").Single
-                    Assert.True(CBool(linha("Conectado")))
-                    Assert.False(CBool(linha("Comunicando")))
-                End Using
-            Finally
-                servidor.Finalizar(0)
-                d.Sessao.SalvarConfig("IPServidorOnline", ipAnterior)
-            End Try
+            Using frm As New frmSTATUS_COMUNICACAO
+                frm.Show()
+                Assert.EndsWith("em execução", frm.lblSERVIDOR.Text)
+                Dim linha = Grade(frm.dgvEQUIPAMENTOS).Select("Código = '" & CStr(Valor("select codigo from equipamentos where id = " & id)) & "'").Single
+                Assert.True(CBool(linha("Conectado")))
+                Assert.False(CBool(linha("Comunicando")))
+            End Using
         End Using
     End Sub
 

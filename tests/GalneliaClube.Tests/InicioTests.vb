@@ -94,45 +94,46 @@ Public Class InicioTests
 
     <Fact>
     Public Sub TarefaNaoExecutadaViraAvisoUmaVezAteSerLida()
-        DLLSessao = NovaSessao()
-        Dim obs As String = Unico("tarefa")
-        Executa("insert into agenda_tarefas (tipo_momento, hora, tipo_tarefa, obs) values (0, '00:00', 1, '" & obs & "')")
-        Dim id As Integer = CInt(Valor("select id from agenda_tarefas where obs = '" & obs & "'"))
-        Dim pendente = Function() New AvisoTarefa(DLLSessao).RetornarAvisosPendentes().Select("id = " & id & " and tipoTarefa = 1")
+        Using d As New Cenario
+            DLLSessao = d.Sessao
+            Dim id = d.Novo("agenda_tarefas", "tipo_momento, hora, tipo_tarefa, obs", 0, "00:00", 1, Unico("tarefa"))
+            Dim pendente = Function() New AvisoTarefa(DLLSessao).RetornarAvisosPendentes().Select("id = " & id & " and tipoTarefa = 1")
 
-        Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
-        Assert.Equal("Tarefa não executada", pendente()(0)("resultado"))
+            Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
+            Assert.Equal("Tarefa não executada", pendente()(0)("resultado"))
 
-        Using aviso As New frmAVISO_TAREFAS
-            aviso.CarregarDados(New AvisoTarefa(DLLSessao).RetornarAvisosPendentes())
-            aviso.Show()
-            aviso.chkNAOEXIBIRNOVAMENTE.Checked = True
-            aviso.btnFECHAR.PerformClick()
+            Using aviso As New frmAVISO_TAREFAS
+                aviso.CarregarDados(New AvisoTarefa(DLLSessao).RetornarAvisosPendentes())
+                aviso.Show()
+                aviso.chkNAOEXIBIRNOVAMENTE.Checked = True
+                aviso.btnFECHAR.PerformClick()
+            End Using
+            Assert.Empty(pendente())
+
+            Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
+            Assert.Empty(pendente())
         End Using
-        Assert.Empty(pendente())
-
-        Call New AgendaTarefas(DLLSessao).AtualizarTarefasNaoExecutadas()
-        Assert.Empty(pendente())
-        Executa("delete from agenda_tarefas where id = " & id)
     End Sub
 
     <Fact>
     Public Sub BuscaDePessoaSemVisitantesAchaPeloNomeEDevolveAEscolhida()
-        DLLSessao = NovaSessao()
-        Dim nome As String = Unico("Pessoa busca")
-        Executa("insert into pessoas (nome, classificacao_id) values ('" & nome & " visitante', 1), ('" & nome & " sócio', 2)")
+        Using d As New Cenario
+            DLLSessao = d.Sessao
+            Dim nome As String = Unico("Pessoa busca")
+            d.Pessoa("nome", nome & " visitante", "classificacao_id", 1)
+            Dim socio = d.Pessoa("nome", nome & " sócio", "classificacao_id", 2)
 
-        Using busca As New frmPESSOA_BUSCA
-            busca.SemVisitantes = True
-            busca.Show()
-            busca.txtBUSCA.Text = nome.ToLower
-            busca.btnPROCURAR.PerformClick()
+            Using busca As New frmPESSOA_BUSCA
+                busca.SemVisitantes = True
+                busca.Show()
+                busca.txtBUSCA.Text = nome.ToLower
+                busca.btnPROCURAR.PerformClick()
 
-            Assert.Equal(1, busca.dgvGRADE.Rows.Count)
-            Assert.Equal(nome & " sócio", busca.dgvGRADE.Rows(0).Cells("nome").Value)
-            busca.btnOK.PerformClick()
-            Assert.Equal(CInt(Valor("select id from pessoas where nome = '" & nome & " sócio'")), busca.PESSOA_ID)
+                Assert.Equal(1, busca.dgvGRADE.Rows.Count)
+                Assert.Equal(nome & " sócio", busca.dgvGRADE.Rows(0).Cells("nome").Value)
+                busca.btnOK.PerformClick()
+                Assert.Equal(socio, busca.PESSOA_ID)
+            End Using
         End Using
-        Executa("delete from pessoas where nome like '" & nome & "%'")
     End Sub
 End Class
