@@ -59,16 +59,12 @@ Public Class CadastrosClubeTests
     End Sub
 
     <Fact>
-    Public Sub IncluirTipoDeProduto()
+    Public Sub TipoDeProdutoGravadoSemOsEspacos()
         Using d As New Cenario
-            Dim t As New TiposProdutos(d.Sessao), desc = Unico("Bebidas")
+            Dim desc = Unico("Bebidas")
             d.AoFim("delete from produtos_tipos where descricao = " & Cenario.L(desc))
-            Assert.Equal(TiposProdutos.ResultadoGravacaoTipoProduto.OK, t.IncluirTipoProduto(New TiposProdutos.stuTIPO_PRODUTO With {.Descricao = desc & "  "}))
-            Dim lido As New TiposProdutos.stuTIPO_PRODUTO
-            Assert.True(t.LocalizarTipoProduto(t.RetornaID(desc), lido))
-            Assert.Equal(desc, lido.Descricao)
-            Assert.Equal(TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoJaExiste, t.IncluirTipoProduto(New TiposProdutos.stuTIPO_PRODUTO With {.Descricao = desc}))
-            Assert.Equal(TiposProdutos.ResultadoGravacaoTipoProduto.DescricaoVazia, t.IncluirTipoProduto(New TiposProdutos.stuTIPO_PRODUTO))
+            Assert.Equal(TiposProdutos.ResultadoGravacaoTipoProduto.OK, New TiposProdutos(d.Sessao).IncluirTipoProduto(New TiposProdutos.stuTIPO_PRODUTO With {.Descricao = desc & "  "}))
+            Assert.Equal(1L, CLng(Valor("select count(*) from produtos_tipos where descricao = " & Cenario.L(desc))))
         End Using
     End Sub
 

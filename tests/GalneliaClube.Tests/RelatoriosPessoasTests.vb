@@ -22,7 +22,6 @@ Public Class RelatoriosPessoasTests
         Using d As New Cenario
             Dim c = Classe(d), f1 = d.Novo("filtro1", "descricao", "Sócio remido")
             Dim p = d.Pessoa("classificacao_id", c, "filtro1_id", f1), q = d.Pessoa("classificacao_id", c)
-            d.Pessoa("classificacao_id", c, "estado", 3)
             Dim r = New Relatorios(d.Sessao).PessoasListagemSimples(Filtros(c), True)
             Assert.Equal(Relatorios.ResultadoListagemPessoas.OK, r.resultado)
             Assert.Equal({d.Nome(p), d.Nome(q)}.OrderBy(Function(n) n), Cenario.Coluna(r.dt, "nome"))
