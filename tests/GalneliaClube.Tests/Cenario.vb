@@ -60,6 +60,10 @@ Public Class Cenario
         Return id
     End Function
 
+    Public Function Classificacao() As Integer
+        Return Novo("classificacoes", "descricao", Unico("Classe"))
+    End Function
+
     ''' <summary>A device with a unique code; Extras: column, value pairs. The accesses and events the program writes for it go too.</summary>
     Public Function Equipamento(ByVal ParamArray Extras() As Object) As Integer
         Dim id As Integer = NovoCom("equipamentos", "codigo, descricao", {Unico("E"), Unico("Equipamento")}, Extras)

@@ -15,7 +15,7 @@ Public Class ConfigEspeciaisTests
         For Each t In Tabelas : Executa("create table " & copia & t & " as select * from " & t) : Next
         Using d As New Cenario
             DLLSessao = d.Sessao
-            Dim classif As Integer = d.Novo("classificacoes", "descricao", Unico("Sócio"))
+            Dim classif As Integer = d.Classificacao()
             Dim nomeFiltro As String = Unico("Setores")
             Try
                 Executa("insert into config_telas_pessoas (classificacao_id, cor_fundo_tela, bloqueia_filtro2) values (" & classif & ", -16776961, true)")

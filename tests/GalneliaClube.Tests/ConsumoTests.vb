@@ -10,7 +10,7 @@ Public Class ConsumoTests
 
     ''' <summary>A member (a classification of its own, not the visitors') with a number; Extras: column, value pairs.</summary>
     Private Shared Function Socio(ByVal d As Cenario, ByVal ParamArray Extras() As Object) As Integer
-        Dim classif As Integer = d.Novo("classificacoes", "descricao", Unico("Sócio"))
+        Dim classif As Integer = d.Classificacao()
         Dim p As Integer = d.Pessoa({"classificacao_id", classif, "n_identificador", Unico("").Trim}.Concat(Extras).ToArray)
         d.AoFim("delete from contas_receber_pagtos where conta_receber_id in (select id from contas_receber where pessoa_id = " & p & ")")
         d.AoFim("delete from contas_receber where pessoa_id = " & p)

@@ -146,9 +146,8 @@ Public Class ManutencaoTests
         Using d As New Cenario
             DLLSessao = d.Sessao
             Dim codigo = (CInt(Valor("select coalesce(max(id), 0) from equipamentos")) + 700000).ToString
-            Dim e = d.Novo("equipamentos", "codigo, descricao", codigo, Unico("Equipamento"))
+            Dim e = d.Equipamento("codigo", codigo)
             Dim n = Unico("N").Replace(" ", ""), p = d.Pessoa("n_identificador", n)
-            d.AoFim("delete from eventos_acessos where equipamento_id = " & e)
             d.AoFim("delete from configs where nome = 'ImpRegRenomear'")
             Dim dia = Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
             Dim arquivo = ArquivoTemporario(n & ";" & dia & ";08:00:00;entrada;0" & codigo, n & ";" & dia & ";17:30:00;saida;" & codigo, "linha fora do layout")

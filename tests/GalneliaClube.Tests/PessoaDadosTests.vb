@@ -9,7 +9,7 @@ Public Class PessoaDadosTests
     Implements IDisposable
 
     Private ReadOnly d As New Cenario
-    Private ReadOnly mClassifID As Integer = d.Novo("classificacoes", "descricao", Unico("Sócio"))
+    Private ReadOnly mClassifID As Integer = d.Classificacao()
     Private ReadOnly mNivelID As Integer = d.Novo("niveis", "descricao", Unico("Nível"))
     Private Shared ReadOnly mSorteio As New Random
 

@@ -10,7 +10,7 @@ Public Class RegrasRelatoriosTests
     <Fact>
     Public Sub RestricoesDoUsuarioLimitamOsRelatorios()
         Using d As New Cenario
-            Dim c1 = d.Novo("classificacoes", "descricao", Unico("Classe")), c2 = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim c1 = d.Classificacao(), c2 = d.Classificacao()
             Dim e1 = d.Equipamento(), e2 = d.Equipamento()
             Dim p = d.Pessoa("classificacao_id", c1), outraClasse = d.Pessoa("classificacao_id", c2)
             Dim outraEmpresa = d.Pessoa("classificacao_id", c1, "empresa_id", d.Novo("empresas", "nome", Unico("Empresa")))
@@ -42,7 +42,7 @@ Public Class RegrasRelatoriosTests
     <Fact>
     Public Sub DatasDosFiltrosDePessoasValidadas()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim c = d.Classificacao()
             Dim dentro = d.Pessoa("classificacao_id", c, "validade_data_ini", Dia, "validade_data_fim", Dia.AddDays(10))
             d.Pessoa("classificacao_id", c, "validade_data_ini", Dia, "validade_data_fim", Dia.AddDays(40))
             Dim r As New Relatorios(d.Sessao)
@@ -69,7 +69,7 @@ Public Class RegrasRelatoriosTests
     <Fact>
     Public Sub PessoasDesligadasSoAparecemQuandoPedidas()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe")), e = d.Equipamento()
+            Dim c = d.Classificacao(), e = d.Equipamento()
             Dim ativa = d.Pessoa("classificacao_id", c), desligada = d.Pessoa("classificacao_id", c, "estado", 3)
             For Each p In {ativa, desligada}
                 d.Acesso(p, e, Dia, "08:00")

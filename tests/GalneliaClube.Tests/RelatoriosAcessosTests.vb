@@ -115,7 +115,7 @@ Public Class RelatoriosAcessosTests
     <Fact>
     Public Sub EstatisticaPorHoraDeMaiorMovimento()
         Using d As New Cenario
-            Dim classif = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim classif = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", classif), q = d.Pessoa("classificacao_id", classif), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:10")
             d.Acesso(q, e, Dia, "08:50")
@@ -143,7 +143,7 @@ Public Class RelatoriosAcessosTests
     <Fact>
     Public Sub ResumoDeAcessosContaTempoEQuemFaltou()
         Using d As New Cenario
-            Dim classif = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim classif = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", classif), faltou = d.Pessoa("classificacao_id", classif), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia, "11:30")
@@ -163,7 +163,7 @@ Public Class RelatoriosAcessosTests
     <Fact>
     Public Sub UltimoAcessoDeCadaPessoa()
         Using d As New Cenario
-            Dim classif = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim classif = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", classif), semAcesso = d.Pessoa("classificacao_id", classif), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia.AddDays(1), "07:00")

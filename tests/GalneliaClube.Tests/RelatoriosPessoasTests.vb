@@ -13,14 +13,10 @@ Public Class RelatoriosPessoasTests
             .aniversario_ini = "__/__", .aniversario_fim = "__/__"}
     End Function
 
-    Private Shared Function Classe(ByVal d As Cenario) As Integer
-        Return d.Novo("classificacoes", "descricao", Unico("Classe"))
-    End Function
-
     <Fact>
     Public Sub ListagemSimplesComOsFiltrosDaPessoa()
         Using d As New Cenario
-            Dim c = Classe(d), f1 = d.Novo("filtro1", "descricao", "Sócio remido")
+            Dim c = d.Classificacao(), f1 = d.Novo("filtro1", "descricao", "Sócio remido")
             Dim p = d.Pessoa("classificacao_id", c, "filtro1_id", f1), q = d.Pessoa("classificacao_id", c)
             Dim r = New Relatorios(d.Sessao).PessoasListagemSimples(Filtros(c), True)
             Assert.Equal(Relatorios.ResultadoListagemPessoas.OK, r.resultado)
@@ -96,7 +92,7 @@ Public Class RelatoriosPessoasTests
     <Fact>
     Public Sub FichaDeInscricaoPreencheOModelo()
         Using d As New Cenario
-            Dim c = Classe(d)
+            Dim c = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", c, "cidade", "Campinas", "nome_mae", "Maria")
             Dim r As New Relatorios(d.Sessao)
             Assert.Equal(Relatorios.ResultadoListagemPessoas.FalhaAoAcessarRTF, r.DtRelFichaInscricao(Filtros(), p).resultado)
@@ -109,7 +105,7 @@ Public Class RelatoriosPessoasTests
     <Fact>
     Public Sub AniversariantesDoPeriodoComIdade()
         Using d As New Cenario
-            Dim c = Classe(d)
+            Dim c = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", c, "nascimento", #3/15/1990#)
             d.Pessoa("classificacao_id", c, "nascimento", #4/20/1990#)
             d.Pessoa("classificacao_id", c)
@@ -126,7 +122,7 @@ Public Class RelatoriosPessoasTests
     <Fact>
     Public Sub FichaCadastralComPerguntasAdicionais()
         Using d As New Cenario
-            Dim c = Classe(d)
+            Dim c = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", c, "endereco", "Rua A, 10")
             Dim pergunta = d.Novo("perguntas_adicionais", "descricao, grupo, ordem", "Pratica esportes?", "Saúde", 1)
             d.Liga("pessoas_respostas", "pessoa_id, pergunta_id, resposta", p, pergunta, "Sim")
@@ -156,7 +152,7 @@ Public Class RelatoriosPessoasTests
     <Fact>
     Public Sub TitularesEDependentesComTotais()
         Using d As New Cenario
-            Dim c = Classe(d)
+            Dim c = d.Classificacao()
             Dim t = d.Pessoa("classificacao_id", c), d1 = d.Pessoa(), d2 = d.Pessoa(), desligado = d.Pessoa("estado", 3)
             For Each dep In {d1, d2, desligado}
                 d.Liga("pessoas_dependentes", "pessoa_id, dependente_id", t, dep)

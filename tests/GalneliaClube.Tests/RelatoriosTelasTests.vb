@@ -92,7 +92,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub EstatisticaDaClassificacaoPorDia()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe")), e = d.Equipamento()
+            Dim c = d.Classificacao(), e = d.Equipamento()
             d.Acesso(d.Pessoa("classificacao_id", c), e, Dia, "08:10")
             d.Acesso(d.Pessoa("classificacao_id", c), e, Dia.AddDays(1), "08:50")
             Using frm = Tela(Of frmESTATISTICAS)(d)
@@ -106,7 +106,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub ListagemDePessoasDaClassificacao()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim c = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", c), q = d.Pessoa("classificacao_id", c)
             Using frm = Tela(Of frmREL_PESSOAS)(d)
                 frm.cboCLASSIFICACAO.SelectedValue = c
@@ -166,7 +166,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub HistoricoDeClassificacoesDaPessoa()
         Using d As New Cenario
-            Dim p = d.Pessoa(), c = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim p = d.Pessoa(), c = d.Classificacao()
             d.Novo("classificacao_historico", "pessoa_id, classificacao_id, data_inicio, hora_inicio", p, c, Dia, "08:00")
             d.Novo("classificacao_historico", "pessoa_id, classificacao_id, data_inicio, hora_inicio", d.Pessoa(), c, Dia, "08:00")
             Using frm = Tela(Of frmREL_HISTORICO_CLASSIF)(d)
@@ -223,7 +223,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub ResumoDeAcessosComOTempoDeTodos()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe")), e = d.Equipamento()
+            Dim c = d.Classificacao(), e = d.Equipamento()
             Dim p = d.Pessoa("classificacao_id", c), faltou = d.Pessoa("classificacao_id", c)
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia, "11:30")
@@ -241,7 +241,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub NumerosProvisoriosVencendoNoPeriodo()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe"))
+            Dim c = d.Classificacao()
             Dim p = d.Pessoa("classificacao_id", c, "n_provisorio", "0042", "provisorio_inicio", Dia, "provisorio_fim", Dia.AddDays(5))
             d.Pessoa("classificacao_id", c, "n_provisorio", "43", "provisorio_inicio", Dia, "provisorio_fim", Dia.AddDays(50))
             Using frm = Tela(Of frmREL_NUMEROS_PROVISORIOS)(d)
@@ -343,7 +343,7 @@ Public Class RelatoriosTelasTests
     <Fact>
     Public Sub UltimoAcessoHaMaisDeDezDias()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classe")), e = d.Equipamento()
+            Dim c = d.Classificacao(), e = d.Equipamento()
             Dim p = d.Pessoa("classificacao_id", c)
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(d.Pessoa("classificacao_id", c), e, Today, "00:00")

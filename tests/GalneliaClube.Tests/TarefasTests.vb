@@ -56,8 +56,7 @@ Public Class TarefasTests
             d.Config("Email_Endereco_Origem", "clube@clube.teste")
             ' 6 a punch file, of a person who so comes
             Dim codigo As String = Unico("E").Replace(" ", ""), matricula As String = Unico("M").Replace(" ", "")
-            Dim equip = d.Novo("equipamentos", "codigo, descricao, tipo, versao_epron", codigo, "Relógio", HENRY7X, 7)
-            d.AoFim("delete from eventos_acessos where equipamento_id = " & equip)
+            Dim equip = d.Equipamento("codigo", codigo, "tipo", HENRY7X, "versao_epron", 7)
             Dim batidas As String = IO.Path.Combine(pasta, "batidas.txt"), frequente = d.Pessoa("n_identificador", matricula)
             IO.File.WriteAllText(batidas, matricula & ";" & Today.ToString("dd/MM/yyyy") & ";08:00:00;entrada;" & codigo & vbLf)
             ' 2 clean-up, last: who has not come in 30 days is switched off

@@ -73,8 +73,8 @@ Public Class VisualizadorTests
     <Fact>
     Public Sub CorDaClassificacaoNoVisualizador()
         Using d As New Cenario
-            Dim c = d.Novo("classificacoes", "descricao", Unico("Classif"))
-            Dim semTela = d.Novo("classificacoes", "descricao", Unico("Classif"))
+            Dim c = d.Classificacao()
+            Dim semTela = d.Classificacao()
             d.Liga("config_telas_pessoas", "classificacao_id, cor_fundo_tela", c, Drawing.Color.LightGreen.ToArgb)
 
             ' VerificaCorTela
