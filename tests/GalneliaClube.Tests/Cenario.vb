@@ -14,6 +14,7 @@ Public Class Cenario
     Public ReadOnly Nome As New Dictionary(Of Integer, String)
     Private ReadOnly limpeza As New Stack(Of String)
     Private ReadOnly cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+    Private servidor As Galnelia.Clube.ComunicacaoOnline
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
@@ -59,8 +60,16 @@ Public Class Cenario
         Return id
     End Function
 
-    Public Function Equipamento() As Integer
-        Return Novo("equipamentos", "codigo, descricao", Unico("E"), Unico("Equipamento"))
+    Public Function Classificacao() As Integer
+        Return Novo("classificacoes", "descricao", Unico("Classe"))
+    End Function
+
+    ''' <summary>A device with a unique code; Extras: column, value pairs. The accesses and events the program writes for it go too.</summary>
+    Public Function Equipamento(ByVal ParamArray Extras() As Object) As Integer
+        Dim id As Integer = NovoCom("equipamentos", "codigo, descricao", {Unico("E"), Unico("Equipamento")}, Extras)
+        AoFim("delete from eventos_registros where equipamento_id = " & id)
+        AoFim("delete from eventos_acessos where equipamento_id = " & id)
+        Return id
     End Function
 
     ''' <summary>A confirmed access (entry unless told) at Hora ("HH:mm") of Data.</summary>
@@ -85,6 +94,30 @@ Public Class Cenario
         limpeza.Push(SQL)
     End Sub
 
+    ''' <summary>
+    ''' The screens run on this scenario's session, not in the club's mode: Abre_Form shows them on their own, without
+    ''' the main window.
+    ''' </summary>
+    Public Sub Telas()
+        Galnelia.ClubeWinforms.modPRINCIPAL.DLLSessao = Sessao
+        Sessao.TipoSistema = TiposSistema.CONSUMO
+    End Sub
+
+    ''' <summary>
+    ''' Starts the online access server (Iniciar(0)) on an address of its own in the loopback range, so that its fixed
+    ''' port is free whatever other test runs on this machine do; returns the address. Stopped, and the address
+    ''' saved before put back, on Dispose.
+    ''' </summary>
+    Public Function ServidorOnline() As String
+        Dim sorteio As New Random
+        Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
+        limpeza.Push("update configs set valor = " & L(Sessao.LerConfig("IPServidorOnline")) & " where nome = 'IPServidorOnline'")
+        Sessao.SalvarConfig("IPServidorOnline", ip)
+        servidor = New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
+        Assert.True(servidor.Iniciar(0))
+        Return ip
+    End Function
+
     Public Sub Config(ByVal NomeConfig As String, ByVal ValorConfig As String)
         limpeza.Push("delete from configs where nome = " & L(NomeConfig))
         Sessao.SalvarConfig(NomeConfig, ValorConfig)
@@ -104,6 +137,7 @@ Public Class Cenario
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If servidor IsNot Nothing Then servidor.Finalizar(0)
         While limpeza.Count > 0
             Executa(limpeza.Pop())
         End While

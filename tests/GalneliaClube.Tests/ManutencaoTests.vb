@@ -146,9 +146,8 @@ Public Class ManutencaoTests
         Using d As New Cenario
             DLLSessao = d.Sessao
             Dim codigo = (CInt(Valor("select coalesce(max(id), 0) from equipamentos")) + 700000).ToString
-            Dim e = d.Novo("equipamentos", "codigo, descricao", codigo, Unico("Equipamento"))
+            Dim e = d.Equipamento("codigo", codigo)
             Dim n = Unico("N").Replace(" ", ""), p = d.Pessoa("n_identificador", n)
-            d.AoFim("delete from eventos_acessos where equipamento_id = " & e)
             d.AoFim("delete from configs where nome = 'ImpRegRenomear'")
             Dim dia = Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
             Dim arquivo = ArquivoTemporario(n & ";" & dia & ";08:00:00;entrada;0" & codigo, n & ";" & dia & ";17:30:00;saida;" & codigo, "linha fora do layout")
@@ -170,7 +169,7 @@ Public Class ManutencaoTests
     End Sub
 
     <Fact>
-    Public Sub ContasGeradasDosServicos()
+    Public Sub ContasGeradasDosServicosUmaVezNoMes()
         Using d As New Cenario
             DLLSessao = d.Sessao
             Dim p = d.Pessoa(), s = d.Novo("servicos", "descricao, valor", Unico("Natação"), 80)
@@ -181,8 +180,9 @@ Public Class ManutencaoTests
                 frm.Show()
                 frm.btnGERAR.PerformClick()
                 Assert.StartsWith("Geração de Contas a Receber concluída com êxito. Contas geradas: ", frm.lblMENSAGEM.Text)
+                frm.btnGERAR.PerformClick()
             End Using
-            Assert.Equal(1L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & p & " and servico_id = " & s)))
+            Assert.Equal(1L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & p & " and servico_id = " & s & " and valor = 80 and not quitado")))
         End Using
     End Sub
 End Class

@@ -6,18 +6,24 @@ Imports Galnelia.ClubeWinforms
 ''' them, on a screen under Xvfb. Each test uses a classification and a level of its own.
 ''' </summary>
 Public Class PessoaDadosTests
-    Private ReadOnly mClassifID As Integer
-    Private ReadOnly mNivelID As Integer
+    Implements IDisposable
+
+    Private ReadOnly d As New Cenario
+    Private ReadOnly mClassifID As Integer = d.Classificacao()
+    Private ReadOnly mNivelID As Integer = d.Novo("niveis", "descricao", Unico("Nível"))
     Private Shared ReadOnly mSorteio As New Random
 
     Public Sub New()
-        modPRINCIPAL.DLLSessao = NovaSessao()
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = Comum.TiposSistema.CONSUMO
-        Executa("insert into classificacoes (descricao) values ('" & Unico("Sócio") & "')")
-        mClassifID = CInt(Valor("select max(id) from classificacoes"))
-        Executa("insert into niveis (descricao) values ('" & Unico("Nível") & "')")
-        mNivelID = CInt(Valor("select max(id) from niveis"))
+        d.Telas()
+        ' The people the screen saves in this test's classification, and what it writes about them.
+        d.AoFim("delete from pessoas where classificacao_id = " & mClassifID)
+        For Each tabela In {"numeros_historico", "classificacao_historico", "pessoas_fotos", "pessoas_dependentes"}
+            d.AoFim("delete from " & tabela & " where pessoa_id in (select id from pessoas where classificacao_id = " & mClassifID & ")")
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
     End Sub
 
     Private Shared Function NovoNumero() As String
@@ -26,13 +32,9 @@ Public Class PessoaDadosTests
         End SyncLock
     End Function
 
-    ''' <summary>A person saved directly, to be found by the screen.</summary>
-    Private Function NovaPessoa(ByVal Nome As String, ByVal NIdentificador As String) As Integer
-        Dim pessoas As New Comum.Pessoas(modPRINCIPAL.DLLSessao)
-        Dim dados As New Comum.Pessoas.stuPESSOA With {.Nome = Nome, .NIdentificador = NIdentificador, .ClassificacaoID = mClassifID,
-            .EmpresaID = 1, .HorarioID = 1, .NivelID = mNivelID, .EstadoCivilID = Integer.MinValue}
-        Assert.Equal(Comum.Pessoas.ResultadoGravacaoPessoa.Sucesso, pessoas.IncluirPessoa(dados))
-        Return pessoas.RetornaUltimoID
+    ''' <summary>A person of this test's classification and level, to be found by the screen.</summary>
+    Private Function NovaPessoa(ByVal NIdentificador As String) As Integer
+        Return d.Pessoa("classificacao_id", mClassifID, "nivel_id", mNivelID, "n_identificador", NIdentificador)
     End Function
 
     ''' <summary>The record on screen, its Load run.</summary>
@@ -52,11 +54,6 @@ Public Class PessoaDadosTests
         frm.cboNIVEL.SelectedValue = mNivelID
     End Sub
 
-    ''' <summary>Runs a handler the designer joins to a link (a link has no PerformClick).</summary>
-    Private Shared Sub Clica(ByVal frm As Form, ByVal Handler As String)
-        frm.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {Nothing, Nothing})
-    End Sub
-
     <Fact>
     Public Sub Inclui_pessoa_com_dois_numeros_e_foto()
         Dim nome As String = Unico("Ana")
@@ -67,7 +64,7 @@ Public Class PessoaDadosTests
 
         ' No capture program beside the test: the photo comes from frmFOTO, where the user picks a picture.
         frm.btnALTERAR.PerformClick()
-        Using New Dialogos(Sub(f)
+        Using New Janelas(Sub(f)
                                Dim foto = DirectCast(f, frmFOTO)
                                foto.picFOTO.Image = New Drawing.Bitmap(16, 12)
                                foto.DialogResult = DialogResult.OK
@@ -89,7 +86,7 @@ Public Class PessoaDadosTests
     <Fact>
     Public Sub Localiza_e_altera_pessoa()
         Dim numero As String = NovoNumero()
-        Dim id As Integer = NovaPessoa(Unico("Bruno"), numero)
+        Dim id As Integer = NovaPessoa(numero)
         Dim frm As frmPESSOA_DADOS = Ficha()
         frm.Carrega_dados(id)
         Assert.Equal(numero, frm.txtMATRICULA.Text)
@@ -106,11 +103,11 @@ Public Class PessoaDadosTests
     <Fact>
     Public Sub Numero_repetido_recusado()
         Dim numero As String = NovoNumero()
-        NovaPessoa(Unico("Carla"), numero)
+        NovaPessoa(numero)
         Dim frm As frmPESSOA_DADOS = Ficha()
         Preenche(frm, Unico("Outra Carla"), numero)
 
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             frm.btnCONCLUIR.PerformClick()
             Assert.Contains(msg.Textos, Function(t) t.Contains("Já existe uma pessoa cadastrada com este Nº Identificador"))
         End Using
@@ -122,17 +119,17 @@ Public Class PessoaDadosTests
 
     <Fact>
     Public Sub Dependente_incluido_fica_ligado_ao_titular()
-        Dim titular As Integer = NovaPessoa(Unico("Titular"), NovoNumero())
+        Dim titular As Integer = NovaPessoa(NovoNumero())
         Dim nomeDependente As String = Unico("Dependente")
         Dim frm As frmPESSOA_DADOS = Ficha()
         frm.Carrega_dados(titular)
 
-        Clica(frm, "lnkDEPENDENTES_LinkClicked")
+        Janelas.Invoca(frm, "lnkDEPENDENTES_LinkClicked", Nothing, Nothing)
         Assert.True(frm.pnlDEPENDENTES.Visible)
         frm.btnDEPENDENTES_INCLUIR.PerformClick()
         frm.optDEPENDENTE_INCLUIR.Checked = True
         ' The new dependent is filled and saved in the record the button opens over this one.
-        Using New Dialogos(Sub(f)
+        Using New Janelas(Sub(f)
                                Dim dependente = DirectCast(f, frmPESSOA_DADOS)
                                Preenche(dependente, nomeDependente, NovoNumero())
                                dependente.btnCONCLUIR.PerformClick()
@@ -149,71 +146,15 @@ Public Class PessoaDadosTests
 
     <Fact>
     Public Sub Ficha_de_inscricao_com_os_dados_da_pessoa()
-        Dim anterior As String = modPRINCIPAL.DLLSessao.LerConfig("FichaInscricaoRTF")
-        modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")
-        Try
-            Dim nome As String = Unico("Diana")
-            Dim frm As frmPESSOA_DADOS = Ficha()
-            frm.Carrega_dados(NovaPessoa(nome, NovoNumero()))
+        d.Config("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")
+        Dim id As Integer = NovaPessoa(NovoNumero())
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        frm.Carrega_dados(id)
 
-            Using relatorio As New Dialogos()
-                Clica(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked")
-                Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & nome & " - Clube"))
-            End Using
-            frm.Close()
-        Finally
-            modPRINCIPAL.DLLSessao.SalvarConfig("FichaInscricaoRTF", anterior)
-        End Try
+        Using relatorio As New Janelas()
+            Janelas.Invoca(frm, "lnkREL_FICHA_INSCRICAO_LinkClicked", Nothing, Nothing)
+            Assert.Contains(relatorio.Textos, Function(t) t.Contains("Ficha de " & d.Nome(id) & " - Clube"))
+        End Using
+        frm.Close()
     End Sub
-
-    ''' <summary>
-    ''' Answers the modal windows a handler opens (message boxes, dialogs, the report window): a
-    ''' timer on the test's thread hands each one, once, to Responde and then closes it if still
-    ''' open. Textos keeps what each showed: a message box's text, a grid's rows.
-    ''' </summary>
-    Friend Class Dialogos
-        Implements IDisposable
-
-        Private WithEvents mTimer As New Timer With {.Interval = 100}
-        Private ReadOnly mResponde As Action(Of Form)
-        Private ReadOnly mVistos As New List(Of Form)
-        Public ReadOnly Textos As New List(Of String)
-
-        Public Sub New(Optional ByVal Responde As Action(Of Form) = Nothing)
-            mResponde = Responde
-            mTimer.Start()
-        End Sub
-
-        Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If f.Modal AndAlso f.Visible AndAlso Not mVistos.Contains(f) Then
-                    mVistos.Add(f)
-                    Textos.Add(Texto(f))
-                    If mResponde IsNot Nothing Then mResponde(f)
-                    If f.Visible Then f.Close()
-                End If
-            Next
-        End Sub
-
-        Private Shared Function Texto(ByVal c As Control) As String
-            Dim partes As New List(Of String) From {c.Text}
-            For Each campo In c.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If campo.FieldType Is GetType(String) Then partes.Add(CStr(campo.GetValue(c)))
-            Next
-            Dim grade = TryCast(c, DataGridView)
-            If grade IsNot Nothing AndAlso TypeOf grade.DataSource Is DataTable Then
-                For Each linha As DataRow In DirectCast(grade.DataSource, DataTable).Rows
-                    partes.Add(String.Join(" ", linha.ItemArray))
-                Next
-            End If
-            For Each filho As Control In c.Controls
-                partes.Add(Texto(filho))
-            Next
-            Return String.Join(" ", partes)
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mTimer.Dispose()
-        End Sub
-    End Class
 End Class

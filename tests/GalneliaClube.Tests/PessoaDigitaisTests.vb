@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 Imports Galnelia.Comum
-Imports Dialogos = Galnelia.Tests.PessoaDadosTests.Dialogos
 
 ''' <summary>
 ''' Issue 15: the fingerprints of a person (frmPESSOA_DIGITAIS) through its own handlers, as its
@@ -18,16 +17,16 @@ Public Class PessoaDigitaisTests
     Private ReadOnly mPasta As String
 
     Public Sub New()
-        modPRINCIPAL.DLLSessao = c.Sessao
-        ' Not the club's mode: Abre_Form shows the screens on their own, without the main window.
-        modPRINCIPAL.DLLSessao.TipoSistema = TiposSistema.CONSUMO
+        c.Telas()
         mPessoaID = c.Pessoa("n_identificador", mNumero)
         c.AoFim("delete from pessoas_digitais where pessoa_id = " & mPessoaID)
+        ' The desk scanner is plugged in (its input folder is there), empty until a finger is put on it.
         mPasta = IO.Path.Combine(c.Sessao.CaminhoApp, "scanner")
+        IO.Directory.CreateDirectory(mPasta)
     End Sub
 
     Private Function NovoEquipamento(ByVal Tipo As Integer) As Integer
-        Dim id As Integer = c.Novo("equipamentos", "codigo, descricao, tipo", Unico("E"), "Digitais", Tipo)
+        Dim id As Integer = c.Equipamento("tipo", Tipo)
         c.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
         Return id
     End Function
@@ -42,7 +41,6 @@ Public Class PessoaDigitaisTests
 
     ''' <summary>A finger on the scanner: a template of its own and its picture.</summary>
     Private Sub PoeDedo()
-        IO.Directory.CreateDirectory(mPasta)
         IO.File.WriteAllBytes(IO.Path.Combine(mPasta, "digital.bin"), Guid.NewGuid.ToByteArray)
         Using imagem As New Drawing.Bitmap(8, 10)
             imagem.Save(IO.Path.Combine(mPasta, "digital.png"), Drawing.Imaging.ImageFormat.Png)
@@ -78,7 +76,7 @@ Public Class PessoaDigitaisTests
         Dim frm As frmPESSOA_DIGITAIS = Tela()
         Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(equip)
 
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             IncluiDigital(frm)
             IncluiDigital(frm)
             Assert.Equal({"A", "B"}, frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Select(Function(l) l.Cells("dedo_nome").Value.ToString))
@@ -117,7 +115,7 @@ Public Class PessoaDigitaisTests
         frm.btnINCLUIR.PerformClick()
         Assert.True(frm.pnlSELECIONAR_EQUIP.Visible)
         frm.cmbSEL_EQUIP.SelectedIndex = frm.cmbSEL_EQUIP.FindStringExact("Anviz")
-        Using msg As New Dialogos()
+        Using msg As New Janelas()
             frm.cmdOK_SEL_EQUIP.PerformClick()
             Assert.Contains(msg.Textos, Function(t) t.Contains("limite máximo permitido pelo equipamento foi atingido"))
         End Using
