@@ -1,9 +1,9 @@
 ' Stand-in for the online fingerprint readers served by the online server and their matching SDK (not available here).
 
 ''' <summary>
-''' The equipments started with IniciarOnline report themselves connected; no reader reads fingers here,
-''' so no access or turn is ever raised online. Captures read the desk scanner's input (ScannersDigitais)
-''' and Match finds the Galnelia template of pessoas_digitais equal byte for byte. Releases and replies
+''' The equipments started with IniciarOnline report themselves connected. A finger read on one
+''' (EntradaAcesso, a simulator or a test) is matched byte for byte against the Galnelia templates of
+''' pessoas_digitais, as Match does; captures read the desk scanner's input (ScannersDigitais). Releases and replies
 ''' are kept in the equipment's memory; the reader settings are the program's own (configs).
 ''' </summary>
 Public Class BiometriaGalnelia
@@ -162,6 +162,20 @@ Public Class BiometriaGalnelia
 
     Public Sub ResponderOnline(ByVal equipamentoId As Integer, ByVal resposta As stuRESPOSTA_ONLINE)
         EquipamentoSimulado.Registra(equipamentoId, EquipamentoSimulado.LinhaResposta(resposta))
+    End Sub
+
+    ''' <summary>A finger was read on the equipment: it is identified and reported (an unknown finger with no person).</summary>
+    Public Sub EntradaAcesso(ByVal EquipamentoID As Integer, ByVal Template As Byte(), ByVal SentidoLido As Sentido, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.LeitorBiometrico)
+        Dim digital As DataRow = Identifica(Template)
+        If digital Is Nothing Then
+            RaiseEvent AcessoOnline(0, "", EquipamentoID, SentidoLido, False, Periferico)
+        Else
+            RaiseEvent AcessoOnline(CInt(digital("pessoa_id")), digital("matricula_digital").ToString, EquipamentoID, SentidoLido, False, Periferico)
+        End If
+    End Sub
+
+    Public Sub EntradaGiro(ByVal EquipamentoID As Integer, ByVal SentidoGiro As Char?)
+        RaiseEvent GirouBraco(EquipamentoID, SentidoGiro)
     End Sub
 
 #End Region

@@ -1,8 +1,8 @@
 ' Stand-in for a relay/sensor I/O board (network protocol not available here).
 
 ''' <summary>
-''' Keeps the relay times it is told to fire in the memory of its equipment; no sensor is wired
-''' here, so MudouEstadoSensor is never raised.
+''' Keeps the relay times it is told to fire in the memory of its equipment; its sensors change
+''' state when EntradaSensor (a simulator or a test) says so.
 ''' </summary>
 Public Class CommboxMIO
 
@@ -56,6 +56,11 @@ Public Class CommboxMIO
 
     Public Sub Desconectar()
         EquipamentoSimulado.Registra(DadosEquipamento.ID, "desconectar")
+    End Sub
+
+    ''' <summary>A sensor of the board opened or closed.</summary>
+    Public Sub EntradaSensor(ByVal NumSensor As Integer, ByVal Estado As EstadoInput)
+        RaiseEvent MudouEstadoSensor(Estado, DadosEquipamento.ID, NumSensor)
     End Sub
 
 End Class

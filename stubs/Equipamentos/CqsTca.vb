@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected, and the replies they are sent are kept in their memory and logged.
-''' Nothing here reads cards or turns arms: no turn is raised, and readings only for the records collected.
+''' report themselves connected; their readings and turns come from the Entrada* calls (a simulator or
+''' a test), and the replies they are sent are kept in their memory and logged.
 ''' </summary>
 Public Class CqsTca
     Inherits EquipamentoSimulado
@@ -82,6 +82,15 @@ Public Class CqsTca
             Registra(equipamento.ID, LinhaResposta(Resposta))
         Next
         RaiseEvent GerouLog(TipoPacoteRegistro.Enviados, EquipamentoCodigo & " " & LinhaResposta(Resposta))
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RecebeuDadosOnline(New DadosAcesso With {.EquipamentoID = Equipamento.ID, .EquipamentoCodigo = Equipamento.Codigo,
+                                      .Matricula = Matricula, .DataHora = Now, .SentidoSaida = Saida, .Periferico = Periferico})
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent GirouBracoCatraca(New DadosGiro With {.EquipamentoID = Equipamento.ID, .Sentido = If(Saida, "S"c, "E"c)})
     End Sub
 
 #End Region

@@ -3,8 +3,8 @@
 ''' <summary>
 ''' Offline and maintenance jobs of the controllers (commands, firmware, lists, status, access backup), their
 ''' settings (DadosConfiguracoes, kept as text in equipamentos.config), and the online link one object keeps with
-''' every controller given to IniciarOnline. Online, answers, releases and commands are kept in Enviados; nothing
-''' here reads cards, turns arms or fires inputs, so no passage, turn or process is ever raised.
+''' every controller given to IniciarOnline. Online, what happens at a controller comes in through EntradaAcesso,
+''' EntradaGiro and AcionaEntradaDigital; answers, releases and commands are kept in Enviados.
 ''' </summary>
 Public Class DigiconMcaNet
     Inherits EquipamentoSimulado
@@ -304,6 +304,24 @@ Public Class DigiconMcaNet
     Public Sub FinalizarOnline()
         For Each equipamento In SaemDaLinha()
             RaiseEvent MudouEstadoOnline(False, equipamento.ID)
+        Next
+    End Sub
+
+    ''' <summary>A passage at reader 1 of the controller.</summary>
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RecebeuRegistroOnline(New DadosAcessoOnline With {.EquipamentoDados = Equipamento, .Matricula = Matricula, .LeitoraId = 1,
+                                         .Periferico = Periferico, .Sentido = If(Saida, TiposRegistroAcesso.Saida, TiposRegistroAcesso.Entrada)})
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoID = Equipamento.ID, .Sentido = If(Saida, TiposRegistroAcesso.Saida, TiposRegistroAcesso.Entrada)})
+    End Sub
+
+    ''' <summary>A digital input of a controller on the link fired: the process its settings give to it is run.</summary>
+    Public Sub AcionaEntradaDigital(ByVal EquipamentoID As Integer, ByVal Numero As Integer)
+        For Each equipamento In NaLinha(Function(e) e.ID = EquipamentoID)
+            Dim processo As Integer = RetornarConfig(equipamento).EntradasDigitais(Numero).ProcessoId
+            If processo <> 0 Then RaiseEvent ExecutarProcesso(processo)
         Next
     End Sub
 

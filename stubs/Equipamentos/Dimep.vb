@@ -1,8 +1,8 @@
 ' Stand-in for an online access controller (network protocol not available here).
 
 ''' <summary>
-''' IniciarOnline ties it to one equipment and reports it connected; the replies it is sent are kept in
-''' its memory. Nothing here reads cards, so no access is ever raised online.
+''' IniciarOnline ties it to one equipment and reports it connected; its readings come from
+''' EntradaAcesso (a simulator or a test) and the replies it is sent are kept in its memory.
 ''' </summary>
 Public Class Dimep
     Inherits EquipamentoSimulado
@@ -43,6 +43,10 @@ Public Class Dimep
 
     Public Sub ResponderAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamento.ID, LinhaResposta(Resposta))
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(Equipamento, New DadosAcesso With {.NIdentificador = Matricula, .DataHora = Now, .Saida = Saida, .Periferico = Periferico})
     End Sub
 
 End Class

@@ -5,7 +5,8 @@
 ''' A device that keeps what it is sent in the memory of its equipment id and answers from it: date/time,
 ''' people read from the database as the real device would, configuration, messages, fingerprint templates.
 ''' Every job is reported by Mensagem and ends without a communication error, as a reachable device's would.
-''' Online it keeps the equipments on its link; no reading ever comes in from them (no reader is wired here).
+''' Online it keeps the equipments on its link; what happens at one of them comes in through the Entrada* calls
+''' (a simulator or a test) and each device raises it as its own event.
 ''' </summary>
 Public MustInherit Class EquipamentoSimulado
 
@@ -136,6 +137,37 @@ Public MustInherit Class EquipamentoSimulado
             Return emLinha.Where(If(Condicao, Function(e) True)).ToList
         End SyncLock
     End Function
+
+    ''' <summary>A card (finger, hand) was read at an equipment on the link, for an entry or an exit.</summary>
+    Public Sub EntradaAcesso(ByVal EquipamentoID As Integer, ByVal Matricula As String, ByVal Saida As Boolean, Optional ByVal Periferico As TiposPerifericos = TiposPerifericos.Nenhum)
+        For Each equipamento In NaLinha(Function(e) e.ID = EquipamentoID)
+            AvisaAcesso(equipamento, Matricula, Saida, Periferico)
+        Next
+    End Sub
+
+    ''' <summary>The turnstile arm of an equipment on the link turned, to the entry or the exit side.</summary>
+    Public Sub EntradaGiro(ByVal EquipamentoID As Integer, ByVal Saida As Boolean)
+        For Each equipamento In NaLinha(Function(e) e.ID = EquipamentoID)
+            AvisaGiro(equipamento, Saida)
+        Next
+    End Sub
+
+    ''' <summary>An equipment on the link tells it holds records taken offline: they are collected and reported.</summary>
+    Public Sub EntradaRegistrosOffline(ByVal EquipamentoID As Integer)
+        For Each equipamento In NaLinha(Function(e) e.ID = EquipamentoID)
+            AvisaRegistros(equipamento, Memoria(equipamento).ColetaRegistros(minhaSESSAO, equipamento))
+        Next
+    End Sub
+
+    ' Each device raises these as its own event; one that reports none of them online leaves them empty.
+    Protected Overridable Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+    End Sub
+
+    Protected Overridable Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+    End Sub
+
+    Protected Overridable Sub AvisaRegistros(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Registros As List(Of stuDADOSOFFLINE))
+    End Sub
 
 #End Region
 

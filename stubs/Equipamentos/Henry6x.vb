@@ -1,8 +1,8 @@
 ' Stand-in for a 6x-series turnstile/reader controller (network protocol not available here).
 
 ''' <summary>
-''' Offline jobs of a 6x controller and its online polling. Online, the answers sent back are kept in Enviados;
-''' nothing here reads cards or turns arms, so no passage or turn is ever raised.
+''' Offline jobs of a 6x controller and its online polling. Online, what a person does at the controller comes
+''' in through EntradaAcesso and EntradaGiro while it is polled; the answers sent back are kept in Enviados.
 ''' </summary>
 Public Class Henry6x
     Inherits EquipamentoSimulado
@@ -62,16 +62,26 @@ Public Class Henry6x
     ''' <summary>Starts polling the controller: it reports itself connected, and says so when it holds records.</summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamento = Equipamento
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstado(mEquipamento, True)
         If Memoria(mEquipamento).Registros.Count > 0 Then RaiseEvent ExistemRegistrosOff(mEquipamento)
     End Sub
 
     Public Sub PararPoolingOnline()
+        SaemDaLinha()
         RaiseEvent MudouEstado(mEquipamento, False)
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamento.ID, LinhaResposta(Resposta))
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(Equipamento, Matricula, Saida, False, 0)
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent GirouBraco(Equipamento, Saida)
     End Sub
 
 #End Region

@@ -1,8 +1,8 @@
 ' Stand-in for a relay/sensor controller board of the same maker, a "special equipment" (protocol not available here).
 
 ''' <summary>
-''' A board with three relays and three sensors. The relays fired are kept in Acionamentos, one line each; no
-''' sensor is wired here, so MudouEstadoSensor is never raised.
+''' A board with three relays and three sensors. The relays fired are kept in Acionamentos, one line each; a
+''' sensor's change comes in through EntradaSensor and is raised as MudouEstadoSensor.
 ''' </summary>
 Public Class HenryPControladora
 
@@ -24,6 +24,10 @@ Public Class HenryPControladora
         SyncLock Acionamentos
             Acionamentos.Add(Tempo1 & ";" & Tempo2 & ";" & Tempo3)
         End SyncLock
+    End Sub
+
+    Public Sub EntradaSensor(ByVal NumSensor As Integer, ByVal NovoEstado As Boolean)
+        RaiseEvent MudouEstadoSensor(Me, NumSensor, NovoEstado)
     End Sub
 
     ''' <summary>The stand-in keeps no link to the board, so there is nothing to close.</summary>

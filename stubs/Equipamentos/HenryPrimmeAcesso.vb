@@ -2,9 +2,9 @@
 
 ''' <summary>
 ''' Offline jobs, settings, standard messages and status of a Primme terminal, and its online link. The settings
-''' are sDadosConfigs, kept as text in equipamentos.config (RetornaStringConfig / RetornaConfig). Online, the
-''' answers and releases sent back are kept in Enviados; nothing here reads cards or fingers, so no passage or
-''' event is ever raised.
+''' are sDadosConfigs, kept as text in equipamentos.config (RetornaStringConfig / RetornaConfig). Online, what a
+''' person does at the terminal comes in through EntradaAcesso and EntradaGiro (not while paused); the answers and
+''' releases sent back are kept in Enviados.
 ''' </summary>
 Public Class HenryPrimmeAcesso
     Inherits EquipamentoSimulado
@@ -201,24 +201,38 @@ Public Class HenryPrimmeAcesso
     ''' <summary>Opens the online link: the terminal reports itself connected, and says so when it holds records.</summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         DadosEquipamentoOnline = Equipamento
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstadoOnline(True, Equipamento.ID)
         Dim pendentes As Integer = Memoria(Equipamento).Registros.Count
         If pendentes > 0 Then RaiseEvent ExistemRegistrosOffline(Equipamento.ID, pendentes)
     End Sub
 
     Public Sub FinalizaOnline()
+        SaemDaLinha()
         RaiseEvent MudouEstadoOnline(False, DadosEquipamentoOnline.ID)
     End Sub
 
-    ''' <summary>No passage comes in here, so there is none to hold while an offline job runs.</summary>
+    ''' <summary>While paused (an offline job on the same terminal) passages are not asked online.</summary>
     Public Sub PausarComunicacaoOnline()
+        SaemDaLinha()
     End Sub
 
     Public Sub ContinuarComunicacaoOnline()
+        EntraNaLinha(DadosEquipamentoOnline)
     End Sub
 
     Public Sub RespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Periferico As TiposPerifericos)
         Registra(DadosEquipamentoOnline.ID, LinhaResposta(Resposta) & ";" & Periferico.ToString)
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(New sAcessoOnline With {.EquipamentoID = Equipamento.ID, .Matricula = Matricula, .EhSaida = Saida, .Periferico = Periferico,
+                                  .IgnorarAmbosLadosVisitante = RetornaConfig(Equipamento.Config).IgnorarAmbosLadosVisitantes})
+    End Sub
+
+    ''' <summary>A turn comes as the terminal's event line 81 (no NSR; 2 exit, 3 entry).</summary>
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent EventoOnline(Equipamento.ID, "81]]]" & If(Saida, "2", "3"))
     End Sub
 
     Public Sub EnviarLiberacaoCatracaUnica()

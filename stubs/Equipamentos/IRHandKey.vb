@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
-''' replies are kept in its memory; nothing here reads hands, so no reading is ever raised online.
+''' readings come from EntradaAcesso (a simulator or a test) until polling stops; the replies are kept in its memory.
 ''' </summary>
 Public Class IRHandKey
     Inherits EquipamentoSimulado
@@ -63,18 +63,23 @@ Public Class IRHandKey
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamentoID = Equipamento.ID
+        EntraNaLinha(Equipamento)
     End Sub
 
-    ''' <summary>No reading comes in here, so there is no polling to stop.</summary>
     Public Sub PararPooling()
+        SaemDaLinha()
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamentoID, LinhaResposta(Resposta))
     End Sub
 
-    ''' <summary>The stand-in keeps no link to the equipment, so there is nothing to close.</summary>
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOn(Matricula, Equipamento.ID)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        SaemDaLinha()
     End Sub
 
 End Class

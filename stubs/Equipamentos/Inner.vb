@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline jobs of an Inner terminal, and the online link that one object keeps with every terminal given to
-''' IniciarOnline. Online, the answers sent back are kept in Enviados and logged through SalvarLog; nothing here
-''' reads cards, so no passage is ever raised online.
+''' IniciarOnline. Online, what a person does at a terminal comes in through EntradaAcesso and EntradaGiro; the
+''' answers sent back are kept in Enviados and logged through SalvarLog.
 ''' </summary>
 Public Class Inner
     Inherits EquipamentoSimulado
@@ -110,6 +110,17 @@ Public Class Inner
         Dim linha As String = LinhaResposta(Resposta) & If(Visitante, ";visitante", "")
         Registra(Equipamento.ID, linha)
         RaiseEvent SalvarLog(TipoPacoteRegistro.Resposta, Equipamento.ID.ToString("00000") & " " & linha)
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(Equipamento, Matricula, If(Saida, TipoRegistroOnline.Saida, TipoRegistroOnline.Entrada), False, 0, False,
+                                  If(Saida, TipoOrigemDados.Saida, TipoOrigemDados.Entrada), Periferico, False)
+    End Sub
+
+    ''' <summary>A turn comes as a record with GravarGiro.</summary>
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent RegistroOnline(Equipamento, "", If(Saida, TipoRegistroOnline.Saida, TipoRegistroOnline.Entrada), False, 0, True,
+                                  If(Saida, TipoOrigemDados.Saida, TipoOrigemDados.Entrada), TiposPerifericos.Catraca, False)
     End Sub
 
 #End Region

@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
-''' replies are kept in its memory; nothing here reads cards, so no reading is ever raised online.
+''' card readings come from EntradaAcesso (a simulator or a test) until it stops; the replies are kept in its memory.
 ''' </summary>
 Public Class MaxtelUTRM
     Inherits EquipamentoSimulado
@@ -45,14 +45,19 @@ Public Class MaxtelUTRM
 
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamentoID = Equipamento.ID
+        EntraNaLinha(Equipamento)
     End Sub
 
-    ''' <summary>No reading comes in here, so there is nothing to stop.</summary>
     Public Sub PararOnline()
+        SaemDaLinha()
     End Sub
 
     Public Sub ResponderOnline(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamentoID, LinhaResposta(Resposta))
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOn(Matricula, Equipamento.ID, Saida)
     End Sub
 
 End Class

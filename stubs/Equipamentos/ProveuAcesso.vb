@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected, and the replies and releases they are sent are kept in their memory.
-''' Nothing here reads cards, turns arms or stores records, so none of these is ever raised.
+''' report themselves connected; their readings, turns and stored records come from the Entrada*
+''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
 ''' </summary>
 Public Class ProveuAcesso
     Inherits EquipamentoSimulado
@@ -124,6 +124,22 @@ Public Class ProveuAcesso
     Public Sub RespondeOnline(ByVal IndiceProveu As Integer, ByVal Acao As TipoAcaoAcesso, ByVal Biometria As TipoAcaoBiometria,
                               ByVal Linha1 As String, ByVal Linha2 As String, ByVal Tempo As Integer)
         Registra(NaLinha()(IndiceProveu).ID, String.Format("resposta;{0};{1};{2};{3}", Acao, Linha1, Linha2, Tempo))
+    End Sub
+
+    ''' <summary>A reading is raised with the equipment's place on the link as its indiceProveu.</summary>
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(NaLinha().FindIndex(Function(e) e.ID = Equipamento.ID), Equipamento.ID, Matricula, Periferico,
+                                  If(Saida, TipoSentidoProveu.Saida, TipoSentidoProveu.Entrada), Now.ToString("dd/MM/yyyy HH:mm:ss"), "")
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent StatusOnline(Equipamento.ID, If(Saida, TipoStatusProveu.Saida, TipoStatusProveu.Entrada))
+    End Sub
+
+    ''' <summary>The stored records become the equipment's collected list, and ExistemRegistrosOffline follows.</summary>
+    Protected Overrides Sub AvisaRegistros(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Registros As List(Of stuDADOSOFFLINE))
+        GuardaOffline(Equipamento.ID, Registros)
+        RaiseEvent ExistemRegistrosOffline(Equipamento.ID)
     End Sub
 
 #End Region

@@ -1,8 +1,9 @@
 ' Stand-in for an MCA-Net LAN controller (network protocol not available here).
 
 ''' <summary>
-''' Offline jobs of the controller and its online link. Online, the answers sent back are kept in Enviados and
-''' logged through LogComunicacao; nothing here reads cards or turns arms, so no passage or turn is ever raised.
+''' Offline jobs of the controller and its online link. Online, what a person does at the controller comes in
+''' through EntradaAcesso and EntradaGiro; the answers sent back are kept in Enviados and logged through
+''' LogComunicacao.
 ''' </summary>
 Public Class SecMCANet
     Inherits EquipamentoSimulado
@@ -99,12 +100,14 @@ Public Class SecMCANet
     ''' <summary>Opens the online link: the controller reports itself connected and hands over the records it holds.</summary>
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         mEquipamento = Equipamento
+        EntraNaLinha(Equipamento)
         RaiseEvent MudouEstadoOnline(True, Equipamento.ID)
         Dim registros As List(Of stuDADOSOFFLINE) = Memoria(Equipamento).ColetaRegistros(minhaSESSAO, Equipamento)
         If registros.Count > 0 Then RaiseEvent ReceberRegistrosOff(registros)
     End Sub
 
     Public Sub FinalizaOnline()
+        SaemDaLinha()
         RaiseEvent MudouEstadoOnline(False, mEquipamento.ID)
     End Sub
 
@@ -112,6 +115,14 @@ Public Class SecMCANet
         Dim linha As String = LinhaResposta(New stuRESPOSTA_ONLINE With {.Liberacao = Liberacao, .Mensagem = Mensagem, .TempoMensagem = TempoMensagem})
         Registra(mEquipamento.ID, linha)
         RaiseEvent LogComunicacao(mEquipamento.ID.ToString("00000") & " " & linha)
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(New McaNetRegistro With {.EquipamentoID = Equipamento.ID, .NIdentificador = Matricula, .EhSaida = Saida})
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent SensorGiroCatraca(Equipamento.ID, Saida)
     End Sub
 
 #End Region

@@ -3,8 +3,8 @@
 ''' <summary>
 ''' One terminal, given by InformaEquipamento, with Conectar/Desconectar around each job. Its settings
 ''' (ParametrosConfiguracao) are read from the equipment's config text. For online biometrics it holds the
-''' templates loaded by BioOn_CarregaTemplate and matches a finger against them byte by byte. Nothing here turns
-''' arms or takes cards, so neither is ever raised.
+''' templates loaded by BioOn_CarregaTemplate and matches a finger against them byte by byte. While connected, its
+''' arm's turns come from EntradaGiro (a simulator or a test); nothing here takes cards, so none is ever raised.
 ''' </summary>
 Public Class TecnibraTCAIHM
     Inherits EquipamentoSimulado
@@ -49,10 +49,12 @@ Public Class TecnibraTCAIHM
     End Property
 
     Public Sub Conectar()
+        EntraNaLinha(mEquipamento)
         RaiseEvent MudouEstadoComunicacao(True, mEquipamento.ID)
     End Sub
 
     Public Sub Desconectar()
+        SaemDaLinha()
         RaiseEvent MudouEstadoComunicacao(False, mEquipamento.ID)
     End Sub
 
@@ -97,6 +99,10 @@ Public Class TecnibraTCAIHM
 #End Region
 
 #Region "Online"
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent Girou(If(Saida, "S"c, "E"c), Equipamento.ID)
+    End Sub
 
     Public Sub LiberarAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)
         Registra(mEquipamento.ID, "Liberação " & Resposta.Liberacao.ToString & ": " & Resposta.Mensagem)

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected, and the replies and releases they are sent are kept in their memory.
-''' Nothing here reads cards, turns arms or stores records, so none of these is ever raised.
+''' report themselves connected; their readings, turns and stored records come from the Entrada*
+''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
 ''' </summary>
 Public Class TrixXTM
     Inherits EquipamentoSimulado
@@ -114,6 +114,21 @@ Public Class TrixXTM
         Registra(Equipamento.ID, "liberar;" & Tipo.ToString)
         Return True
     End Function
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(New stDadosAcesso With {.Equipamento_id = Equipamento.ID, .Equipamento_codigo = Equipamento.Codigo,
+                                  .Matricula = Matricula, .DataHora = Now, .EhSaida = Saida, .Periferico = Periferico})
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent Girou(New stDadosGiro With {.id_Equip = Equipamento.ID, .Sentido = If(Saida, "S"c, "E"c)})
+    End Sub
+
+    ''' <summary>The stored records become the equipment's collected list, and ColetouOff follows.</summary>
+    Protected Overrides Sub AvisaRegistros(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Registros As List(Of stuDADOSOFFLINE))
+        GuardaOffline(Equipamento.ID, Registros)
+        RaiseEvent ColetouOff(Equipamento.ID)
+    End Sub
 
 #End Region
 

@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline reports the equipment
-''' connected; nothing here reads cards or fingers, so no record is ever reported online.
+''' connected, and each reading given to EntradaAcesso (a simulator or a test) is reported as a record.
 ''' </summary>
 Public Class TrixZK
     Inherits EquipamentoSimulado
@@ -65,6 +65,13 @@ Public Class TrixZK
         For Each equipamento In SaemDaLinha()
             RaiseEvent MudouEstadoConexao(equipamento, False)
         Next
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent ReportarEventoOnline(New stuDADOSOFFLINE With {
+            .EquipamentoID = Equipamento.ID, .EquipamentoCodigo = Equipamento.Codigo, .Matricula = Matricula,
+            .Data = Today, .Hora = Now.ToString("HH:mm:ss"), .Confirmado = True,
+            .TipoRegistro = If(Saida, TiposRegistroAcesso.Saida, TiposRegistroAcesso.Entrada)})
     End Sub
 
 End Class

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment and
-''' reports it connected, and the replies it is sent are kept in its memory. Nothing here reads cards,
-''' turns arms or stores records, so none of these is ever raised.
+''' reports it connected; its readings, turns and stored records come from the Entrada* calls (a
+''' simulator or a test), and the replies it is sent are kept in its memory.
 ''' </summary>
 Public Class Vetronic
     Inherits EquipamentoSimulado
@@ -74,6 +74,19 @@ Public Class Vetronic
 
     Public Sub ResponderAcesso(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal NIdentificador As String)
         Registra(mEquipamento.ID, LinhaResposta(Resposta) & ";" & NIdentificador)
+    End Sub
+
+    Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)
+        RaiseEvent RegistroOnline(Equipamento, New DadosAcesso With {.NIdentificador = Matricula, .DataHora = Now, .Saida = Saida, .Periferico = Periferico})
+    End Sub
+
+    Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
+        RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoId = Equipamento.ID, .Sentido = If(Saida, "S"c, "E"c)})
+    End Sub
+
+    ''' <summary>The equipment hands over the records it stored: they are delivered, not kept here.</summary>
+    Protected Overrides Sub AvisaRegistros(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Registros As List(Of stuDADOSOFFLINE))
+        RaiseEvent RecebeuRegistrosOffline(Registros)
     End Sub
 
 End Class

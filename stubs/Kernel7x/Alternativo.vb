@@ -1,8 +1,8 @@
-' Stand-in for a turnstile controller SDK: keeps what it is asked to send and the templates loaded into it.
+' Stand-in for a turnstile controller SDK: keeps what its own input gives and what it is asked to send, and the templates loaded into it.
 
 ''' <summary>
-''' O núcleo que fala com as controladoras, por índice. Nenhuma controladora está ligada aqui: nenhum registro,
-''' estado ou aviso de registros offline chega, e RegistroOn/RegistroOnExt não têm o que entregar. Os comandos e
+''' O núcleo que fala com as controladoras, por índice. Os registros entram por EntradaRegistro (um leitor de
+''' cartões ou um simulador), que avisa OnRegistro; RegistroOn/RegistroOnExt os entregam na ordem. Os comandos e
 ''' as respostas pedidas ficam em Enviados, uma linha cada. As digitais carregadas ficam na memória e
 ''' Bio_ProcuraTemplate as compara byte a byte.
 ''' </summary>
@@ -14,7 +14,19 @@ Public Class Alternativo
 
     Private Const ERRO_TEMPLATE_INVALIDO As Integer = 602
 
+    Private Class Registro
+        Public NumRel As Byte
+        Public Comando As Byte
+        Public Cartao As String
+        Public Data As Date
+        Public Flag As SFlagRegistro
+        Public EhEntrada As Boolean
+        Public Fonte As SFonteEntrada
+        Public Estado As Byte
+    End Class
+
     Private ReadOnly trava As New Object
+    Private ReadOnly registros As New Dictionary(Of Integer, Queue(Of Registro))
     Private ReadOnly desconectados As New HashSet(Of Integer)
     ' matrícula e template (um caractere por byte), na ordem em que foram carregados
     Private ReadOnly templates As New List(Of KeyValuePair(Of String, String))
@@ -29,12 +41,51 @@ Public Class Alternativo
         End Get
     End Property
 
+#Region "Entradas (o que o equipamento manda)"
+
+    ''' <summary>O equipamento no índice leu um cartão (ou girou, conforme pFlag): guarda o registro e avisa OnRegistro.</summary>
+    Public Sub EntradaRegistro(pIndice As Integer, pNumRel As Byte, pCartao As String, pFlag As SFlagRegistro,
+                               pFonte As SFonteEntrada, pEhEntrada As Boolean, Optional pEstado As Byte = 0, Optional pComando As Byte = 0)
+        SyncLock trava
+            If Not registros.ContainsKey(pIndice) Then registros(pIndice) = New Queue(Of Registro)
+            registros(pIndice).Enqueue(New Registro With {.NumRel = pNumRel, .Comando = pComando, .Cartao = pCartao, .Data = Now,
+                                                          .Flag = pFlag, .EhEntrada = pEhEntrada, .Fonte = pFonte, .Estado = pEstado})
+        End SyncLock
+        RaiseEvent OnRegistro(pIndice)
+    End Sub
+
+    ''' <summary>O equipamento mudou de estado (0 conectado, 1 desconectado, 2 a 5 porta e botão): avisa OnStatus.</summary>
+    Public Sub EntradaStatus(pIndice As Integer, pDeviceID As Integer, pStatus As Integer)
+        If pStatus = 0 Then SetConectado(pIndice, True)
+        If pStatus = 1 Then SetConectado(pIndice, False)
+        RaiseEvent OnStatus(pIndice, pDeviceID, pStatus)
+    End Sub
+
+    ''' <summary>O equipamento tem pQuantidade registros guardados offline: avisa OnExistOff.</summary>
+    Public Sub EntradaRegistrosOffline(pIndice As Integer, pQuantidade As Integer, pNumRel As Byte)
+        RaiseEvent OnExistOff(pIndice, pQuantidade, pNumRel)
+    End Sub
+
+#End Region
+
 #Region "Registros e respostas online"
 
-    ''' <summary>Entregaria o registro pendente do índice; como nenhum chega, nada muda.</summary>
+    Private Function ProximoRegistro(pIndice As Integer) As Registro
+        SyncLock trava
+            If registros.ContainsKey(pIndice) AndAlso registros(pIndice).Count > 0 Then Return registros(pIndice).Dequeue()
+        End SyncLock
+        Return Nothing
+    End Function
+
+    ''' <summary>Entrega o registro mais antigo do índice; sem registro pendente, nada muda.</summary>
     Public Sub RegistroOn(pIndice As Integer, ByRef pNumRel As Byte, ByRef pComando As Byte, ByRef pCartao As String, ByRef pData As Date,
                           ByRef pFlag As SFlagRegistro, ByRef pEhEntrada As Boolean, ByRef pIDEntrada As Boolean, ByRef pReservado As Boolean,
                           ByRef pMultiCampos As Boolean, ByRef pFonte As SFonteEntrada, ByRef pTipoNegado As STipoNegado)
+        Dim r = ProximoRegistro(pIndice)
+        If r Is Nothing Then Exit Sub
+        pNumRel = r.NumRel : pComando = r.Comando : pCartao = r.Cartao : pData = r.Data
+        pFlag = r.Flag : pEhEntrada = r.EhEntrada : pFonte = r.Fonte
+        pIDEntrada = False : pReservado = False : pMultiCampos = False : pTipoNegado = STipoNegado.Nenhum
     End Sub
 
     ''' <summary>Como RegistroOn, com o estado (o código do equipamento sob a controladora).</summary>
@@ -42,6 +93,11 @@ Public Class Alternativo
                              ByRef pFlag As SFlagRegistro, ByRef pEhEntrada As Boolean, ByRef pIDEntrada As Boolean, ByRef pFonte As SFonteEntrada,
                              ByRef pReservado As Boolean, ByRef pMultiCampos As Boolean, ByRef pTipoNegado As STipoNegado,
                              ByRef pEstado As Byte, ByRef pEstado7 As Byte)
+        Dim r = ProximoRegistro(pIndice)
+        If r Is Nothing Then Exit Sub
+        pNumRel = r.NumRel : pComando = r.Comando : pCartao = r.Cartao : pData = r.Data
+        pFlag = r.Flag : pEhEntrada = r.EhEntrada : pFonte = r.Fonte : pEstado = r.Estado
+        pIDEntrada = False : pReservado = False : pMultiCampos = False : pTipoNegado = STipoNegado.Nenhum : pEstado7 = 0
     End Sub
 
     Private Sub Envia(linha As String)
@@ -78,10 +134,11 @@ Public Class Alternativo
         End SyncLock
     End Sub
 
-    ''' <summary>Libera o índice: esquece seu estado.</summary>
+    ''' <summary>Libera o índice: esquece seus registros pendentes e seu estado.</summary>
     Public Function RemoveCard(pIndice As Integer) As Boolean
         If pIndice < 0 Then Return False
         SyncLock trava
+            registros.Remove(pIndice)
             desconectados.Remove(pIndice)
         End SyncLock
         Return True
