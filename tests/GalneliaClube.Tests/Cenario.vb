@@ -14,7 +14,8 @@ Public Class Cenario
     Public ReadOnly Nome As New Dictionary(Of Integer, String)
     Private ReadOnly limpeza As New Stack(Of String)
     Private ReadOnly cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-    Private servidor As Galnelia.Clube.ComunicacaoOnline
+    ''' <summary>The online server ServidorOnline started.</summary>
+    Public Servidor As Galnelia.Clube.ComunicacaoOnline
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
