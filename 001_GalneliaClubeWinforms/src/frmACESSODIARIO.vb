@@ -3,21 +3,35 @@
 ''' (Relatorios.DtAcessosDiario, DtAcessosDiarioRelPresenca).
 ''' </summary>
 Public Class frmACESSODIARIO
+    Inherits frmRELATORIO
 
     ''' <summary>The reader of each line of cboPERIFERICO (Comum.TiposPerifericos; 255: all).</summary>
     Private ReadOnly Perifericos() As Byte = {255, 0, 1, 2, 3, 4, 5, 6, 16, 32, 64}
 
-    Private Sub frmACESSODIARIO_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Acessos do dia", "Presença")
+    Friend mskDATA As secMASKED = Mascara()
+    Friend cboTIPO_ACESSO As secCOMBOBOX = Escolha(250, "Todos", "Somente negados", "Somente permitidos")
+    Friend cboSENTIDO As secCOMBOBOX = Escolha(250, "Todos", "Somente entrada", "Somente saída", "Sem sentido")
+    Friend cboPERIFERICO As secCOMBOBOX = Escolha(250, "Todos", "Nenhum", "Teclado local", "Relógio", "Catraca", "Físico", "Leitor biométrico", "Virtual", "Pontos de controle", "Portais", "Renner")
+    Friend chkPRIMEIRO_ACESSO As CheckBox = Marca("Somente o primeiro acesso do dia", 280)
+    Friend chkSOMENTE_TOTAIS As CheckBox = Marca("Somente totais", 136)
+    Friend chkSOMENTE_INCOMPLETOS As CheckBox = Marca("Somente incompletos", 176)
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheEquipamentos(clbEQUIPAMENTOS)
-        EncheFiltros({lblFILTRO1, lblFILTRO2, lblFILTRO3, lblFILTRO4, lblFILTRO5}, {cboFILTRO1, cboFILTRO2, cboFILTRO3, cboFILTRO4, cboFILTRO5})
-        For Each combo In {cboTIPO, cboTIPO_ACESSO, cboSENTIDO, cboPERIFERICO}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Linha("Data", mskDATA)
+        Horario()
+        Pessoa()
+        Empresa()
+        Classificacao()
+        Equipamentos(64)
+        Linha("Acessos", cboTIPO_ACESSO)
+        Linha("Sentido", cboSENTIDO)
+        Linha("Periférico", cboPERIFERICO)
+        Linha("", chkPRIMEIRO_ACESSO)
+        Linha("", chkSOMENTE_TOTAIS, chkSOMENTE_INCOMPLETOS)
+        Filtros()
+        Monta("Relatório - Acesso Diário")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -44,10 +58,6 @@ Public Class frmACESSODIARIO
         End If
 
         MostraRelatorio(Me.Text, rel.DT, DLLSessao.TraduzPalavra("Data", False, False) & ": " & mskDATA.Text, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,19 +3,22 @@
 ''' (Relatorios.DtEstatisticaDiaClassif, DtEstatisticaMaiorMovimento).
 ''' </summary>
 Public Class frmESTATISTICAS
+    Inherits frmRELATORIO
 
-    Private Sub frmESTATISTICAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Acessos por dia e classificação", "Horários de maior movimento")
 
-        EncheEquipamentos(cboEQUIPAMENTO)
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheFiltros({lblFILTRO1, lblFILTRO2, lblFILTRO3, lblFILTRO4, lblFILTRO5}, {cboFILTRO1, cboFILTRO2, cboFILTRO3, cboFILTRO4, cboFILTRO5})
-        cboTIPO.SelectedIndex = 0
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Periodo()
+        Equipamento()
+        Empresa()
+        Classificacao()
+        Filtros()
+        Monta("Relatório - Estatísticas")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Dim relatorio As New Clube.Relatorios(DLLSessao)
         Dim rel As Clube.Relatorios.stuRELATORIO
@@ -28,11 +31,7 @@ Public Class frmESTATISTICAS
                                                         Valor(cboFILTRO1), Valor(cboFILTRO2), Valor(cboFILTRO3), Valor(cboFILTRO4), Valor(cboFILTRO5))
         End If
 
-        MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, TextoPeriodo(mskDATA_INI.Text, mskDATA_FIM.Text), rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
+        MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, TextoPeriodo(), rel.Logo)
     End Sub
 
 End Class

@@ -3,18 +3,21 @@
 ''' (Relatorios.DtRelBloqueiosExtras).
 ''' </summary>
 Public Class frmREL_BLOQUEIOS_EXTRAS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_BLOQUEIOS_EXTRAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_DATA As secCOMBOBOX = Escolha(130, "Vencimento", "Data inicial", "Data final")
 
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheCombo(cboTURMA, "turmas", "nome")
-        cboTIPO_DATA.SelectedIndex = 0
+    Public Sub New()
+        Linha("Data", cboTIPO_DATA)
+        Periodo()
+        Classificacao()
+        Pessoa()
+        Turma()
+        Monta("Relatório - Bloqueios Extras")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Using nRelatorio As New Stimulsoft.Report.StiReport
             Call New Clube.Relatorios(DLLSessao).DtRelBloqueiosExtras(cboTIPO_DATA.SelectedIndex, CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text),
@@ -22,10 +25,6 @@ Public Class frmREL_BLOQUEIOS_EXTRAS
                                                                       nRelatorio, Valor(cboTURMA))
             Exibe(nRelatorio, Me.Text, Nothing)
         End Using
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,25 +3,24 @@
 ''' (Relatorios.DtRelHistoricoClassificacao).
 ''' </summary>
 Public Class frmREL_HISTORICO_CLASSIF
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_HISTORICO_CLASSIF_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_DATA As secCOMBOBOX = Escolha(130, "Início", "Fim")
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheClassificacoes(cboCLASSIFICACAO)
-        cboTIPO_DATA.SelectedIndex = 0
+    Public Sub New()
+        Linha("Data", cboTIPO_DATA)
+        Periodo()
+        Pessoa()
+        Classificacao()
+        Monta("Relatório - Histórico de Classificações")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelHistoricoClassificacao(cboTIPO_DATA.SelectedIndex, CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text),
                                                                              ValorOuNada(cboPESSOA), cboPESSOA.Text, Valor(cboCLASSIFICACAO), cboCLASSIFICACAO.Text)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

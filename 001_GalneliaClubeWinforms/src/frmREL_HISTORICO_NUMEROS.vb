@@ -3,25 +3,28 @@
 ''' (Relatorios.DtRelNumerosUtilizados).
 ''' </summary>
 Public Class frmREL_HISTORICO_NUMEROS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_HISTORICO_NUMEROS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_DATA As secCOMBOBOX = Escolha(130, "Início do uso", "Fim do uso")
+    Friend cboTIPO_NUMERO As secCOMBOBOX = Escolha(130, "Nº Identificador", "Nº Provisório")
+    Friend txtNUMERO As secTEXT = Texto(114)
+    Friend chkDESLIGADAS As CheckBox = Marca("Incluir pessoas desligadas", 232)
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        cboTIPO_DATA.SelectedIndex = 0
-        cboTIPO_NUMERO.SelectedIndex = 0
+    Public Sub New()
+        Linha("Data", cboTIPO_DATA)
+        Periodo()
+        Pessoa()
+        Linha("Número", cboTIPO_NUMERO, txtNUMERO)
+        Linha("", chkDESLIGADAS)
+        Monta("Relatório - Histórico de Números Usados")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelNumerosUtilizados(cboTIPO_DATA.SelectedIndex, cboTIPO_NUMERO.SelectedIndex, CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text),
                                                                         ValorOuNada(cboPESSOA), cboPESSOA.Text, txtNUMERO.Text, chkDESLIGADAS.Checked)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

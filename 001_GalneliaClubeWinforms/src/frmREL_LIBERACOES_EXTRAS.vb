@@ -3,26 +3,25 @@
 ''' (Relatorios.DtRelLiberacoesExtras).
 ''' </summary>
 Public Class frmREL_LIBERACOES_EXTRAS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_LIBERACOES_EXTRAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_DATA As secCOMBOBOX = Escolha(130, "Data inicial", "Data final")
 
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheCombo(cboTURMA, "turmas", "nome")
-        cboTIPO_DATA.SelectedIndex = 0
+    Public Sub New()
+        Linha("Data", cboTIPO_DATA)
+        Periodo()
+        Classificacao()
+        Pessoa()
+        Turma()
+        Monta("Relatório - Liberações Extras")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Dim inicio, fim As Date
-        If Not LePeriodoOpcional(mskDATA_INI, mskDATA_FIM, inicio, fim) Then Exit Sub
+        If Not LePeriodoOpcional(inicio, fim) Then Exit Sub
 
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelLiberacoesExtras(inicio, fim, cboTIPO_DATA.SelectedIndex, Valor(cboCLASSIFICACAO), Valor(cboPESSOA), Valor(cboTURMA))
-        MostraRelatorio(Me.Text, rel.DT, If(inicio = Nothing, "", TextoPeriodo(mskDATA_INI.Text, mskDATA_FIM.Text)), rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
+        MostraRelatorio(Me.Text, rel.DT, If(inicio = Nothing, "", TextoPeriodo()), rel.Logo)
     End Sub
 
 End Class

@@ -3,17 +3,22 @@
 ''' (Relatorios.DtRelLiberacoesManuais).
 ''' </summary>
 Public Class frmREL_LIBERACOES_MANUAIS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_LIBERACOES_MANUAIS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_LIBERACAO As secCOMBOBOX = Escolha(130, "Todas", "Única", "Contínua", "Cancelamento")
+    Friend cboUSUARIO As secCOMBOBOX = Tabela("usuarios", "nome", "Todos")
 
-        EncheEquipamentos(clbEQUIPAMENTOS)
-        EncheCombo(cboUSUARIO, "usuarios", "nome", , "Todos")
-        cboTIPO_LIBERACAO.SelectedIndex = 0
+    Public Sub New()
+        Periodo()
+        Horario()
+        Equipamentos(94)
+        Linha("Tipo de liberação", cboTIPO_LIBERACAO)
+        Linha("Usuário", cboUSUARIO)
+        Monta("Relatório - Liberações Manuais de Catracas")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         ' The report lists the devices it is given, so at least one is needed.
         If clbEQUIPAMENTOS.CheckedItems.Count = 0 Then
@@ -37,10 +42,6 @@ Public Class frmREL_LIBERACOES_MANUAIS
 
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelLiberacoesManuais(dados)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,20 +3,21 @@
 ''' (Relatorios.DtRelNaoEncontrados).
 ''' </summary>
 Public Class frmREL_NUMEROS_NAO_ENCONTRADOS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_NUMEROS_NAO_ENCONTRADOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend txtNUMERO As secTEXT = Texto(150)
+
+    Public Sub New()
+        Periodo()
+        Linha("Número", txtNUMERO)
+        Monta("Relatório - Números Não Encontrados")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelNaoEncontrados(CDate(mskDATA_INI.Text), CDate(mskDATA_FIM.Text), txtNUMERO.Text.Trim)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,20 +3,28 @@
 ''' expired ones (Relatorios.DtRelNumerosProvisorios).
 ''' </summary>
 Public Class frmREL_NUMEROS_PROVISORIOS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_NUMEROS_PROVISORIOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_VALIDADE As secCOMBOBOX = Escolha(130, "Inicial", "Final")
+    Friend chkSOMENTE_VENCIDOS As CheckBox = Marca("Somente vencidos", 152)
+    Friend txtN_PROVISORIO As secTEXT = Texto(150)
+    Friend cboORDEM As secCOMBOBOX = Escolha(130, "Nome", "Nº Provisório")
 
-        EncheClassificacoes(cboCLASSIFICACAO)
-        cboTIPO_VALIDADE.SelectedIndex = 0
-        cboORDEM.SelectedIndex = 0
+    Public Sub New()
+        Linha("Validade", cboTIPO_VALIDADE)
+        Periodo()
+        Linha("", chkSOMENTE_VENCIDOS)
+        Linha("Nº Provisório", txtN_PROVISORIO)
+        Classificacao()
+        Linha("Ordem", cboORDEM)
+        Monta("Relatório - Números Provisórios")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         ' The expired ones are listed whatever the period.
         Dim inicio, fim As Date
         If Not chkSOMENTE_VENCIDOS.Checked Then
-            If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+            If Not ConsistePeriodo() Then Exit Sub
             inicio = CDate(mskDATA_INI.Text)
             fim = CDate(mskDATA_FIM.Text)
         End If
@@ -24,10 +32,6 @@ Public Class frmREL_NUMEROS_PROVISORIOS
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelNumerosProvisorios(cboTIPO_VALIDADE.SelectedIndex, inicio, fim, chkSOMENTE_VENCIDOS.Checked, txtN_PROVISORIO.Text.Trim,
                                                                          Valor(cboCLASSIFICACAO), cboCLASSIFICACAO.Text, cboORDEM.SelectedIndex)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,20 +3,31 @@
 ''' (Relatorios.DtRelResumoDeAcessos).
 ''' </summary>
 Public Class frmREL_RESUMO_ACESSOS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_RESUMO_ACESSOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboSITUACAO As secCOMBOBOX = Escolha(250, "Todas", "Ativo", "Bloqueado", "Livre", "Desligado")
+    Friend cboSITUACAO_FINANCEIRA As secCOMBOBOX = Escolha(250, "Todos", "Somente liberados", "Somente bloqueados")
+    Friend cboMOSTRAR As secCOMBOBOX = Escolha(250, "Todas as pessoas", "Somente quem acessou", "Somente quem não acessou")
+    Friend txtLIMITE_ACESSOS As secTEXT = Texto(50)
+    Friend txtLIMITE_TEMPO As secTEXT = Texto(50)
+    Friend chkBATIDAS_IMPARES As CheckBox = Marca("Calcular batidas ímpares", 216)
 
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheEmpresas(cboEMPRESA)
-        For Each combo In {cboSITUACAO, cboSITUACAO_FINANCEIRA, cboMOSTRAR}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Periodo()
+        Classificacao()
+        Empresa()
+        Linha("Situação", cboSITUACAO)
+        Linha("Situação financeira", cboSITUACAO_FINANCEIRA)
+        Linha("Mostrar", cboMOSTRAR)
+        Linha("Até quantos acessos", txtLIMITE_ACESSOS)
+        Linha("Até quantos minutos", txtLIMITE_TEMPO)
+        Linha("", chkBATIDAS_IMPARES)
+        Monta("Relatório - Resumo de Acessos")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Dim inicio, fim As Date
-        If Not LePeriodoOpcional(mskDATA_INI, mskDATA_FIM, inicio, fim) Then Exit Sub
+        If Not LePeriodoOpcional(inicio, fim) Then Exit Sub
 
         ' The report adds every person's time to this total.
         Dim tempoGeral As Long = 0
@@ -24,12 +35,8 @@ Public Class frmREL_RESUMO_ACESSOS
                                                                       CInt(Val(txtLIMITE_ACESSOS.Text)), CInt(Val(txtLIMITE_TEMPO.Text)), tempoGeral,
                                                                       cboMOSTRAR.SelectedIndex, chkBATIDAS_IMPARES.Checked,
                                                                       cboSITUACAO.SelectedIndex - 1, cboSITUACAO_FINANCEIRA.SelectedIndex)
-        MostraRelatorio(Me.Text, rel.DT, If(inicio = Nothing, "", TextoPeriodo(mskDATA_INI.Text, mskDATA_FIM.Text)), rel.Logo,
+        MostraRelatorio(Me.Text, rel.DT, If(inicio = Nothing, "", TextoPeriodo()), rel.Logo,
                         "TempoGeral", Comum.modPUBLICO.HoraSegundos(tempoGeral))
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -3,15 +3,20 @@
 ''' minutes (Relatorios.RelatorioUltimoAcesso).
 ''' </summary>
 Public Class frmREL_ULTIMO_ACESSO
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_ULTIMO_ACESSO_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboOPERADOR As secCOMBOBOX = Escolha(100, "Há mais de", "Há menos de")
+    Friend txtQUANTIDADE As secTEXT = Texto(50)
+    Friend cboUNIDADE As secCOMBOBOX = Escolha(88, "Dias", "Horas", "Minutos")
+    Friend chkSEM_ACESSO As CheckBox = Marca("Listar pessoas sem acesso", 224)
 
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheFiltros({lblFILTRO1, lblFILTRO2, lblFILTRO3, lblFILTRO4, lblFILTRO5}, {cboFILTRO1, cboFILTRO2, cboFILTRO3, cboFILTRO4, cboFILTRO5})
-        cboOPERADOR.SelectedIndex = 0
-        cboUNIDADE.SelectedIndex = 0
+    Public Sub New()
+        Empresa()
+        Classificacao()
+        Linha("Último acesso", cboOPERADOR, txtQUANTIDADE, cboUNIDADE)
+        Linha("", chkSEM_ACESSO)
+        Filtros()
+        Monta("Relatório - Último Acesso")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -23,10 +28,6 @@ Public Class frmREL_ULTIMO_ACESSO
                                                                        Valor(cboFILTRO1), Valor(cboFILTRO2), Valor(cboFILTRO3), Valor(cboFILTRO4), Valor(cboFILTRO5),
                                                                        chkSEM_ACESSO.Checked, cboOPERADOR.SelectedIndex, quantidade, cboUNIDADE.SelectedIndex)
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class
