@@ -4,9 +4,4 @@
 ''' </summary>
 Public Class frmCONSUMO_RELATORIOS
     Inherits frmREL_PRODUTOS
-
-    Public Sub New()
-        MyBase.New()
-        Me.Name = "frmCONSUMO_RELATORIOS"
-    End Sub
 End Class

@@ -5,26 +5,46 @@
 ''' DtContasReceber).
 ''' </summary>
 Public Class frmREL_CONTAS_RECEBER
+    Inherits frmRELATORIO
 
     ''' <summary>cboTIPO's last line: DtContasReceber, with its own statuses, company and person filters.</summary>
     Private Const CONTAS_DO_PERIODO As Integer = 6
 
-    Private Sub frmREL_CONTAS_RECEBER_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend WithEvents cboTIPO As secCOMBOBOX = Escolha(250, "Completo", "Resumido", "Por serviço - completo", "Por serviço - resumido", "Por produto - completo", "Por produto - resumido", "Contas do período")
+    Friend cboTIPO_DATA As secCOMBOBOX = Escolha(130, "Vencimento", "Pagamento")
+    Friend cboTIPO_SERVICO As secCOMBOBOX = Tabela("tipos_servicos", "descricao", "Todos")
+    Friend cboSERVICO As secCOMBOBOX = Tabela("servicos", "descricao", "Todos")
+    Friend cboTIPO_PRODUTO As secCOMBOBOX = Tabela("produtos_tipos", "descricao", "Todos")
+    Friend cboPRODUTO As secCOMBOBOX = Tabela("produtos", "descricao", "Todos")
+    Friend cboTIPO_PAGAMENTO As secCOMBOBOX = Escolha(250, "Todos", "Dinheiro", "Cheque", "Cartão de Crédito", "Cartão de Débito", "Transferência Bancária", "Outro")
+    Friend cboUSUARIO As secCOMBOBOX = Tabela("usuarios", "nome", "Todos")
+    Friend chkUSUARIO_PAGAMENTO As CheckBox = Marca("Do pagamento", 120)
+    Friend cboSTATUS As secCOMBOBOX = Combo()
+    Friend cboSITUACAO_FINANCEIRA As secCOMBOBOX = Escolha(250, "Todos", "Somente liberados", "Somente bloqueados")
+    Friend cboORDEM As secCOMBOBOX = Escolha(250, "Data prevista", "Data realizada", "Pessoa", "Matrícula", "Serviço", "Nº da conta", "Valor previsto", "Valor realizado", "Produto")
+    Friend chkDECRESCENTE As CheckBox = Marca("Decrescente", 112)
+    Friend chkDESLIGADAS As CheckBox = Marca("Incluir pessoas desligadas", 232)
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheCombo(cboTURMA, "turmas", "nome")
-        EncheCombo(cboTIPO_SERVICO, "tipos_servicos", "descricao", , "Todos")
-        EncheCombo(cboSERVICO, "servicos", "descricao", , "Todos")
-        EncheCombo(cboTIPO_PRODUTO, "produtos_tipos", "descricao", , "Todos")
-        EncheCombo(cboPRODUTO, "produtos", "descricao", , "Todos")
-        EncheCombo(cboUSUARIO, "usuarios", "nome", , "Todos")
-        EncheFiltros({lblFILTRO1, lblFILTRO2, lblFILTRO3, lblFILTRO4, lblFILTRO5}, {cboFILTRO1, cboFILTRO2, cboFILTRO3, cboFILTRO4, cboFILTRO5})
-        For Each combo In {cboTIPO, cboTIPO_DATA, cboTIPO_PAGAMENTO, cboSITUACAO_FINANCEIRA, cboORDEM}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Linha("Data", cboTIPO_DATA)
+        Periodo()
+        Pessoa()
+        Empresa()
+        Classificacao()
+        Turma()
+        Linha("Tipo de serviço", cboTIPO_SERVICO)
+        Linha("Serviço", cboSERVICO)
+        Linha("Tipo de produto", cboTIPO_PRODUTO)
+        Linha("Produto", cboPRODUTO)
+        Linha("Tipo de pagamento", cboTIPO_PAGAMENTO)
+        Linha("Usuário", cboUSUARIO, chkUSUARIO_PAGAMENTO)
+        Linha("Status", cboSTATUS)
+        Linha("Situação financeira", cboSITUACAO_FINANCEIRA)
+        Linha("Ordem", cboORDEM, chkDECRESCENTE)
+        Linha("", chkDESLIGADAS)
+        Filtros()
+        Monta("Relatório - Contas a Receber")
     End Sub
 
     ''' <summary>The statuses each report knows: settled or not, or also due and overdue for the accounts of the period.</summary>
@@ -39,7 +59,7 @@ Public Class frmREL_CONTAS_RECEBER
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         Dim relatorio As New Clube.Relatorios(DLLSessao)
         Dim inicio As Date = CDate(mskDATA_INI.Text), fim As Date = CDate(mskDATA_FIM.Text)
@@ -84,10 +104,6 @@ Public Class frmREL_CONTAS_RECEBER
         End Select
 
         MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

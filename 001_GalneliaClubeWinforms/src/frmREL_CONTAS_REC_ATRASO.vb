@@ -3,19 +3,30 @@
 ''' (Relatorios.DtContasReceberEmAtraso).
 ''' </summary>
 Public Class frmREL_CONTAS_REC_ATRASO
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_CONTAS_REC_ATRASO_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO_SERVICO As secCOMBOBOX = Tabela("tipos_servicos", "descricao", "Todos")
+    Friend cboSERVICO As secCOMBOBOX = Tabela("servicos", "descricao", "Todos")
+    Friend cboTIPO_PRODUTO As secCOMBOBOX = Tabela("produtos_tipos", "descricao", "Todos")
+    Friend cboPRODUTO As secCOMBOBOX = Tabela("produtos", "descricao", "Todos")
+    Friend cboOPERADOR As secCOMBOBOX = Escolha(130, "Maior ou igual a", "Menor ou igual a", "Igual a")
+    Friend txtDIAS As secTEXT = Texto(50)
+    Friend cboORDEM As secCOMBOBOX = Escolha(130, "Nome", "Matrícula", "Valor em atraso")
+    Friend chkDECRESCENTE As CheckBox = Marca("Decrescente", 112)
+    Friend chkDESLIGADAS As CheckBox = Marca("Incluir pessoas desligadas", 232)
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheCombo(cboTURMA, "turmas", "nome")
-        EncheCombo(cboTIPO_SERVICO, "tipos_servicos", "descricao", , "Todos")
-        EncheCombo(cboSERVICO, "servicos", "descricao", , "Todos")
-        EncheCombo(cboTIPO_PRODUTO, "produtos_tipos", "descricao", , "Todos")
-        EncheCombo(cboPRODUTO, "produtos", "descricao", , "Todos")
-        cboOPERADOR.SelectedIndex = 0
-        cboORDEM.SelectedIndex = 0
+    Public Sub New()
+        Pessoa()
+        Classificacao()
+        Turma()
+        Linha("Tipo de serviço", cboTIPO_SERVICO)
+        Linha("Serviço", cboSERVICO)
+        Linha("Tipo de produto", cboTIPO_PRODUTO)
+        Linha("Produto", cboPRODUTO)
+        Linha("Dias em atraso", cboOPERADOR, txtDIAS)
+        Linha("Ordem", cboORDEM, chkDECRESCENTE)
+        Linha("", chkDESLIGADAS)
+        Monta("Relatório - Contas a Receber em Atraso")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -34,10 +45,6 @@ Public Class frmREL_CONTAS_REC_ATRASO
             .PessoasDesligadas = chkDESLIGADAS.Checked}
 
         MostraRelatorio(Me.Text, New Clube.Relatorios(DLLSessao).DtContasReceberEmAtraso(filtro), "", Nothing)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

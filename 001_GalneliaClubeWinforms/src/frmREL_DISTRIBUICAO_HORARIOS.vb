@@ -2,20 +2,18 @@
 ''' The people of each schedule, of one or of all (Relatorios.DtRelDistribuicaoHorarios).
 ''' </summary>
 Public Class frmREL_DISTRIBUICAO_HORARIOS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_DISTRIBUICAO_HORARIOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboHORARIO As secCOMBOBOX = Tabela("horarios", "nome", "Todos")
 
-        EncheCombo(cboHORARIO, "horarios", "nome", , "Todos")
+    Public Sub New()
+        Linha("Horário", cboHORARIO)
+        Monta("Relatório - Distribuição de Horários")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Dim rel = New Clube.Relatorios(DLLSessao).DtRelDistribuicaoHorarios(Valor(cboHORARIO))
         MostraRelatorio(Me.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -4,19 +4,27 @@
 ''' DtRelFluxoCaixaGrafico).
 ''' </summary>
 Public Class frmREL_FLUXO_CAIXA
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_FLUXO_CAIXA_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Analítico", "Simples", "Gráfico")
+    Friend cboTIPO_PERIODO As secCOMBOBOX = Escolha(130, "Previstos", "Realizados")
+    ' The flow is always of one account.
+    Friend cboCONTA_CORRENTE As secCOMBOBOX = Tabela("contas_correntes", "descricao", "")
+    Friend cboMOVIMENTACAO As secCOMBOBOX = Escolha(130, "Todas", "Entradas", "Saídas")
+    Friend chkBOM_PARA As CheckBox = Marca("Cheques pela data ""bom para""", 248)
 
-        ' The flow is always of one account.
-        EncheCombo(cboCONTA_CORRENTE, "contas_correntes", "descricao", , "")
-        For Each combo In {cboTIPO, cboTIPO_PERIODO, cboMOVIMENTACAO}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Linha("Valores", cboTIPO_PERIODO)
+        Periodo()
+        Linha("Conta corrente", cboCONTA_CORRENTE)
+        Linha("Movimentação", cboMOVIMENTACAO)
+        Linha("", chkBOM_PARA)
+        Monta("Relatório - Fluxo de Caixa")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
-        If Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If Not ConsistePeriodo() Then Exit Sub
 
         If cboCONTA_CORRENTE.SelectedIndex = -1 Then
             MsgBox(DLLSessao.TraduzPalavra("Selecione uma conta corrente", False, False), MsgBoxStyle.Exclamation)
@@ -40,10 +48,6 @@ Public Class frmREL_FLUXO_CAIXA
         End Select
 
         MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

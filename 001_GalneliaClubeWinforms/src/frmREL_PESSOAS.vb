@@ -4,6 +4,7 @@
 ''' PessoasFichaCadastral, DtRelTitularesDependentes, DtRelTurmas, DtRelAniversariantes).
 ''' </summary>
 Public Class frmREL_PESSOAS
+    Inherits frmRELATORIO
 
     ''' <summary>What is said when the reports refuse a date filter (ResultadoListagemPessoas 1 to 9).</summary>
     Private ReadOnly Recusas() As String = {"",
@@ -11,18 +12,43 @@ Public Class frmREL_PESSOAS
         "O aniversário inicial é inválido", "O aniversário final é inválido", "O aniversário inicial deve ser menor do que o final",
         "A inclusão inicial é inválida", "A inclusão final é inválida", "A inclusão inicial deve ser menor do que a final"}
 
-    Private Sub frmREL_PESSOAS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Listagem simples", "Ficha cadastral", "Titulares e dependentes", "Turmas", "Aniversariantes")
+    Friend chkPAISAGEM As CheckBox = Marca("Paisagem", 88)
+    Friend txtN_IDENTIFICADOR As secTEXT = Texto(150)
+    Friend txtNOME As secTEXT = Texto(250)
+    Friend cboSITUACAO As secCOMBOBOX = Escolha(250, "Todas", "Ativo", "Bloqueado", "Livre", "Desligado")
+    Friend cboHORARIO As secCOMBOBOX = Tabela("horarios", "nome", "Todos")
+    Friend cboNIVEL As secCOMBOBOX = Tabela("niveis", "descricao", "Todos")
+    Friend mskVALIDADE_INI As secMASKED = Mascara()
+    Friend mskVALIDADE_FIM As secMASKED = Mascara()
+    Friend mskANIVERSARIO_INI As secMASKED = Mascara("##/##", 45)
+    Friend mskANIVERSARIO_FIM As secMASKED = Mascara("##/##", 45)
+    Friend mskINCLUSAO_INI As secMASKED = Mascara()
+    Friend mskINCLUSAO_FIM As secMASKED = Mascara()
+    Friend txtOBS As secTEXT = Texto(250)
+    Friend txtPLACA As secTEXT = Texto(100)
+    Friend cboSITUACAO_FINANCEIRA As secCOMBOBOX = Escolha(250, "Todos", "Somente liberados", "Somente bloqueados")
+    Friend cboORDEM As secCOMBOBOX = Escolha(250, "Nome", "Nº Identificador", "Horário", "Classificação", "Nível de acesso", "Situação", "Validade", "Empresa", "Aniversário")
 
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        EncheFiltros({lblFILTRO1, lblFILTRO2, lblFILTRO3, lblFILTRO4, lblFILTRO5}, {cboFILTRO1, cboFILTRO2, cboFILTRO3, cboFILTRO4, cboFILTRO5})
-        EncheCombo(cboHORARIO, "horarios", "nome", , "Todos")
-        EncheCombo(cboNIVEL, "niveis", "descricao", , "Todos")
-        EncheCombo(cboTURMA, "turmas", "nome")
-        For Each combo In {cboTIPO, cboSITUACAO, cboSITUACAO_FINANCEIRA, cboORDEM}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Linha("Relatório", cboTIPO, chkPAISAGEM)
+        Linha("Nº Identificador", txtN_IDENTIFICADOR)
+        Linha("Nome", txtNOME)
+        Empresa()
+        Classificacao()
+        Linha("Situação", cboSITUACAO)
+        Linha("Horário", cboHORARIO)
+        Linha("Nível de acesso", cboNIVEL)
+        Turma()
+        Faixa("Validade", mskVALIDADE_INI, mskVALIDADE_FIM)
+        Faixa("Aniversário", mskANIVERSARIO_INI, mskANIVERSARIO_FIM)
+        Faixa("Inclusão", mskINCLUSAO_INI, mskINCLUSAO_FIM)
+        Linha("Observação", txtOBS)
+        Linha("Placa", txtPLACA)
+        Linha("Situação financeira", cboSITUACAO_FINANCEIRA)
+        Linha("Ordem", cboORDEM)
+        Filtros()
+        Monta("Relatório - Pessoas")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -66,10 +92,6 @@ Public Class frmREL_PESSOAS
         End If
 
         MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.dt, "", rel.logo, totais)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

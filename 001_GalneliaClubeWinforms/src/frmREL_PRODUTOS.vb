@@ -4,24 +4,39 @@
 ''' DtRelConsumoFluxoEstoque, DtRelConsumoRelacaoConsumo).
 ''' </summary>
 Public Class frmREL_PRODUTOS
+    Inherits frmRELATORIO
 
     Private Const FLUXO_ESTOQUE As Integer = 2
     Private Const RELACAO_CONSUMO As Integer = 3
 
-    Private Sub frmREL_PRODUTOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Lista de preços", "Estoque", "Fluxo de estoque", "Relação de consumo")
+    Friend cboPRODUTO As secCOMBOBOX = Tabela("produtos", "descricao", "Todos")
+    Friend cboTIPO_PRODUTO As secCOMBOBOX = Tabela("produtos_tipos", "descricao", "Todos")
+    Friend cboESTOQUE_OPERADOR As secCOMBOBOX = Escolha(130, "Igual a", "Menor ou igual a", "Maior ou igual a")
+    Friend txtESTOQUE As secTEXT = Texto(80)
+    Friend cboPRECO_OPERADOR As secCOMBOBOX = Escolha(130, "Igual a", "Menor ou igual a", "Maior ou igual a")
+    Friend txtPRECO As secTEXT = Texto(80)
+    Friend chkREPOSICAO As CheckBox = Marca("Somente produtos para reposição", 272)
+    Friend cboORDEM As secCOMBOBOX = Escolha(130, "Código", "Descrição")
+    Friend cboUSUARIO As secCOMBOBOX = Tabela("usuarios", "nome", "Todos")
 
-        EncheCombo(cboPRODUTO, "produtos", "descricao", , "Todos")
-        EncheCombo(cboTIPO_PRODUTO, "produtos_tipos", "descricao", , "Todos")
-        EncheCombo(cboUSUARIO, "usuarios", "nome", , "Todos")
-        For Each combo In {cboTIPO, cboESTOQUE_OPERADOR, cboPRECO_OPERADOR, cboORDEM}
-            combo.SelectedIndex = 0
-        Next
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Linha("Produto", cboPRODUTO)
+        Linha("Tipo de produto", cboTIPO_PRODUTO)
+        Linha("Estoque", cboESTOQUE_OPERADOR, txtESTOQUE)
+        Linha("Preço", cboPRECO_OPERADOR, txtPRECO)
+        Linha("", chkREPOSICAO)
+        Linha("Ordem", cboORDEM)
+        Periodo()
+        Horario()
+        Linha("Usuário", cboUSUARIO)
+        Monta("Relatório - Produtos")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         ' The period is the stock flow's and the consumption's.
-        If cboTIPO.SelectedIndex >= FLUXO_ESTOQUE AndAlso Not ConsistePeriodo(mskDATA_INI, mskDATA_FIM) Then Exit Sub
+        If cboTIPO.SelectedIndex >= FLUXO_ESTOQUE AndAlso Not ConsistePeriodo() Then Exit Sub
 
         ' The consumption is always of one user.
         If cboTIPO.SelectedIndex = RELACAO_CONSUMO AndAlso Valor(cboUSUARIO) = 0 Then
@@ -57,10 +72,6 @@ Public Class frmREL_PRODUTOS
         End Select
 
         MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

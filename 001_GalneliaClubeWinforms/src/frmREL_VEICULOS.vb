@@ -3,14 +3,24 @@
 ''' DtRelVeiculosAgrupado).
 ''' </summary>
 Public Class frmREL_VEICULOS
+    Inherits frmRELATORIO
 
-    Private Sub frmREL_VEICULOS_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        DLLSessao.TraduzTela(Me)
+    Friend cboTIPO As secCOMBOBOX = Escolha(250, "Listagem simples", "Agrupado por veículo", "Agrupado por pessoa")
+    Friend txtPLACA As secTEXT = Texto(100)
+    Friend txtMARCA As secTEXT = Texto(150)
+    Friend txtMODELO As secTEXT = Texto(150)
+    Friend txtCOR As secTEXT = Texto(150)
 
-        EncheCombo(cboPESSOA, "pessoas", "nome")
-        EncheEmpresas(cboEMPRESA)
-        EncheClassificacoes(cboCLASSIFICACAO)
-        cboTIPO.SelectedIndex = 0
+    Public Sub New()
+        Linha("Relatório", cboTIPO)
+        Linha("Placa", txtPLACA)
+        Linha("Marca", txtMARCA)
+        Linha("Modelo", txtMODELO)
+        Linha("Cor", txtCOR)
+        Pessoa()
+        Empresa()
+        Classificacao()
+        Monta("Relatório - Veículos")
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
@@ -30,10 +40,6 @@ Public Class frmREL_VEICULOS
         End If
 
         MostraRelatorio(Me.Text & " - " & cboTIPO.Text, rel.DT, rel.Subtitulo, rel.Logo)
-    End Sub
-
-    Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
-        Me.Close()
     End Sub
 
 End Class

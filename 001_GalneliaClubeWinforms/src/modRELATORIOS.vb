@@ -1,58 +1,10 @@
 Imports Galnelia.Comum.modPUBLICO
-Imports Galnelia.ControlsNet
 
 ''' <summary>
-''' What the report screens share: the period check of frmREL_LISTA_CHAMADA, the filter combos
-''' (id 0, "Todas", first: no filter) and the report window.
+''' What the report screens fill their combos with (id 0, "Todas", first: no filter) and the
+''' report window; their lines, period and filters are frmRELATORIO's.
 ''' </summary>
 Module modRELATORIOS
-
-    ''' <summary>
-    ''' Both dates must parse and the start must not be after the end. Focus goes to the field in
-    ''' error.
-    ''' </summary>
-    Public Function ConsistePeriodo(ByVal Inicio As secMASKED, ByVal Fim As secMASKED) As Boolean
-        If Not IsDate(Inicio.Text) Then
-            MsgBox(DLLSessao.TraduzPalavra("Você deve preencher a data inicial corretamente", False, False), MsgBoxStyle.Exclamation)
-            Inicio.Focus()
-            Return False
-        End If
-
-        If Not IsDate(Fim.Text) Then
-            MsgBox(DLLSessao.TraduzPalavra("Você deve preencher a data final corretamente", False, False), MsgBoxStyle.Exclamation)
-            Fim.Focus()
-            Return False
-        End If
-
-        If Date.Parse(Inicio.Text) > Date.Parse(Fim.Text) Then
-            MsgBox(DLLSessao.TraduzPalavra("A data inicial deve ser menor do que a data final", False, False), MsgBoxStyle.Exclamation)
-            Inicio.Focus()
-            Return False
-        End If
-
-        Return True
-    End Function
-
-    ''' <summary>
-    ''' A period the report may go without: both fields blank leave the dates at Nothing (no
-    ''' filter); anything typed is checked as ConsistePeriodo does.
-    ''' </summary>
-    Public Function LePeriodoOpcional(ByVal Inicio As secMASKED, ByVal Fim As secMASKED, ByRef DataIni As Date, ByRef DataFim As Date) As Boolean
-        DataIni = Nothing
-        DataFim = Nothing
-        If Inicio.Text.Trim("_"c, "/"c, " "c) = "" AndAlso Fim.Text.Trim("_"c, "/"c, " "c) = "" Then Return True
-        If Not ConsistePeriodo(Inicio, Fim) Then Return False
-
-        DataIni = CDate(Inicio.Text)
-        DataFim = CDate(Fim.Text)
-        Return True
-    End Function
-
-    ''' <summary>"Período: De (início) até (fim)", the subtitle frmREL_LISTA_CHAMADA gives its period.</summary>
-    Public Function TextoPeriodo(ByVal Inicio As String, ByVal Fim As String) As String
-        Return DLLSessao.TraduzPalavra("Período", False, False) & ": " & DLLSessao.TraduzPalavra("De", False, False) & " " &
-               Inicio & " " & DLLSessao.TraduzPalavra("até", False, False) & " " & Fim
-    End Function
 
     ''' <summary>
     ''' Fills the combo with the id and the field of the table, ordered by the field, only the ids
@@ -109,25 +61,6 @@ Module modRELATORIOS
     Public Function EquipamentosMarcados(ByVal Lista As CheckedListBox) As List(Of Integer)
         Return Lista.CheckedItems.Cast(Of DataRowView).Select(Function(l) CInt(l("id"))).ToList
     End Function
-
-    ''' <summary>
-    ''' The five person filters named in the settings (Nome_Filtro1..5): an unnamed one is hidden
-    ''' and stays at "Todas", as in frmACESSOPESSOAL. They are the last lines of the screen, which
-    ''' loses the lines after the last one named.
-    ''' </summary>
-    Public Sub EncheFiltros(ByVal Rotulos() As Label, ByVal Combos() As secCOMBOBOX)
-        Dim ultimo As Integer = -1
-        For i = 0 To 4
-            Rotulos(i).Text = DLLSessao.LerConfig("Nome_Filtro" & (i + 1))
-            Rotulos(i).Visible = Rotulos(i).Text <> ""
-            Combos(i).Visible = Rotulos(i).Visible
-            If Rotulos(i).Visible Then ultimo = i
-            EncheCombo(Combos(i), "filtro" & (i + 1), "descricao")
-        Next
-
-        Dim tela As Form = Combos(0).FindForm
-        tela.Height -= (4 - ultimo) * (Combos(1).Top - Combos(0).Top)
-    End Sub
 
     ''' <summary>The id chosen in the combo; 0 ("Todas") when none.</summary>
     Public Function Valor(ByVal Combo As ComboBox) As Integer
