@@ -44,26 +44,23 @@ Public Class frmRELATORIO
     End Sub
 
     Private Sub Linha(ByVal Rotulo As Label, ByVal Campos() As Control)
-        If Rotulo IsNot Nothing Then Poe(Rotulo, 12, 0)
+        If Rotulo IsNot Nothing Then Poe(Rotulo, 12)
         Dim x As Integer = 150, altura As Integer = 21
         For Each campo In Campos
             If TypeOf campo Is CheckedListBox Then altura = campo.Height
-            x = Poe(campo, x, campo.Width)
+            x = Poe(campo, x)
         Next
         mTopo += altura + 6
     End Sub
 
     ''' <summary>Puts the field at X on this line (a label 4 points lower); returns where the next goes.</summary>
-    Private Function Poe(ByVal Campo As Control, ByVal X As Integer, ByVal Largura As Integer) As Integer
-        If TypeOf Campo Is Label Then
-            Largura = 26
-            Campo.Location = New Point(X, mTopo + 4)
-        Else
-            Campo.Location = New Point(X, mTopo)
-            mDireita = Math.Max(mDireita, X + Largura)
-        End If
+    Private Function Poe(ByVal Campo As Control, ByVal X As Integer) As Integer
+        Dim rotulo As Boolean = TypeOf Campo Is Label
+        Dim direita As Integer = X + If(rotulo, 26, Campo.Width)
+        Campo.Location = New Point(X, mTopo + If(rotulo, 4, 0))
+        If Not rotulo Then mDireita = Math.Max(mDireita, direita)
         SecPANEL1.Controls.Add(Campo)
-        Return X + Largura + 6
+        Return direita + 6
     End Function
 
     ''' <summary>A range: the start, "até", the end.</summary>
