@@ -29,6 +29,7 @@ Partial Class frmTABELA
         '
         'dgvGRADE
         '
+        Me.dgvGRADE.AllowUserToAddRows = False
         Me.dgvGRADE.BackgroundColor = System.Drawing.Color.White
         Me.dgvGRADE.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvGRADE.Dock = System.Windows.Forms.DockStyle.Fill

@@ -38,6 +38,10 @@ Public Class frmTABELA
             If coluna.DataType Is GetType(Boolean) Then coluna.DefaultValue = False
         Next
 
+        ' The user types a new row into an empty row at the table's end, not into the grid's own new row: Mono's grid,
+        ' bound, adds its new row to the table and then enters it again at the end of each edit (an extra row, or the
+        ' program ended).
+        mDados.Rows.Add(mDados.NewRow())
         dgvGRADE.DataSource = mDados
         If dgvGRADE.Columns.Contains("id") Then dgvGRADE.Columns("id").ReadOnly = True
         DLLSessao.TraduzGrid(dgvGRADE)
@@ -51,31 +55,31 @@ Public Class frmTABELA
     Private Sub btnSALVAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSALVAR.Click
         dgvGRADE.EndEdit()
         Me.BindingContext(mDados).EndCurrentEdit()
-        ' The grid lets go of the table while its rows are checked and written; a new grid shows them again (under
-        ' Mono a grid the user typed a row into keeps that row as its new row: bound again, it would show the saved
-        ' rows one short, the last one as the empty new row).
-        Dim grade As New DataGridView With {.Name = dgvGRADE.Name, .Dock = dgvGRADE.Dock, .BackgroundColor = dgvGRADE.BackgroundColor,
-                                            .ColumnHeadersHeightSizeMode = dgvGRADE.ColumnHeadersHeightSizeMode}
-        Controls.Add(grade)
-        grade.BringToFront()
-        dgvGRADE.Dispose()
-        dgvGRADE = grade
 
-        ' A row the grid opened and left as it started is not a row the user added.
+        ' An empty row left as it started is not a row the user added.
         For Each linha As DataRow In mDados.Select("", "", DataViewRowState.Added)
             If mDados.Columns.Cast(Of DataColumn).All(Function(c) IsDBNull(linha(c)) OrElse linha(c).Equals(c.DefaultValue)) Then linha.Delete()
         Next
+        ' The rows as the user typed them, given back where the database refuses them.
+        Dim digitadas = mDados.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent).ToDictionary(Function(l) l, Function(l) l.ItemArray)
 
         Try
             AntesDeSalvar(mDados)
             mAdaptador.Update(mDados)
             Carrega()
-            ' As when the screen opens (under Mono the first click from the button into the grid starts no typing).
-            dgvGRADE.Focus()
         Catch ex As Exception
-            dgvGRADE.DataSource = mDados
+            For Each linha As DataRow In digitadas.Keys
+                If linha.RowState <> DataRowState.Unchanged Then linha.ItemArray = digitadas(linha)
+            Next
+            mDados.Rows.Add(mDados.NewRow())
             MsgBox(DLLSessao.TraduzPalavra("Não foi possível salvar", False, False) & ": " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
+        ' As when the screen opens (under Mono the first click from the button into the grid starts no typing).
+        dgvGRADE.Focus()
+    End Sub
+
+    Private Sub dgvGRADE_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles dgvGRADE.CellBeginEdit
+        If e.RowIndex = dgvGRADE.Rows.Count - 1 Then mDados.Rows.Add(mDados.NewRow())
     End Sub
 
     Private Sub btnFECHAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFECHAR.Click

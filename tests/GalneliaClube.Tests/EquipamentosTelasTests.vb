@@ -184,7 +184,7 @@ Public Class EquipamentosTelasTests
             Dim id = d.Equipamento("tipo", PRIMME)
             Using frm As New frmEQUIPAMENTOS, dialogos As New Janelas
                 frm.Show()
-                frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("id").Value) = id).Cells("codigo")
+                frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) id.Equals(r.Cells("id").Value)).Cells("codigo")
                 frm.btnCONFIGURACOES.PerformClick()
                 Assert.Contains(dialogos.Textos, Function(t) t.StartsWith("Henry Primme Acesso / Argos / Primme SF"))
             End Using

@@ -64,36 +64,78 @@ Public Class InicioTests
         Assert.Equal(logins + 1, CLng(Valor("select count(*) from logs where usuario_id = 1 and codigo = 1")))
     End Sub
 
+    ''' <summary>Types into a cell of the grid as the user does: a click on the cell, the text, Tab to the next cell.</summary>
+    Private Shared Sub Digita(ByVal Grade As DataGridView, ByVal Linha As Integer, ByVal Coluna As String, ByVal Texto As String)
+        Grade.Focus()
+        Grade.CurrentCell = Grade.Rows(Linha).Cells(Coluna)
+        Grade.BeginEdit(True)
+        Grade.EditingControl.Text = Texto
+        GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grade, {Keys.Tab})
+    End Sub
+
     <Fact>
     Public Sub CadastroDeTabelaIncluiAlteraEExcluiALinha()
-        DLLSessao = NovaSessao()
-        Dim descricao As String = Unico("Estado civil")
-        Dim conta = Function(texto As String) CLng(Valor("select count(*) from estado_civil where descricao = '" & texto & "'"))
+        Using d As New Cenario
+            d.Telas()
+            Dim descricao As String = Unico("Estado civil")
+            Dim conta = Function(texto As String) CLng(Valor("select count(*) from estado_civil where descricao = " & Cenario.L(texto)))
+            d.Novo("estado_civil", "descricao", descricao & " a")
+            d.Novo("estado_civil", "descricao", descricao & " b")
+            d.AoFim("delete from estado_civil where descricao like " & Cenario.L(descricao & "%"))
 
-        Using frm As New frmESTADOCIVIL
-            frm.Show()
-            ' typed into the grid's new row, as the user does (entering the new row, Mono's grid goes to its first column)
-            frm.dgvGRADE.Focus()
-            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows(frm.dgvGRADE.NewRowIndex).Cells("descricao")
-            frm.dgvGRADE.CurrentCell = frm.dgvGRADE.CurrentRow.Cells("descricao")
-            frm.dgvGRADE.BeginEdit(True)
-            frm.dgvGRADE.EditingControl.Text = descricao
-            frm.btnSALVAR.PerformClick()
-            Assert.Equal(1L, conta(descricao))
-            ' the grid shows the saved row again, and a new row under the rows
-            Dim dados As DataTable = CType(frm.dgvGRADE.DataSource, DataTable)
-            Assert.Equal(dados.Rows.Count + 1, frm.dgvGRADE.Rows.Count)
-            Assert.Contains(descricao, frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("descricao").Value)))
+            Using frm As New frmESTADOCIVIL
+                Abre_Form(frm)
+                ' typed into the empty row under the rows; after Salvar, again into the empty row under them
+                Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao)
+                frm.btnSALVAR.PerformClick()
+                Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao & " c")
+                frm.btnSALVAR.PerformClick()
+                Assert.Equal(1L, conta(descricao))
+                Assert.Equal(1L, conta(descricao & " c"))
+                ' the grid shows the saved rows, and an empty row under them
+                Dim dados As DataTable = CType(frm.dgvGRADE.DataSource, DataTable)
+                Assert.Equal(dados.Rows.Count, frm.dgvGRADE.Rows.Count)
+                Assert.Equal({descricao, descricao & " c", ""}, Cenario.Coluna(dados, "descricao").Skip(dados.Rows.Count - 3))
 
-            dados.Select("descricao = '" & descricao & "'")(0)("descricao") = descricao & " 2"
-            frm.btnSALVAR.PerformClick()
-            Assert.Equal(0L, conta(descricao))
-            Assert.Equal(1L, conta(descricao & " 2"))
+                dados.Select("descricao = '" & descricao & "'")(0)("descricao") = descricao & " 2"
+                frm.btnSALVAR.PerformClick()
+                Assert.Equal(0L, conta(descricao))
+                Assert.Equal(1L, conta(descricao & " 2"))
 
-            dados = CType(frm.dgvGRADE.DataSource, DataTable)
-            dados.Select("descricao = '" & descricao & " 2'")(0).Delete()
-            frm.btnSALVAR.PerformClick()
-            Assert.Equal(0L, conta(descricao & " 2"))
+                dados = CType(frm.dgvGRADE.DataSource, DataTable)
+                dados.Select("descricao = '" & descricao & " 2'")(0).Delete()
+                frm.btnSALVAR.PerformClick()
+                Assert.Equal(0L, conta(descricao & " 2"))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UsuarioRecusadoSemNomeEntraDepoisComASenhaDigitada()
+        Using d As New Cenario
+            d.Telas()
+            Dim nome As String = Unico("Usuario")
+            d.AoFim("delete from usuarios where nome = " & Cenario.L(nome))
+
+            Using frm As New frmUSUARIOS, dialogos As New Janelas
+                Abre_Form(frm)
+                Dim linha As Integer = frm.dgvGRADE.Rows.Count - 1
+                Digita(frm.dgvGRADE, linha, "senha", "segredo")
+                frm.btnSALVAR.PerformClick()
+                Assert.Contains(dialogos.Textos, Function(t) t.Contains("Não foi possível salvar"))
+                ' the name typed into the same row, and saved again
+                Digita(frm.dgvGRADE, linha, "nome", nome)
+                frm.btnSALVAR.PerformClick()
+            End Using
+
+            DLLSessao = SessaoSemUsuario()
+            Using login As New frmLOGIN
+                login.Show()
+                login.txtUSUARIO.Text = nome
+                login.txtSENHA.Text = "segredo"
+                login.btnOK.PerformClick()
+                Assert.Equal(CInt(Valor("select id from usuarios where nome = " & Cenario.L(nome))), DLLSessao.DadosUsuario.ID)
+            End Using
         End Using
     End Sub
 
