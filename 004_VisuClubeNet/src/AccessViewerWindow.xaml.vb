@@ -547,7 +547,7 @@ Partial Public Class AccessViewerWindow
 
     Private Sub VerificaFoto(ByVal pessoaId As Integer)
         Dim oCLUBE_PESSOAS As New Galnelia.Clube.Pessoas(DLLSessao)
-        Dim foto As Drawing.Image = Nothing
+        Dim foto As System.Drawing.Image = Nothing
 
         Dim oCONSULTAS As New Galnelia.Comum.Consultas(DLLSessao)
         Using dt = oCONSULTAS.RetornaTabela(("select id from fotos_cadastro where mostrar_visu = " &

@@ -1,0 +1,4 @@
+''' <summary>The viewer's start: the start-up window (StartupUri) is AccessViewerWindow.</summary>
+Class Application
+
+End Class
