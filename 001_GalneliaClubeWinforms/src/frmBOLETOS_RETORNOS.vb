@@ -87,7 +87,7 @@ Public Class frmBOLETOS_RETORNOS
             Dim valor As Decimal
             Dim leuData As Boolean = Date.TryParseExact(Campo(texto, layout, "data"), layout("data_formato").ToString, CultureInfo.InvariantCulture, DateTimeStyles.None, data)
             Dim leuValor As Boolean = Decimal.TryParse(Campo(texto, layout, "valor"), NumberStyles.Number, CultureInfo.InvariantCulture, valor)
-            Dim aberta As Boolean
+            Dim aberta As Boolean = False
 
             If leuData Then linha("data_pagamento") = data
             If leuValor Then linha("valor_pagamento") = valor / CDec(10 ^ CInt(layout("valor_decimais")))

@@ -7,6 +7,9 @@ Public Class frmBOLETOS_RETORNOS_RESULTADO
     ''' and this throws.
     ''' </summary>
     Public Sub CarregaDados(ByVal dados As DataTable)
+        ' Mono builds a bound grid's columns again when the grid's window is first made, losing what is set
+        ' below: the grid gets its window before it is bound.
+        Dim janela As IntPtr = dgvGRADE.Handle
         dgvGRADE.DataSource = dados
 
         dgvGRADE.Columns("numero_conta").HeaderText = "Número"
@@ -55,7 +58,8 @@ Public Class frmBOLETOS_RETORNOS_RESULTADO
         For Each row As DataGridViewRow In dgvGRADE.Rows
             ' Every row needs a Boolean in linha_valida, because CBool throws on DBNull.
             If Not CBool(row.Cells("linha_valida").Value) Then
-                row.DefaultCellStyle.BackColor = Color.MistyRose
+                ' A style of the row's own: under Mono the rows share their template's, and all would turn red.
+                row.DefaultCellStyle = New DataGridViewCellStyle(row.DefaultCellStyle) With {.BackColor = Color.MistyRose}
                 temInconsistencia = True
             End If
         Next

@@ -69,15 +69,25 @@ Public Class EmailsRelatoriosBoletosTests
     End Sub
 
     <Fact>
-    Public Sub ArquivoDeRetornoQuitaAContaPaga()
-        Using d As New Cenario, j As New Janelas(Sub(f) If TypeOf f Is frmBOLETOS_RETORNOS_RESULTADO Then DirectCast(f, frmBOLETOS_RETORNOS_RESULTADO).btnCONTINUAR.PerformClick())
+    Public Sub ArquivoDeRetornoQuitaAsContasENaoPagaALinhaSemConta()
+        Dim vermelhas As Boolean() = Nothing
+        Using d As New Cenario, j As New Janelas(Sub(f)
+                                                     Dim tela = TryCast(f, frmBOLETOS_RETORNOS_RESULTADO)
+                                                     If tela Is Nothing Then Exit Sub
+                                                     vermelhas = tela.dgvGRADE.Rows.Cast(Of Windows.Forms.DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor = Drawing.Color.MistyRose).ToArray
+                                                     tela.btnCONTINUAR.PerformClick()
+                                                 End Sub)
             modPRINCIPAL.DLLSessao = d.Sessao
             Dim layout = d.Novo("boletos_retornos_layouts", "descricao, detalhe_posicao, detalhe_valor, numero_posicao, numero_tamanho, data_posicao, data_tamanho, data_formato, valor_posicao, valor_tamanho, valor_decimais",
                                 Unico("Banco"), 1, "1", 2, 10, 12, 8, "ddMMyyyy", 20, 10, 2)
-            Dim conta = d.Conta(d.Pessoa(), Today, 80)
-            d.AoFim("delete from contas_receber_pagtos where conta_receber_id = " & conta)
+            Dim contas = {d.Conta(d.Pessoa(), Today, 80), d.Conta(d.Pessoa(), Today, 80)}
+            Dim desconhecida = CInt(Valor("select max(id) + 1000 from contas_receber"))
+            For Each conta In contas.Concat({desconhecida})
+                d.AoFim("delete from contas_receber_pagtos where conta_receber_id = " & conta)
+            Next
             Dim arquivo As String = IO.Path.GetTempFileName
-            IO.File.WriteAllLines(arquivo, {"0CABECALHO", "1" & conta.ToString("0000000000") & "05032026" & "0000008000", "9RODAPE"})
+            Dim detalhes = {contas(0), desconhecida, contas(1)}.Select(Function(c) "1" & c.ToString("0000000000") & "05032026" & "0000008000")
+            IO.File.WriteAllLines(arquivo, {"0CABECALHO"}.Concat(detalhes).Concat({"9RODAPE"}))
 
             Using tela As New frmBOLETOS_RETORNOS
                 tela.Show()
@@ -87,8 +97,10 @@ Public Class EmailsRelatoriosBoletosTests
             End Using
             IO.File.Delete(arquivo)
 
-            Assert.True(CBool(Valor("select quitado from contas_receber where id = " & conta)))
-            Assert.Equal(New Date(2026, 3, 5), CDate(Valor("select pagto_data from contas_receber_pagtos where conta_receber_id = " & conta)))
+            Assert.Equal({False, True, False}, vermelhas)
+            Assert.Equal(0L, CLng(Valor("select count(*) from contas_receber_pagtos where conta_receber_id = " & desconhecida)))
+            Assert.All(contas, Sub(c) Assert.True(CBool(Valor("select quitado from contas_receber where id = " & c))))
+            Assert.Equal(New Date(2026, 3, 5), CDate(Valor("select pagto_data from contas_receber_pagtos where conta_receber_id = " & contas(1))))
         End Using
     End Sub
 
