@@ -1,8 +1,9 @@
 ''' <summary>
 ''' The receivables (menu Contas a Receber, or one person's from the person record): due date,
-''' person, what it charges, value and what was paid. Pagar records a payment in cash today
-''' (ContasReceberPagamento, which settles the receivable once fully paid); Recibo prints the
-''' receipt of the receivable's payments (Relatorios.PagamentoReciboConvencional).
+''' person, what it charges, value and what was paid. Pagar records a payment in cash today into
+''' the cash account (reserved row 1, as the point of sale does) through ContasReceberPagamento, which
+''' settles the receivable once fully paid; Recibo prints the receipt of the receivable's payments
+''' (Relatorios.PagamentoReciboConvencional).
 ''' </summary>
 Public Class frmCONTAS_RECEBER
 
@@ -78,6 +79,7 @@ Public Class frmCONTAS_RECEBER
         pagamento.PagtoData = Today
         pagamento.PagtoValor = CDbl(txtVALOR.Text)
         pagamento.PagtoTipo = Comum.ContasReceberPagamento.TipoPagto.Dinheiro
+        pagamento.ContaCorrenteID = 1
         Call New Comum.ContasReceberPagamento(DLLSessao).IncluirContaReceberPagamento(pagamento)
 
         Atualiza_Grade()

@@ -1,6 +1,7 @@
 Imports Galnelia.Comum
+Imports Galnelia.ClubeWinforms
 
-''' <summary>Receivables: the financial check of the access, the refusals of a charge.</summary>
+''' <summary>Receivables: the financial check of the access, the refusals of a charge, the payment of the screen.</summary>
 Public Class FinanceiroTests
 
     <Fact>
@@ -33,6 +34,25 @@ Public Class FinanceiroTests
             conta.PessoaID = CInt(Valor("select max(id) + 1000 from pessoas"))
             Assert.Equal(ContasReceber.ResultadoGravacaoContaReceber.PessoaIDInvalido, New ContasReceber(d.Sessao).IncluirContaReceber(conta, False))
             Assert.Equal(0L, CLng(Valor("select count(*) from contas_receber where pessoa_id = " & pessoa)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PagarDaTelaEntraNoFluxoDeCaixaDoCaixa()
+        Using d As New Cenario, j As New Janelas
+            modPRINCIPAL.DLLSessao = d.Sessao
+            Dim pessoa = d.Pessoa()
+            Dim conta = d.Conta(pessoa, Today, 70, "servico_id", d.Novo("servicos", "descricao", "Mensalidade"))
+            d.AoFim("delete from contas_receber_pagtos where conta_receber_id = " & conta)
+            Using tela As New frmCONTAS_RECEBER
+                tela.InformaPessoa(pessoa)
+                tela.Show()
+                tela.btnPAGAR.PerformClick()
+            End Using
+
+            Dim saldo As Double? = Nothing
+            Dim fluxo = New Galnelia.Clube.Relatorios(d.Sessao).DtRelFluxoCaixaAnalitico(1, Today, Today, 1, 1, saldo, False).DT
+            Assert.Contains("Mensalidade - " & d.Nome(pessoa), Cenario.Coluna(fluxo, "historico"))
         End Using
     End Sub
 
