@@ -9,9 +9,10 @@ Partial Public Class ComunicacaoOnline
 
     ''' <summary>
     ''' IDEquipamento 0 starts the server: loads the online equipments (equipamentos.on_line) and the display
-    ''' messages (configs MSG_*), puts every equipment on line, starts the timers and opens the WCF service on the
-    ''' address of RetornaIPePortaServidorOnline. Any other value starts that equipment again (after Finalizar of
-    ''' it). False when the start failed; the error goes to GerouException.
+    ''' messages (configs MSG_*), puts every equipment on line, creates the relay/sensor boards of the special-equipment
+    ''' register (Placas), starts the timers and opens the WCF service on the address of RetornaIPePortaServidorOnline.
+    ''' Any other value starts that equipment again (after Finalizar of it). False when the start failed; the error
+    ''' goes to GerouException.
     ''' </summary>
     Public Function Iniciar(ByVal IDEquipamento As Integer) As Boolean
         Dim objEQUIPAMENTOS As New Equipamentos(minhaSESSAO)
@@ -68,6 +69,7 @@ Partial Public Class ComunicacaoOnline
             For i As Integer = 0 To lstEQUIPAMENTOS.Count - 1
                 IniciarEquipamento(i)
             Next
+            Placas()
 
             tmrTESTA_CONEXAO = New Timers.Timer(30000)
             tmrTESTA_CONEXAO.Start()
@@ -129,7 +131,7 @@ Partial Public Class ComunicacaoOnline
                     arrCONFIGS(Indice).H7xConfig = New Henry7x(minhaSESSAO).RetornaConfigEquipamento(equipamento.Config)
                     arrCONFIGS(Indice).H7xIndice = mProximoIndiceKernel
                     mProximoIndiceKernel += 1
-                    mKernel.SetConectado(arrCONFIGS(Indice).H7xIndice, True)
+                    mKernel.Conecta(arrCONFIGS(Indice).H7xIndice, equipamento.ID)
                     arrCONFIGS(Indice).Conectado = True
                     If arrCONFIGS(Indice).H7xConfig.BiometriaOnline Then bioOnlineHenry7x = True
                 End If
@@ -203,6 +205,44 @@ Partial Public Class ComunicacaoOnline
                 dimep.IniciarOnline(equipamento)
         End Select
     End Sub
+
+    ''' <summary>
+    ''' The boards of the special-equipment register (equipamentos_especiais): tipo 1 a MIO board (mMIOSeries), any
+    ''' other a Henry board (mHPlaca), each with the processes of its sensors (columns sensorN_processo_ativar/desativar
+    ''' into the fields SensorNProcessoAtivar/Desativar of its ConfigPlaca), its relays fired by its id and its sensor
+    ''' changes joined to their handlers.
+    ''' </summary>
+    Private Sub Placas()
+        Dim henry As New List(Of HenryPControladora), mio As New List(Of CommboxMIO)
+        Using dt As DataTable = New Consultas(minhaSESSAO).RetornaTabela("select * from equipamentos_especiais order by id", 0, False)
+            For Each linha As DataRow In dt.Rows
+                Dim id As Integer = CInt(linha("id"))
+                If linha("tipo").ToString = "1" Then
+                    Dim placa As New CommboxMIO(minhaSESSAO) With {.ConfigPlaca = ConfigDaPlaca(Of CommboxMIO.stuConfiguracoes)(linha),
+                        .DadosEquipamento = New CommboxMIO.stuDadosEquipamento With {.ID = id, .IDEquipEspecial = id}}
+                    AddHandler placa.MudouEstadoSensor, AddressOf mMIOSeries_MudouEstadoSensor
+                    mio.Add(placa)
+                Else
+                    Dim placa As New HenryPControladora With {.IDEquipEspecial = id, .ConfigPlaca = ConfigDaPlaca(Of HenryPControladora.stuConfigPlaca)(linha)}
+                    AddHandler placa.MudouEstadoSensor, AddressOf mHPlaca_MudouEstadoSensor
+                    henry.Add(placa)
+                End If
+            Next
+        End Using
+        mHPlaca = henry.ToArray
+        mMIOSeries = mio.ToArray
+    End Sub
+
+    ''' <summary>A board's settings from its register row: each column sensorN_processo_x sets the field SensorNProcessoX (empty: 0).</summary>
+    Private Shared Function ConfigDaPlaca(Of T As Structure)(ByVal Linha As DataRow) As T
+        ' A ValueType, not an Object: Visual Basic passes on a copy of a structure held in an Object, and would set the copy.
+        Dim config As ValueType = New T
+        For Each coluna As DataColumn In Linha.Table.Columns
+            Dim campo As Reflection.FieldInfo = GetType(T).GetField(coluna.ColumnName.Replace("_", ""), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+            If campo IsNot Nothing AndAlso Not IsDBNull(Linha(coluna)) Then campo.SetValue(config, CInt(Linha(coluna)))
+        Next
+        Return DirectCast(config, T)
+    End Function
 
     ''' <summary>
     ''' Runs on its own thread after a 7x turnstile was released by hand for Tempo seconds: when the time is over,

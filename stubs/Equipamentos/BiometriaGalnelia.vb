@@ -1,9 +1,9 @@
 ' Stand-in for the online fingerprint readers served by the online server and their matching SDK (not available here).
 
 ''' <summary>
-''' The equipments started with IniciarOnline report themselves connected. A finger read on one
-''' (EntradaAcesso, a simulator or a test) is matched byte for byte against the Galnelia templates of
-''' pessoas_digitais, as Match does; captures read the desk scanner's input (ScannersDigitais). Releases and replies
+''' The equipments started with IniciarOnline report themselves connected. A finger read on one (EntradaAcesso: a
+''' test, or a line of the equipment's input file, see LeEntradas) is matched byte for byte against the Galnelia
+''' templates of pessoas_digitais, as Match does; captures read the desk scanner's input (ScannersDigitais). Releases and replies
 ''' are kept in the equipment's memory; the reader settings are the program's own (configs).
 ''' </summary>
 Public Class BiometriaGalnelia
@@ -43,6 +43,8 @@ Public Class BiometriaGalnelia
 
     Private minhaSESSAO As Sessao
     Private ReadOnly mOnline As New List(Of Integer)
+    ''' <summary>Reads the input files of the equipments online here while there is one.</summary>
+    Private mLeituraEntradas As Threading.Timer
 
     Public Sub New(ByVal SessaoAtual As Sessao)
         minhaSESSAO = SessaoAtual
@@ -134,6 +136,7 @@ Public Class BiometriaGalnelia
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         SyncLock mOnline
             mOnline.Add(Equipamento.ID)
+            If mLeituraEntradas Is Nothing Then mLeituraEntradas = ArquivosEquipamento.Relogio(AddressOf LeEntradas)
         End SyncLock
         RaiseEvent EstadoComunicacao(Equipamento.ID, True)
     End Sub
@@ -143,6 +146,8 @@ Public Class BiometriaGalnelia
         SyncLock mOnline
             parados = mOnline.ToList
             mOnline.Clear()
+            If mLeituraEntradas IsNot Nothing Then mLeituraEntradas.Dispose()
+            mLeituraEntradas = Nothing
         End SyncLock
         For Each id As Integer In parados
             RaiseEvent EstadoComunicacao(id, False)
@@ -176,6 +181,27 @@ Public Class BiometriaGalnelia
 
     Public Sub EntradaGiro(ByVal EquipamentoID As Integer, ByVal SentidoGiro As Char?)
         RaiseEvent GirouBraco(EquipamentoID, SentidoGiro)
+    End Sub
+
+    ''' <summary>
+    ''' Each line of the input of an equipment online here: "entrada;template" or "saida;template" (a finger read, the
+    ''' template in Base64), "giro;entrada" or "giro;saida" (the arm turned).
+    ''' </summary>
+    Private Sub LeEntradas()
+        Dim online As List(Of Integer)
+        SyncLock mOnline
+            online = mOnline.ToList
+        End SyncLock
+        For Each id As Integer In online
+            ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos", id),
+                                   Sub(campos)
+                                       Select Case campos(0)
+                                           Case "entrada" : EntradaAcesso(id, Convert.FromBase64String(campos(1)), Sentido.Entrada)
+                                           Case "saida" : EntradaAcesso(id, Convert.FromBase64String(campos(1)), Sentido.Saida)
+                                           Case "giro" : EntradaGiro(id, If(campos(1) = "saida", "S"c, "E"c))
+                                       End Select
+                                   End Sub)
+        Next
     End Sub
 
 #End Region

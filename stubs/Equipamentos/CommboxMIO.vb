@@ -1,8 +1,10 @@
 ' Stand-in for a relay/sensor I/O board (network protocol not available here).
 
 ''' <summary>
-''' Keeps the relay times it is told to fire in the memory of its equipment; its sensors change
-''' state when EntradaSensor (a simulator or a test) says so.
+''' A board with 24 relays and 24 sensors, from its creation until Desconectar. The relay times it is told to fire are
+''' kept in Acionamentos and written to the board's enviados.txt, one line each ("reles;t1;...;t24"); its sensors
+''' change state when EntradaSensor says so (a test, or a line "sensor;number;1" (opened) or "sensor;number;0"
+''' (closed) of the board's input file in equipamentos_especiais\DadosEquipamento.ID, see ArquivosEquipamento).
 ''' </summary>
 Public Class CommboxMIO
 
@@ -43,19 +45,31 @@ Public Class CommboxMIO
 
     Public DadosEquipamento As stuDadosEquipamento
     Public ConfigPlaca As stuConfiguracoes
+    Public ReadOnly Acionamentos As New List(Of String)
+    Private ReadOnly leituraEntrada As Threading.Timer
 
     Public Sub New(ByVal SessaoAtual As Sessao)
+        leituraEntrada = ArquivosEquipamento.Relogio(Sub() ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID),
+            Sub(campos) If campos(0) = "sensor" Then EntradaSensor(CInt(campos(1)), If(campos(2) = "1", EstadoInput.Aberto, EstadoInput.Fechado))))
     End Sub
 
     Public Sub AcionaRele(ByVal Tempos As stuRelesAcionar)
         With Tempos
-            EquipamentoSimulado.Registra(DadosEquipamento.ID, "reles;" & String.Join(";", .Tempo1, .Tempo2, .Tempo3, .Tempo4, .Tempo5, .Tempo6, .Tempo7, .Tempo8,
+            Envia("reles;" & String.Join(";", .Tempo1, .Tempo2, .Tempo3, .Tempo4, .Tempo5, .Tempo6, .Tempo7, .Tempo8,
                 .Tempo9, .Tempo10, .Tempo11, .Tempo12, .Tempo13, .Tempo14, .Tempo15, .Tempo16, .Tempo17, .Tempo18, .Tempo19, .Tempo20, .Tempo21, .Tempo22, .Tempo23, .Tempo24))
         End With
     End Sub
 
     Public Sub Desconectar()
-        EquipamentoSimulado.Registra(DadosEquipamento.ID, "desconectar")
+        leituraEntrada.Dispose()
+        Envia("desconectar")
+    End Sub
+
+    Private Sub Envia(ByVal Linha As String)
+        SyncLock Acionamentos
+            Acionamentos.Add(Linha)
+        End SyncLock
+        ArquivosEquipamento.Escreve(ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID), Linha)
     End Sub
 
     ''' <summary>A sensor of the board opened or closed.</summary>

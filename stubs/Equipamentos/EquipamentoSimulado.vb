@@ -6,7 +6,10 @@
 ''' people read from the database as the real device would, configuration, messages, fingerprint templates.
 ''' Every job is reported by Mensagem and ends without a communication error, as a reachable device's would.
 ''' Online it keeps the equipments on its link; what happens at one of them comes in through the Entrada* calls
-''' (a simulator or a test) and each device raises it as its own event.
+''' (a test, or each line of equipamentos\&lt;id&gt;\entrada.txt beside the program, read every second: "entrada;1234"
+''' or "saida;1234" a card read, "giro;entrada" or "giro;saida" the arm turned, "registros" records held offline)
+''' and each device raises it as its own event. What a device is sent (replies, releases, messages) is kept in
+''' Enviados and appended to equipamentos\&lt;id&gt;\enviados.txt, one line each (a reply is "resposta;liberação;mensagem;tempo").
 ''' </summary>
 Public MustInherit Class EquipamentoSimulado
 
@@ -32,12 +35,13 @@ Public MustInherit Class EquipamentoSimulado
         Return New stuRESPOSTA_OFFLINE With {.MensagemErro = "", .RegistrosProcessados = Processados}
     End Function
 
-    ''' <summary>Keeps one line a device was sent (a reply, a command, a message) in the Enviados of its memory.</summary>
+    ''' <summary>Keeps one line a device was sent (a reply, a command, a message) in the Enviados of its memory and its enviados.txt.</summary>
     Friend Shared Sub Registra(ByVal EquipamentoID As Integer, ByVal Linha As String)
         Dim enviados As List(Of String) = MemoriaEquipamento.DoEquipamento(EquipamentoID).Enviados
         SyncLock enviados
             enviados.Add(Linha)
         End SyncLock
+        ArquivosEquipamento.Escreve(ArquivosEquipamento.Pasta("equipamentos", EquipamentoID), Linha)
     End Sub
 
     ''' <summary>The line kept for a reply sent online: liberacao;mensagem;tempo.</summary>
@@ -113,12 +117,15 @@ Public MustInherit Class EquipamentoSimulado
 
     ''' <summary>The equipments on this object's online link, in the order they joined it.</summary>
     Private ReadOnly emLinha As New List(Of Equipamentos.stuEQUIPAMENTO)
+    ''' <summary>Reads the input files of the equipments on the link while there is one.</summary>
+    Private leituraEntradas As Threading.Timer
 
     ''' <summary>Puts the equipment on the online link (in its own place again when it is already there).</summary>
     Protected Sub EntraNaLinha(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         SyncLock emLinha
             Dim lugar As Integer = emLinha.FindIndex(Function(e) e.ID = Equipamento.ID)
             If lugar < 0 Then emLinha.Add(Equipamento) Else emLinha(lugar) = Equipamento
+            If leituraEntradas Is Nothing Then leituraEntradas = ArquivosEquipamento.Relogio(AddressOf LeEntradas)
         End SyncLock
     End Sub
 
@@ -127,9 +134,30 @@ Public MustInherit Class EquipamentoSimulado
         SyncLock emLinha
             Dim saem As List(Of Equipamentos.stuEQUIPAMENTO) = emLinha.Where(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID).ToList
             emLinha.RemoveAll(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID)
+            If emLinha.Count = 0 AndAlso leituraEntradas IsNot Nothing Then
+                leituraEntradas.Dispose()
+                leituraEntradas = Nothing
+            End If
             Return saem
         End SyncLock
     End Function
+
+    ''' <summary>
+    ''' Each line of the input of an equipment on the link: "entrada;number" or "saida;number" (a card read),
+    ''' "giro;entrada" or "giro;saida" (the arm turned), "registros" (it holds records taken offline).
+    ''' </summary>
+    Private Sub LeEntradas()
+        For Each equipamento In NaLinha()
+            ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos", equipamento.ID),
+                                   Sub(campos)
+                                       Select Case campos(0)
+                                           Case "entrada", "saida" : EntradaAcesso(equipamento.ID, campos(1), campos(0) = "saida")
+                                           Case "giro" : EntradaGiro(equipamento.ID, campos(1) = "saida")
+                                           Case "registros" : EntradaRegistrosOffline(equipamento.ID)
+                                       End Select
+                                   End Sub)
+        Next
+    End Sub
 
     ''' <summary>The equipments on the link (those that meet the condition, when one is given).</summary>
     Protected Function NaLinha(Optional ByVal Condicao As Func(Of Equipamentos.stuEQUIPAMENTO, Boolean) = Nothing) As List(Of Equipamentos.stuEQUIPAMENTO)

@@ -38,8 +38,8 @@ Public Class TrixXTM
         MyBase.New(SessaoAtual)
     End Sub
 
+    ''' <summary>An offline job needs nothing given first here; the online link is IniciarOnline's (it takes the equipment's input).</summary>
     Public Sub AdicionaEquipamento(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
-        EntraNaLinha(Equipamento)
     End Sub
 
 #Region "Offline"

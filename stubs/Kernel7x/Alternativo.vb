@@ -1,9 +1,10 @@
 ' Stand-in for a turnstile controller SDK: keeps what its own input gives and what it is asked to send, and the templates loaded into it.
 
 ''' <summary>
-''' O núcleo que fala com as controladoras, por índice. Os registros entram por EntradaRegistro (um leitor de
-''' cartões ou um simulador), que avisa OnRegistro; RegistroOn/RegistroOnExt os entregam na ordem. Os comandos e
-''' as respostas pedidas ficam em Enviados, uma linha cada. As digitais carregadas ficam na memória e
+''' O núcleo que fala com as controladoras, por índice. Os registros entram por EntradaRegistro (um teste, ou as
+''' linhas do arquivo de entrada do equipamento ligado ao índice por Conecta), que avisa OnRegistro;
+''' RegistroOn/RegistroOnExt os entregam na ordem. Os comandos e as respostas pedidas ficam em Enviados, uma linha
+''' cada, e vão para o arquivo enviados.txt do equipamento. As digitais carregadas ficam na memória e
 ''' Bio_ProcuraTemplate as compara byte a byte.
 ''' </summary>
 Public Class Alternativo
@@ -31,6 +32,9 @@ Public Class Alternativo
     ' matrícula e template (um caractere por byte), na ordem em que foram carregados
     Private ReadOnly templates As New List(Of KeyValuePair(Of String, String))
     Private ultimoErro As Integer
+    ' a pasta de cada índice ligado a um equipamento (equipamentos\<id> ao lado do programa), até RemoveCard
+    Private ReadOnly pastas As New Dictionary(Of Integer, String)
+    Private leituraEntradas As Threading.Timer
 
     ''' <summary>Cada comando ou resposta enviado a um equipamento, uma linha cada, na ordem.</summary>
     Public ReadOnly Property Enviados As New List(Of String)
@@ -64,6 +68,51 @@ Public Class Alternativo
     ''' <summary>O equipamento tem pQuantidade registros guardados offline: avisa OnExistOff.</summary>
     Public Sub EntradaRegistrosOffline(pIndice As Integer, pQuantidade As Integer, pNumRel As Byte)
         RaiseEvent OnExistOff(pIndice, pQuantidade, pNumRel)
+    End Sub
+
+    ''' <summary>
+    ''' Lê, a cada segundo, o arquivo entrada.txt da pasta de cada índice ligado (apagado depois de lido), uma linha
+    ''' por evento: "entrada;número" ou "saida;número" (cartão lido; a saída vai com pEhEntrada True, como o servidor
+    ''' a lê), "giro;entrada" ou "giro;saida" (com ";número", de quem passou), "status;código" (EntradaStatus),
+    ''' "registros;quantidade" (EntradaRegistrosOffline).
+    ''' </summary>
+    Private Sub LeiaDeNovo()
+        Try
+            LeEntradas()
+        Catch
+        End Try
+        SyncLock trava
+            If leituraEntradas IsNot Nothing Then leituraEntradas.Change(1000, Threading.Timeout.Infinite)
+        End SyncLock
+    End Sub
+
+    Private Sub LeEntradas()
+        Dim ligados As List(Of KeyValuePair(Of Integer, String))
+        SyncLock trava
+            ligados = New List(Of KeyValuePair(Of Integer, String))(pastas)
+        End SyncLock
+        For Each ligado In ligados
+            Dim arquivo As String = IO.Path.Combine(ligado.Value, "entrada.txt")
+            If Not IO.File.Exists(arquivo) Then Continue For
+            Dim linhas As String() = IO.File.ReadAllLines(arquivo)
+            IO.File.Delete(arquivo)
+            For Each linha In linhas
+                Dim campos As String() = Array.ConvertAll(linha.Split(";"c), Function(c) c.Trim)
+                Try
+                    Select Case campos(0)
+                        Case "entrada", "saida"
+                            EntradaRegistro(ligado.Key, 0, campos(1), SFlagRegistro.Acesso, SFonteEntrada.Port1, campos(0) = "saida")
+                        Case "giro"
+                            EntradaRegistro(ligado.Key, 0, If(campos.Length > 2, campos(2), ""), SFlagRegistro.Catraca, SFonteEntrada.Port2, campos(1) = "saida")
+                        Case "status"
+                            EntradaStatus(ligado.Key, 0, CInt(campos(1)))
+                        Case "registros"
+                            EntradaRegistrosOffline(ligado.Key, CInt(campos(1)), 0)
+                    End Select
+                Catch
+                End Try
+            Next
+        Next
     End Sub
 
 #End Region
@@ -100,18 +149,22 @@ Public Class Alternativo
         pIDEntrada = False : pReservado = False : pMultiCampos = False : pTipoNegado = STipoNegado.Nenhum : pEstado7 = 0
     End Sub
 
-    Private Sub Envia(linha As String)
+    Private Sub Envia(pIndice As Integer, linha As String)
+        Dim pasta As String = Nothing
         SyncLock trava
             Enviados.Add(linha)
+            If Not pastas.TryGetValue(pIndice, pasta) Then Exit Sub
+            IO.Directory.CreateDirectory(pasta)
+            IO.File.AppendAllText(IO.Path.Combine(pasta, "enviados.txt"), linha & Environment.NewLine)
         End SyncLock
     End Sub
 
     Public Sub RespostaOn(pIndice As Integer, pAcesso As SAcessoOnline, pMensagem As String, pTempo As Integer)
-        Envia("RespostaOn " & pIndice & " " & pAcesso.ToString() & " " & pTempo & " " & pMensagem)
+        Envia(pIndice, "RespostaOn " & pIndice & " " & pAcesso.ToString() & " " & pTempo & " " & pMensagem)
     End Sub
 
     Public Sub RespostaOnB(pIndice As Integer, pLiberado As Boolean, pEstado As Byte, pRele1 As Boolean, pRele2 As Boolean, pRele3 As Boolean)
-        Envia("RespostaOnB " & pIndice & " " & pLiberado & " " & pEstado & " " & pRele1 & " " & pRele2 & " " & pRele3)
+        Envia(pIndice, "RespostaOnB " & pIndice & " " & pLiberado & " " & pEstado & " " & pRele1 & " " & pRele2 & " " & pRele3)
     End Sub
 
 #End Region
@@ -124,9 +177,21 @@ Public Class Alternativo
         SyncLock trava
             If desconectados.Contains(pIndice) Then Return False
         End SyncLock
-        Envia("EnviaTipoCatraca " & pIndice & " " & pStatus.ToString() & " " & pTempo)
+        Envia(pIndice, "EnviaTipoCatraca " & pIndice & " " & pStatus.ToString() & " " & pTempo)
         Return True
     End Function
+
+    ''' <summary>
+    ''' Liga ao índice o equipamento de id pEquipamentoID (o núcleo fala com ele pela pasta equipamentos\&lt;id&gt; ao
+    ''' lado do programa), conectado, até RemoveCard.
+    ''' </summary>
+    Public Sub Conecta(pIndice As Integer, pEquipamentoID As Integer)
+        SetConectado(pIndice, True)
+        SyncLock trava
+            pastas(pIndice) = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "equipamentos", pEquipamentoID.ToString)
+            If leituraEntradas Is Nothing Then leituraEntradas = New Threading.Timer(Sub() LeiaDeNovo(), Nothing, 1000, Threading.Timeout.Infinite)
+        End SyncLock
+    End Sub
 
     Public Sub SetConectado(pIndice As Integer, pConectado As Boolean)
         SyncLock trava
@@ -140,6 +205,11 @@ Public Class Alternativo
         SyncLock trava
             registros.Remove(pIndice)
             desconectados.Remove(pIndice)
+            pastas.Remove(pIndice)
+            If pastas.Count = 0 AndAlso leituraEntradas IsNot Nothing Then
+                leituraEntradas.Dispose()
+                leituraEntradas = Nothing
+            End If
         End SyncLock
         Return True
     End Function

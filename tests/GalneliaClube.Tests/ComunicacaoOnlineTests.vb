@@ -44,8 +44,9 @@ Public Class ComunicacaoOnlineTests
     End Sub
 
     ''' <summary>
-    ''' A Henry 7x (through the turnstile SDK's kernel) and an Inner terminal, both online, each read a card: the
-    ''' server decides, answers the device and writes the access; an unknown card at the Inner is refused.
+    ''' A Henry 7x (through the turnstile SDK's kernel) and an Inner terminal, both online, each read a card written to
+    ''' the input file of the equipment: the server decides, writes the access and answers the device (the reply in its
+    ''' output file); an unknown card at the Inner is refused.
     ''' </summary>
     <Fact>
     Public Sub RespondeAosEquipamentosOnlineOsCartoesLidos()
@@ -56,25 +57,61 @@ Public Class ComunicacaoOnlineTests
             Dim ativo = Unico("N").Replace(" ", ""), desconhecido = "0" & Unico("N").Replace(" ", "")
             Dim pessoa = d.Pessoa("n_identificador", ativo, "horario_id", livre, "nivel_id", Nothing)
             d.ServidorOnline()
-            Dim Dispositivo = Function(nome As String) GetType(Galnelia.Clube.ComunicacaoOnline).GetProperty(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d.Servidor)
-            Dim kernel As Kernel7x.Alternativo = Dispositivo("mKernel"), leitor As Inner = Dispositivo("objTOPDATA")
 
-            ' the 7x is the kernel's index 0; its flag False is read by the server as not an exit
-            kernel.EntradaRegistro(0, 0, ativo, Kernel7x.SFlagRegistro.Acesso, Kernel7x.SFonteEntrada.Port1, False)
-            leitor.EntradaAcesso(idInner, ativo, False)
-            leitor.EntradaAcesso(idInner, desconhecido, False)
-            Dim Resposta7x = Function() kernel.Enviados.ToArray.FirstOrDefault(Function(l) l.StartsWith("RespostaOn "))
-            Dim limite = Now.AddSeconds(10)
-            While Resposta7x() Is Nothing AndAlso Now < limite : Threading.Thread.Sleep(100) : End While
+            Entrada("equipamentos", id7x, "entrada;" & ativo)
+            Entrada("equipamentos", idInner, "entrada;" & ativo, "entrada;" & desconhecido)
+            Dim respostas7x = Enviados("equipamentos", id7x, 1), respostas = Enviados("equipamentos", idInner, 2)
 
-            Assert.StartsWith("RespostaOn 0 Allowed 3 ", Resposta7x())
-            Dim respostas = MemoriaEquipamento.DoEquipamento(idInner).Enviados
-            Assert.Equal(2, respostas.Count)
+            Assert.Matches("^RespostaOn \d+ Allowed 3 ", respostas7x(0))
             Assert.StartsWith("resposta;" & CInt(TiposRespostaOnline.Entrada) & ";", respostas(0))
             Assert.StartsWith("resposta;" & CInt(TiposRespostaOnline.Negado) & ";", respostas(1))
             Assert.Equal(id7x & ":false:true " & idInner & ":false:true",
                          Valor("select string_agg(equipamento_id || ':' || negado || ':' || confirmado, ' ' order by equipamento_id) from eventos_acessos where pessoa_id = " & pessoa))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The boards of the special-equipment register, created by the server's start: a sensor turned on at the Henry
+    ''' board and one turned off at the MIO board, written to their input files, run the processes of their settings,
+    ''' and each process fires the relays of its board for its times (in the board's output file).
+    ''' </summary>
+    <Fact>
+    Public Sub SensoresDasPlacasAcionamOsRelesDosProcessos()
+        Using d As New Cenario
+            Dim henry = d.Novo("equipamentos_especiais", "descricao", Unico("Placa")), mio = d.Novo("equipamentos_especiais", "descricao, tipo", Unico("Placa"), 1)
+            Dim abre = d.Novo("processos", "descricao, equipamento_especial_id, tempos_reles", Unico("Abre"), henry, "5;2")
+            Dim fecha = d.Novo("processos", "descricao, equipamento_especial_id, tempos_reles", Unico("Fecha"), mio, "1;0;3")
+            Executa("update equipamentos_especiais set sensor1_processo_ativar = " & abre & " where id = " & henry)
+            Executa("update equipamentos_especiais set sensor2_processo_desativar = " & fecha & " where id = " & mio)
+            d.ServidorOnline()
+
+            Entrada("equipamentos_especiais", henry, "sensor;1;1")
+            Entrada("equipamentos_especiais", mio, "sensor;2;0")
+
+            Assert.Equal({"reles;5;2;0"}, Enviados("equipamentos_especiais", henry, 1))
+            Assert.Equal({"reles;1;0;3" & String.Concat(Enumerable.Repeat(";0", 21))}, Enviados("equipamentos_especiais", mio, 1))
+        End Using
+    End Sub
+
+    ''' <summary>Writes the lines to the input file of an equipment (Cadastro "equipamentos") or a board, its folder made anew.</summary>
+    Private Shared Sub Entrada(ByVal Cadastro As String, ByVal ID As Integer, ByVal ParamArray Linhas() As String)
+        Dim pasta As String = ArquivosEquipamento.Pasta(Cadastro, ID)
+        If IO.Directory.Exists(pasta) Then IO.Directory.Delete(pasta, True)
+        IO.Directory.CreateDirectory(pasta)
+        IO.File.WriteAllLines(IO.Path.Combine(pasta, "escrevendo"), Linhas)
+        IO.File.Move(IO.Path.Combine(pasta, "escrevendo"), IO.Path.Combine(pasta, "entrada.txt"))
+    End Sub
+
+    ''' <summary>The lines of the output file of an equipment or a board, once it holds Quantas of them (10 seconds at most).</summary>
+    Private Shared Function Enviados(ByVal Cadastro As String, ByVal ID As Integer, ByVal Quantas As Integer) As String()
+        Dim arquivo As String = IO.Path.Combine(ArquivosEquipamento.Pasta(Cadastro, ID), "enviados.txt")
+        Dim limite = Now.AddSeconds(10)
+        Dim linhas As String() = {}
+        Do
+            Threading.Thread.Sleep(200)
+            If IO.File.Exists(arquivo) Then linhas = IO.File.ReadAllLines(arquivo)
+        Loop Until linhas.Length >= Quantas OrElse Now > limite
+        Return linhas
+    End Function
 
 End Class
