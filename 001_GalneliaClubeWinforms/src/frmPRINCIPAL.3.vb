@@ -382,7 +382,7 @@ Partial Public Class frmPRINCIPAL
         End If
 
         Try
-            Call Process.Start("""" & DLLSessao.CaminhoApp & "ClubeNet_SOnline_Agente.exe""", "1")
+            Call Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "ClubeNet_SOnline_Agente.exe"), "1")
 
         Catch ex As Exception
 

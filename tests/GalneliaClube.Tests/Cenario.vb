@@ -105,17 +105,25 @@ Public Class Cenario
     End Sub
 
     ''' <summary>
-    ''' Starts the online access server (Iniciar(0)) on an address of its own in the loopback range, so that its fixed
-    ''' port is free whatever other test runs on this machine do; returns the address. Stopped, and the address
-    ''' saved before put back, on Dispose.
+    ''' Starts the online access server (Iniciar(0)) on an address of its own (EnderecoOnline); returns the address.
+    ''' Stopped on Dispose.
     ''' </summary>
     Public Function ServidorOnline() As String
+        Dim ip As String = EnderecoOnline()
+        servidor = New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
+        Assert.True(servidor.Iniciar(0))
+        Return ip
+    End Function
+
+    ''' <summary>
+    ''' Points the online server at an address of its own in the loopback range, so that its fixed port is free
+    ''' whatever other test runs on this machine do; returns the address. The address saved before is put back on Dispose.
+    ''' </summary>
+    Public Function EnderecoOnline() As String
         Dim sorteio As New Random
         Dim ip As String = "127." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255) & "." & sorteio.Next(1, 255)
         limpeza.Push("update configs set valor = " & L(Sessao.LerConfig("IPServidorOnline")) & " where nome = 'IPServidorOnline'")
         Sessao.SalvarConfig("IPServidorOnline", ip)
-        servidor = New Galnelia.Clube.ComunicacaoOnline(NovaSessao())
-        Assert.True(servidor.Iniciar(0))
         Return ip
     End Function
 
