@@ -204,11 +204,23 @@ Public Class DigiconMcaNet
         Return RemoveDigitais(Equipamento)
     End Function
 
-    ''' <summary>There is no holiday register in the database, so the list sent is empty; the sending is kept.</summary>
+    ''' <summary>
+    ''' Sends the holidays of the register (feriados), kept as date (dd/MM/yyyy) → description; what the controller
+    ''' held before is replaced.
+    ''' </summary>
     Public Function EnviarListaFeriados(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO) As stuRESPOSTA_OFFLINE
-        Avisa("Enviando lista de feriados")
         MarcaEnvio(Equipamento, TipoLista.Feriados)
-        Return Resposta(0)
+        Dim feriados As Dictionary(Of String, String) = EquipamentoSimulado.Memoria(Equipamento).Feriados
+        Using dt As DataTable = New Consultas(minhaSESSAO).RetornaTabela("select data, descricao from feriados", 0, False)
+            Avisa("Enviando lista de feriados", dt.Rows.Count)
+            SyncLock feriados
+                feriados.Clear()
+                For Each linha As DataRow In dt.Rows
+                    feriados(CDate(linha("data")).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)) = linha("descricao").ToString
+                Next
+                Return Resposta(feriados.Count)
+            End SyncLock
+        End Using
     End Function
 
     Public Function ApagarLista(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Tipo As TipoLista) As stuRESPOSTA_OFFLINE
@@ -223,6 +235,12 @@ Public Class DigiconMcaNet
                 End SyncLock
             Case TipoLista.Biometrias
                 Return RemoveDigitais(Equipamento)
+            Case TipoLista.Feriados
+                SyncLock memoria.Feriados
+                    Dim total As Integer = memoria.Feriados.Count
+                    memoria.Feriados.Clear()
+                    Return Resposta(total)
+                End SyncLock
         End Select
         Return Resposta(0)
     End Function
@@ -274,7 +292,7 @@ Public Class DigiconMcaNet
         Dim Linha = Sub(lista As TipoLista, quantidade As Integer, tamanho As Integer) tabela.Rows.Add(lista.ToString, quantidade, tamanho, UltimoEnviado(memoria, "Lista " & lista.ToString & " "))
         Linha(TipoLista.ListaAcesso, memoria.Pessoas.Count, memoria.Pessoas.Sum(Function(p) p.Key.Length + p.Value.Length))
         Linha(TipoLista.Biometrias, memoria.Digitais.Count, memoria.Digitais.Sum(Function(d) d.Key.Length + d.Value.Length))
-        Linha(TipoLista.Feriados, 0, 0)
+        Linha(TipoLista.Feriados, memoria.Feriados.Count, memoria.Feriados.Sum(Function(f) f.Key.Length + f.Value.Length))
         Return tabela
     End Function
 

@@ -8,6 +8,8 @@ Public Class MemoriaEquipamento
     Public Configuracao As String = ""
     ''' <summary>People sent to the device: matricula → the line sent.</summary>
     Public ReadOnly Pessoas As New Dictionary(Of String, String)
+    ''' <summary>Holidays sent to the device: date (dd/MM/yyyy) → description.</summary>
+    Public ReadOnly Feriados As New Dictionary(Of String, String)
     ''' <summary>Fingerprint templates held: template code → template (Base64).</summary>
     Public ReadOnly Digitais As New Dictionary(Of String, String)
     ''' <summary>What the device knows of each template held (its row as sent), one per key of Digitais.</summary>

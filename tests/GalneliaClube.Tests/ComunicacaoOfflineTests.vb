@@ -150,9 +150,15 @@ Public Class ComunicacaoOfflineTests
         Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(id)
         Dim n As String = NovaPessoa()
         Dim com As New ComunicacaoOffline(sessao)
+        d.Novo("feriados", "data, descricao", #12/25/2021#, "Natal")
+        d.Novo("feriados", "data, descricao", #1/1/2022#, "Ano novo")
 
         Assert.False(com.EnviaComandoEquipamento(id, DigiconMcaNet.TipoComando.Bloquear).ErroComunicacao)
-        Assert.False(com.EnviarListaFeriados(id).ErroComunicacao)
+        ' The holidays of the register go to the controller, and its list status counts them.
+        Assert.Equal(2, com.EnviarListaFeriados(id).RegistrosProcessados)
+        Dim listas As DataTable = Nothing
+        Assert.False(com.RetornarListaEquipamento(id, listas).ErroComunicacao)
+        Assert.Equal(2, listas.Select("Lista = 'Feriados'").Single()("Quantidade"))
         Assert.True(com.AtualizarFirmware(id, IO.Path.Combine(sessao.CaminhoApp, "nao_existe.bin")).ErroComunicacao)
         Assert.Contains("Comando Bloquear", memoria.Enviados)
         Assert.Contains(memoria.Enviados, Function(l) l.StartsWith("Lista Feriados "))
@@ -168,6 +174,8 @@ Public Class ComunicacaoOfflineTests
         Call com.EnviarPessoas(id, False, False)
         Assert.False(com.ApagarLista(id, DigiconMcaNet.TipoLista.ListaAcesso).ErroComunicacao)
         Assert.Empty(memoria.Pessoas)
+        Assert.False(com.ApagarLista(id, DigiconMcaNet.TipoLista.Feriados).ErroComunicacao)
+        Assert.Empty(memoria.Feriados)
         com.CancelarComunicacao(id)
     End Sub
 
