@@ -28,6 +28,10 @@ Public Class frmTABELA
     Protected Overridable Sub AntesDeSalvar(ByVal Dados As DataTable)
     End Sub
 
+    ''' <summary>Where a register writes what goes with its rows once saved (Salvas: as written, a new row still without its id) and read again (Lidas).</summary>
+    Protected Overridable Sub DepoisDeSalvar(ByVal Salvas As DataTable, ByVal Lidas As DataTable)
+    End Sub
+
     Private Sub Carrega()
         mAdaptador = Comum.modPUBLICO.Cria_Database(DLLSessao).RetornaAdaptador(mSQL)
         mDados = New DataTable
@@ -65,8 +69,10 @@ Public Class frmTABELA
 
         Try
             AntesDeSalvar(mDados)
+            Dim salvas As DataTable = mDados
             mAdaptador.Update(mDados)
             Carrega()
+            DepoisDeSalvar(salvas, mDados)
         Catch ex As Exception
             For Each linha As DataRow In digitadas.Keys
                 If linha.RowState <> DataRowState.Unchanged Then linha.ItemArray = digitadas(linha)

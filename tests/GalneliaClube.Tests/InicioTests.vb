@@ -64,15 +64,6 @@ Public Class InicioTests
         Assert.Equal(logins + 1, CLng(Valor("select count(*) from logs where usuario_id = 1 and codigo = 1")))
     End Sub
 
-    ''' <summary>Types into a cell of the grid as the user does: a click on the cell, the text, Tab to the next cell.</summary>
-    Private Shared Sub Digita(ByVal Grade As DataGridView, ByVal Linha As Integer, ByVal Coluna As String, ByVal Texto As String)
-        Grade.Focus()
-        Grade.CurrentCell = Grade.Rows(Linha).Cells(Coluna)
-        Grade.BeginEdit(True)
-        Grade.EditingControl.Text = Texto
-        GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grade, {Keys.Tab})
-    End Sub
-
     <Fact>
     Public Sub CadastroDeTabelaIncluiAlteraEExcluiALinha()
         Using d As New Cenario
@@ -86,9 +77,9 @@ Public Class InicioTests
             Using frm As New frmESTADOCIVIL
                 Abre_Form(frm)
                 ' typed into the empty row under the rows; after Salvar, again into the empty row under them
-                Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao)
+                Janelas.Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao)
                 frm.btnSALVAR.PerformClick()
-                Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao & " c")
+                Janelas.Digita(frm.dgvGRADE, frm.dgvGRADE.Rows.Count - 1, "descricao", descricao & " c")
                 frm.btnSALVAR.PerformClick()
                 Assert.Equal(1L, conta(descricao))
                 Assert.Equal(1L, conta(descricao & " c"))
@@ -120,11 +111,11 @@ Public Class InicioTests
             Using frm As New frmUSUARIOS, dialogos As New Janelas
                 Abre_Form(frm)
                 Dim linha As Integer = frm.dgvGRADE.Rows.Count - 1
-                Digita(frm.dgvGRADE, linha, "senha", "segredo")
+                Janelas.Digita(frm.dgvGRADE, linha, "senha", "segredo")
                 frm.btnSALVAR.PerformClick()
                 Assert.Contains(dialogos.Textos, Function(t) t.Contains("Não foi possível salvar"))
                 ' the name typed into the same row, and saved again
-                Digita(frm.dgvGRADE, linha, "nome", nome)
+                Janelas.Digita(frm.dgvGRADE, linha, "nome", nome)
                 frm.btnSALVAR.PerformClick()
             End Using
 

@@ -82,6 +82,15 @@ Public Class Janelas
         Tela.GetType.GetMethod(Metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tela, Argumentos)
     End Sub
 
+    ''' <summary>Types into a cell of the grid as the user does: a click on the cell, the text, Tab to the next cell.</summary>
+    Public Shared Sub Digita(ByVal Grade As DataGridView, ByVal Linha As Integer, ByVal Coluna As String, ByVal Texto As String)
+        Grade.Focus()
+        Grade.CurrentCell = Grade.Rows(Linha).Cells(Coluna)
+        Grade.BeginEdit(True)
+        Grade.EditingControl.Text = Texto
+        GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grade, {Keys.Tab})
+    End Sub
+
     ''' <summary>Checks the row with this id in a list of rows with an id (devices).</summary>
     Public Shared Sub Marca(ByVal Lista As CheckedListBox, ByVal ID As Integer)
         For i = 0 To Lista.Items.Count - 1

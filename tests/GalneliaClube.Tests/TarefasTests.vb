@@ -1,6 +1,8 @@
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports Galnelia.Comum
 Imports Galnelia.ClubeNetGerTarefas
+Imports Galnelia.ClubeWinforms
 
 ''' <summary>
 ''' The task service's own loop (GerTarefas.GerenciadorTarefas, on its thread as OnStart runs it, stopped through
@@ -10,8 +12,8 @@ Imports Galnelia.ClubeNetGerTarefas
 Public Class TarefasTests
     Private Const HENRY7X As Integer = 3
 
-    ''' <summary>One pass of the loop (communications, then tasks), ended once each given task has run (ultima_execucao set since Desde).</summary>
-    Private Shared Sub Passada(ByVal Sessao As Sessao, ByVal Desde As Date, ByVal ParamArray IDs() As Integer)
+    ''' <summary>One pass of the loop (communications, then tasks), ended once each given row of Tabela (agenda_tarefas, agenda_comunicacao) has run (ultima_execucao set since Desde).</summary>
+    Private Shared Sub Passada(ByVal Sessao As Sessao, ByVal Desde As Date, ByVal Tabela As String, ByVal ParamArray IDs() As Integer)
         Dim servico As New GerTarefas
         Dim campo = Function(nome As String) GetType(GerTarefas).GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance)
         campo("DLLSessao").SetValue(servico, Sessao)
@@ -19,7 +21,7 @@ Public Class TarefasTests
         Dim laco As New Threading.Thread(Sub() GetType(GerTarefas).GetMethod("GerenciadorTarefas", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(servico, Nothing))
         laco.Start()
         Dim limite As Date = Now.AddSeconds(60)
-        While Now < limite AndAlso CLng(Valor("select count(*) from agenda_tarefas where id in (" & String.Join(",", IDs) & ") and ultima_execucao >= " & Cenario.L(Desde))) < IDs.Length
+        While Now < limite AndAlso CLng(Valor("select count(*) from " & Tabela & " where id in (" & String.Join(",", IDs) & ") and ultima_execucao >= " & Cenario.L(Desde))) < IDs.Length
             Threading.Thread.Sleep(200)
         End While
         campo("fechando").SetValue(servico, True)
@@ -67,7 +69,7 @@ Public Class TarefasTests
             Dim comunicacao = d.Novo("agenda_comunicacao", "tarefa, hora, enviar_data", 0, hora, True)
             d.Liga("agenda_comunicacao_equips", "agenda_id, equipamento_id", comunicacao, equip)
 
-            Passada(d.Sessao, inicio, ids)
+            Passada(d.Sessao, inicio, "agenda_tarefas", ids)
 
             Assert.InRange(MemoriaEquipamento.DoEquipamento(equip).DataHora, inicio.AddMinutes(-1), Now)
             Assert.Equal(1L, Valor("select count(*) from pessoas where nome = " & Cenario.L(importada)))
@@ -81,10 +83,48 @@ Public Class TarefasTests
             ' the same minute again: nothing runs twice in a day
             IO.File.Delete(copia)
             MemoriaEquipamento.DoEquipamento(equip).DataHora = Date.MinValue
-            Passada(d.Sessao, inicio, tarefa(4, Nothing))
+            Passada(d.Sessao, inicio, "agenda_tarefas", tarefa(4, Nothing))
             Assert.False(IO.File.Exists(copia))
             Assert.Equal(Date.MinValue, MemoriaEquipamento.DoEquipamento(equip).DataHora)
             IO.Directory.Delete(pasta, True)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComunicacaoAgendadaNaTelaComunicaSoComOsEquipamentosMarcados()
+        Using d As New Cenario
+            d.Telas()
+            If Now.Second > 40 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+            Dim inicio As Date = Now.AddSeconds(-1), hora As String = Now.ToString("HH:mm")
+            Dim equips() As Integer = Enumerable.Range(0, 3).Select(Function(i) d.Equipamento("tipo", HENRY7X, "versao_epron", 7)).ToArray
+            Dim antes As Integer = CInt(Valor("select coalesce(max(id), 0) from agenda_comunicacao"))
+
+            ' a new schedule typed into the screen, two of the three devices ticked
+            Using frm As New frmAGENDACOMUNICACAO
+                Abre_Form(frm)
+                Dim linha As Integer = frm.dgvGRADE.Rows.Count - 1
+                Janelas.Digita(frm.dgvGRADE, linha, "tarefa", "0")
+                Janelas.Digita(frm.dgvGRADE, linha, "hora", hora)
+                frm.dgvGRADE.Rows(linha).Cells("enviar_data").Value = True
+                Janelas.Marca(frm.clbEQUIPAMENTOS, equips(0))
+                Janelas.Marca(frm.clbEQUIPAMENTOS, equips(2))
+                frm.btnSALVAR.PerformClick()
+            End Using
+            Dim agenda As Integer = CInt(Valor("select id from agenda_comunicacao where id > " & antes))
+            d.AoFim("delete from agenda_comunicacao where id = " & agenda)
+            d.AoFim("delete from agenda_comunicacao_equips where agenda_id = " & agenda)
+            Dim gravados = Banco.RetornaTabela("select equipamento_id from agenda_comunicacao_equips where agenda_id = " & agenda & " order by 1")
+            Assert.Equal({equips(0), equips(2)}.Select(Function(e) e.ToString), Cenario.Coluna(gravados, "equipamento_id"))
+
+            ' opened again, the schedule chosen shows its ticks
+            Using frm As New frmAGENDACOMUNICACAO
+                Abre_Form(frm)
+                frm.dgvGRADE.CurrentCell = frm.dgvGRADE.Rows.Cast(Of DataGridViewRow).Single(Function(r) agenda.Equals(r.Cells("id").Value)).Cells("hora")
+                Assert.Equal({equips(0), equips(2)}, EquipamentosMarcados(frm.clbEQUIPAMENTOS).OrderBy(Function(e) e))
+            End Using
+
+            Passada(d.Sessao, inicio, "agenda_comunicacao", agenda)
+            Assert.Equal({True, False, True}, equips.Select(Function(e) MemoriaEquipamento.DoEquipamento(e).DataHora >= inicio.AddMinutes(-1)))
         End Using
     End Sub
 End Class
