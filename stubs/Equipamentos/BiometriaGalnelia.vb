@@ -136,7 +136,7 @@ Public Class BiometriaGalnelia
     Public Sub IniciarOnline(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO)
         SyncLock mOnline
             mOnline.Add(Equipamento.ID)
-            If mLeituraEntradas Is Nothing Then mLeituraEntradas = ArquivosEquipamento.Relogio(AddressOf LeEntradas)
+            If mLeituraEntradas Is Nothing Then mLeituraEntradas = Kernel7x.ArquivosEquipamento.Relogio(AddressOf LeEntradas)
         End SyncLock
         RaiseEvent EstadoComunicacao(Equipamento.ID, True)
     End Sub
@@ -193,7 +193,7 @@ Public Class BiometriaGalnelia
             online = mOnline.ToList
         End SyncLock
         For Each id As Integer In online
-            ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos", id),
+            Kernel7x.ArquivosEquipamento.Le(Kernel7x.ArquivosEquipamento.Pasta("equipamentos", id),
                                    Sub(campos)
                                        Select Case campos(0)
                                            Case "entrada" : EntradaAcesso(id, Convert.FromBase64String(campos(1)), Sentido.Entrada)

@@ -49,7 +49,7 @@ Public Class CommboxMIO
     Private ReadOnly leituraEntrada As Threading.Timer
 
     Public Sub New(ByVal SessaoAtual As Sessao)
-        leituraEntrada = ArquivosEquipamento.Relogio(Sub() ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID),
+        leituraEntrada = Kernel7x.ArquivosEquipamento.Relogio(Sub() Kernel7x.ArquivosEquipamento.Le(Kernel7x.ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID),
             Sub(campos) If campos(0) = "sensor" Then EntradaSensor(CInt(campos(1)), If(campos(2) = "1", EstadoInput.Aberto, EstadoInput.Fechado))))
     End Sub
 
@@ -69,7 +69,7 @@ Public Class CommboxMIO
         SyncLock Acionamentos
             Acionamentos.Add(Linha)
         End SyncLock
-        ArquivosEquipamento.Escreve(ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID), Linha)
+        Kernel7x.ArquivosEquipamento.Escreve(Kernel7x.ArquivosEquipamento.Pasta("equipamentos_especiais", DadosEquipamento.ID), Linha)
     End Sub
 
     ''' <summary>A sensor of the board opened or closed.</summary>

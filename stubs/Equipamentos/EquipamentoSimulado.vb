@@ -41,7 +41,7 @@ Public MustInherit Class EquipamentoSimulado
         SyncLock enviados
             enviados.Add(Linha)
         End SyncLock
-        ArquivosEquipamento.Escreve(ArquivosEquipamento.Pasta("equipamentos", EquipamentoID), Linha)
+        Kernel7x.ArquivosEquipamento.Escreve(Kernel7x.ArquivosEquipamento.Pasta("equipamentos", EquipamentoID), Linha)
     End Sub
 
     ''' <summary>The line kept for a reply sent online: liberacao;mensagem;tempo.</summary>
@@ -125,7 +125,7 @@ Public MustInherit Class EquipamentoSimulado
         SyncLock emLinha
             Dim lugar As Integer = emLinha.FindIndex(Function(e) e.ID = Equipamento.ID)
             If lugar < 0 Then emLinha.Add(Equipamento) Else emLinha(lugar) = Equipamento
-            If leituraEntradas Is Nothing Then leituraEntradas = ArquivosEquipamento.Relogio(AddressOf LeEntradas)
+            If leituraEntradas Is Nothing Then leituraEntradas = Kernel7x.ArquivosEquipamento.Relogio(AddressOf LeEntradas)
         End SyncLock
     End Sub
 
@@ -148,7 +148,7 @@ Public MustInherit Class EquipamentoSimulado
     ''' </summary>
     Private Sub LeEntradas()
         For Each equipamento In NaLinha()
-            ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos", equipamento.ID),
+            Kernel7x.ArquivosEquipamento.Le(Kernel7x.ArquivosEquipamento.Pasta("equipamentos", equipamento.ID),
                                    Sub(campos)
                                        Select Case campos(0)
                                            Case "entrada", "saida" : EntradaAcesso(equipamento.ID, campos(1), campos(0) = "saida")

@@ -23,7 +23,7 @@ Public Class HenryPControladora
     Private ReadOnly leituraEntrada As Threading.Timer
 
     Public Sub New()
-        leituraEntrada = ArquivosEquipamento.Relogio(Sub() ArquivosEquipamento.Le(ArquivosEquipamento.Pasta("equipamentos_especiais", IDEquipEspecial),
+        leituraEntrada = Kernel7x.ArquivosEquipamento.Relogio(Sub() Kernel7x.ArquivosEquipamento.Le(Kernel7x.ArquivosEquipamento.Pasta("equipamentos_especiais", IDEquipEspecial),
                                                                                 Sub(campos) If campos(0) = "sensor" Then EntradaSensor(CInt(campos(1)), campos(2) = "1")))
     End Sub
 
@@ -33,7 +33,7 @@ Public Class HenryPControladora
         SyncLock Acionamentos
             Acionamentos.Add(linha)
         End SyncLock
-        ArquivosEquipamento.Escreve(ArquivosEquipamento.Pasta("equipamentos_especiais", IDEquipEspecial), linha)
+        Kernel7x.ArquivosEquipamento.Escreve(Kernel7x.ArquivosEquipamento.Pasta("equipamentos_especiais", IDEquipEspecial), linha)
     End Sub
 
     Public Sub EntradaSensor(ByVal NumSensor As Integer, ByVal NovoEstado As Boolean)

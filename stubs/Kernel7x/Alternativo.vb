@@ -76,42 +76,25 @@ Public Class Alternativo
     ''' a lê), "giro;entrada" ou "giro;saida" (com ";número", de quem passou), "status;código" (EntradaStatus),
     ''' "registros;quantidade" (EntradaRegistrosOffline).
     ''' </summary>
-    Private Sub LeiaDeNovo()
-        Try
-            LeEntradas()
-        Catch
-        End Try
-        SyncLock trava
-            If leituraEntradas IsNot Nothing Then leituraEntradas.Change(1000, Threading.Timeout.Infinite)
-        End SyncLock
-    End Sub
-
     Private Sub LeEntradas()
         Dim ligados As List(Of KeyValuePair(Of Integer, String))
         SyncLock trava
             ligados = New List(Of KeyValuePair(Of Integer, String))(pastas)
         End SyncLock
         For Each ligado In ligados
-            Dim arquivo As String = IO.Path.Combine(ligado.Value, "entrada.txt")
-            If Not IO.File.Exists(arquivo) Then Continue For
-            Dim linhas As String() = IO.File.ReadAllLines(arquivo)
-            IO.File.Delete(arquivo)
-            For Each linha In linhas
-                Dim campos As String() = Array.ConvertAll(linha.Split(";"c), Function(c) c.Trim)
-                Try
-                    Select Case campos(0)
-                        Case "entrada", "saida"
-                            EntradaRegistro(ligado.Key, 0, campos(1), SFlagRegistro.Acesso, SFonteEntrada.Port1, campos(0) = "saida")
-                        Case "giro"
-                            EntradaRegistro(ligado.Key, 0, If(campos.Length > 2, campos(2), ""), SFlagRegistro.Catraca, SFonteEntrada.Port2, campos(1) = "saida")
-                        Case "status"
-                            EntradaStatus(ligado.Key, 0, CInt(campos(1)))
-                        Case "registros"
-                            EntradaRegistrosOffline(ligado.Key, CInt(campos(1)), 0)
-                    End Select
-                Catch
-                End Try
-            Next
+            ArquivosEquipamento.Le(ligado.Value,
+                                   Sub(campos)
+                                       Select Case campos(0)
+                                           Case "entrada", "saida"
+                                               EntradaRegistro(ligado.Key, 0, campos(1), SFlagRegistro.Acesso, SFonteEntrada.Port1, campos(0) = "saida")
+                                           Case "giro"
+                                               EntradaRegistro(ligado.Key, 0, If(campos.Length > 2, campos(2), ""), SFlagRegistro.Catraca, SFonteEntrada.Port2, campos(1) = "saida")
+                                           Case "status"
+                                               EntradaStatus(ligado.Key, 0, CInt(campos(1)))
+                                           Case "registros"
+                                               EntradaRegistrosOffline(ligado.Key, CInt(campos(1)), 0)
+                                       End Select
+                                   End Sub)
         Next
     End Sub
 
@@ -154,9 +137,8 @@ Public Class Alternativo
         SyncLock trava
             Enviados.Add(linha)
             If Not pastas.TryGetValue(pIndice, pasta) Then Exit Sub
-            IO.Directory.CreateDirectory(pasta)
-            IO.File.AppendAllText(IO.Path.Combine(pasta, "enviados.txt"), linha & Environment.NewLine)
         End SyncLock
+        ArquivosEquipamento.Escreve(pasta, linha)
     End Sub
 
     Public Sub RespostaOn(pIndice As Integer, pAcesso As SAcessoOnline, pMensagem As String, pTempo As Integer)
@@ -188,8 +170,8 @@ Public Class Alternativo
     Public Sub Conecta(pIndice As Integer, pEquipamentoID As Integer)
         SetConectado(pIndice, True)
         SyncLock trava
-            pastas(pIndice) = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "equipamentos", pEquipamentoID.ToString)
-            If leituraEntradas Is Nothing Then leituraEntradas = New Threading.Timer(Sub() LeiaDeNovo(), Nothing, 1000, Threading.Timeout.Infinite)
+            pastas(pIndice) = ArquivosEquipamento.Pasta("equipamentos", pEquipamentoID)
+            If leituraEntradas Is Nothing Then leituraEntradas = ArquivosEquipamento.Relogio(AddressOf LeEntradas)
         End SyncLock
     End Sub
 

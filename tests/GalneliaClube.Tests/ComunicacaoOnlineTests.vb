@@ -95,7 +95,7 @@ Public Class ComunicacaoOnlineTests
 
     ''' <summary>Writes the lines to the input file of an equipment (Cadastro "equipamentos") or a board, its folder made anew.</summary>
     Private Shared Sub Entrada(ByVal Cadastro As String, ByVal ID As Integer, ByVal ParamArray Linhas() As String)
-        Dim pasta As String = ArquivosEquipamento.Pasta(Cadastro, ID)
+        Dim pasta As String = Kernel7x.ArquivosEquipamento.Pasta(Cadastro, ID)
         If IO.Directory.Exists(pasta) Then IO.Directory.Delete(pasta, True)
         IO.Directory.CreateDirectory(pasta)
         IO.File.WriteAllLines(IO.Path.Combine(pasta, "escrevendo"), Linhas)
@@ -104,7 +104,7 @@ Public Class ComunicacaoOnlineTests
 
     ''' <summary>The lines of the output file of an equipment or a board, once it holds Quantas of them (10 seconds at most).</summary>
     Private Shared Function Enviados(ByVal Cadastro As String, ByVal ID As Integer, ByVal Quantas As Integer) As String()
-        Dim arquivo As String = IO.Path.Combine(ArquivosEquipamento.Pasta(Cadastro, ID), "enviados.txt")
+        Dim arquivo As String = IO.Path.Combine(Kernel7x.ArquivosEquipamento.Pasta(Cadastro, ID), "enviados.txt")
         Dim limite = Now.AddSeconds(10)
         Dim linhas As String() = {}
         Do
