@@ -4,7 +4,8 @@
 ''' Offline and maintenance jobs of the controllers (commands, firmware, lists, status, access backup), their
 ''' settings (DadosConfiguracoes, kept as text in equipamentos.config), and the online link one object keeps with
 ''' every controller given to IniciarOnline. Online, what happens at a controller comes in through EntradaAcesso,
-''' EntradaGiro and AcionaEntradaDigital; answers, releases and commands are kept in Enviados.
+''' EntradaGiro and AcionaEntradaDigital (the input file's line "digital;N": digital input N fired); answers, releases
+''' and commands are kept in Enviados.
 ''' </summary>
 Public Class DigiconMcaNet
     Inherits EquipamentoSimulado
@@ -335,12 +336,19 @@ Public Class DigiconMcaNet
         RaiseEvent GirouBraco(New DadosGiro With {.EquipamentoID = Equipamento.ID, .Sentido = If(Saida, TiposRegistroAcesso.Saida, TiposRegistroAcesso.Entrada)})
     End Sub
 
-    ''' <summary>A digital input of a controller on the link fired: the process its settings give to it is run.</summary>
+    ''' <summary>
+    ''' Digital input Numero (as the settings screen numbers them: "Entrada 1" is 1) of a controller on the link fired:
+    ''' the process its settings give to it is run.
+    ''' </summary>
     Public Sub AcionaEntradaDigital(ByVal EquipamentoID As Integer, ByVal Numero As Integer)
         For Each equipamento In NaLinha(Function(e) e.ID = EquipamentoID)
-            Dim processo As Integer = RetornarConfig(equipamento).EntradasDigitais(Numero).ProcessoId
+            Dim processo As Integer = RetornarConfig(equipamento).EntradasDigitais(Numero - 1).ProcessoId
             If processo <> 0 Then RaiseEvent ExecutarProcesso(processo)
         Next
+    End Sub
+
+    Protected Overrides Sub AvisaLinha(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Campos As String())
+        If Campos(0) = "digital" Then AcionaEntradaDigital(Equipamento.ID, CInt(Campos(1)))
     End Sub
 
     Public Sub ResponderAcessoOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As String, ByVal LeitoraId As Integer,

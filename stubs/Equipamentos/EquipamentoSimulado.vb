@@ -7,8 +7,8 @@
 ''' Every job is reported by Mensagem and ends without a communication error, as a reachable device's would.
 ''' Online it keeps the equipments on its link; what happens at one of them comes in through the Entrada* calls
 ''' (a test, or each line of equipamentos\&lt;id&gt;\entrada.txt beside the program, read every second: "entrada;1234"
-''' or "saida;1234" a card read, "giro;entrada" or "giro;saida" the arm turned, "registros" records held offline)
-''' and each device raises it as its own event. What a device is sent (replies, releases, messages) is kept in
+''' or "saida;1234" a card read, "giro;entrada" or "giro;saida" the arm turned, "registros" records held offline, and
+''' the lines only some devices take, see AvisaLinha) and each device raises it as its own event. What a device is sent (replies, releases, messages) is kept in
 ''' Enviados and appended to equipamentos\&lt;id&gt;\enviados.txt, one line each (a reply is "resposta;liberação;mensagem;tempo").
 ''' </summary>
 Public MustInherit Class EquipamentoSimulado
@@ -144,7 +144,7 @@ Public MustInherit Class EquipamentoSimulado
 
     ''' <summary>
     ''' Each line of the input of an equipment on the link: "entrada;number" or "saida;number" (a card read),
-    ''' "giro;entrada" or "giro;saida" (the arm turned), "registros" (it holds records taken offline).
+    ''' "giro;entrada" or "giro;saida" (the arm turned), "registros" (it holds records taken offline); any other to AvisaLinha.
     ''' </summary>
     Private Sub LeEntradas()
         For Each equipamento In NaLinha()
@@ -154,6 +154,7 @@ Public MustInherit Class EquipamentoSimulado
                                            Case "entrada", "saida" : EntradaAcesso(equipamento.ID, campos(1), campos(0) = "saida")
                                            Case "giro" : EntradaGiro(equipamento.ID, campos(1) = "saida")
                                            Case "registros" : EntradaRegistrosOffline(equipamento.ID)
+                                           Case Else : AvisaLinha(equipamento, campos)
                                        End Select
                                    End Sub)
         Next
@@ -195,6 +196,10 @@ Public MustInherit Class EquipamentoSimulado
     End Sub
 
     Protected Overridable Sub AvisaRegistros(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Registros As List(Of stuDADOSOFFLINE))
+    End Sub
+
+    ''' <summary>A line of the input that only some devices take (a Digicon's "digital;N", a Tecnibra's "cofre").</summary>
+    Protected Overridable Sub AvisaLinha(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Campos As String())
     End Sub
 
 #End Region

@@ -4,7 +4,8 @@
 ''' One terminal, given by InformaEquipamento, with Conectar/Desconectar around each job. Its settings
 ''' (ParametrosConfiguracao) are read from the equipment's config text. For online biometrics it holds the
 ''' templates loaded by BioOn_CarregaTemplate and matches a finger against them byte by byte. While connected, its
-''' arm's turns come from EntradaGiro (a simulator or a test); nothing here takes cards, so none is ever raised.
+''' arm's turns come from EntradaGiro (a test, or its input file's "giro;entrada" or "giro;saida") and a card deposited
+''' in its urn from the input file's line "cofre" (DepositouCartao); nothing here reads cards for an access.
 ''' </summary>
 Public Class TecnibraTCAIHM
     Inherits EquipamentoSimulado
@@ -102,6 +103,10 @@ Public Class TecnibraTCAIHM
 
     Protected Overrides Sub AvisaGiro(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Saida As Boolean)
         RaiseEvent Girou(If(Saida, "S"c, "E"c), Equipamento.ID)
+    End Sub
+
+    Protected Overrides Sub AvisaLinha(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Campos As String())
+        If Campos(0) = "cofre" Then RaiseEvent DepositouCartao(Equipamento.ID)
     End Sub
 
     Public Sub LiberarAcesso(ByVal Resposta As stuRESPOSTA_ONLINE)

@@ -6,7 +6,7 @@ Imports Galnelia.Comum
 ''' as the programs ask it.
 ''' </summary>
 Public Class ComunicacaoOnlineTests
-    Private Const TOPDATA As Integer = 5, HENRY As Integer = 1
+    Private Const TOPDATA As Integer = 5, HENRY As Integer = 1, TECNIBRA As Integer = 12, DIGICON As Integer = 22
 
     <Fact>
     Public Sub DecideAcessosPeloCanalEGravaEmEventosAcessos()
@@ -93,6 +93,32 @@ Public Class ComunicacaoOnlineTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Digital input 1 of an online Digicon, written to its input file, runs the process its settings give to it (the
+    ''' relays of its board in the board's output file) and input 2, with none, nothing; a card deposited in the urn of
+    ''' an online Tecnibra is written to the communication log.
+    ''' </summary>
+    <Fact>
+    Public Sub EntradaDigitalDoDigiconExecutaSeuProcessoECofreDaTecnibraVaiAoLog()
+        Using d As New Cenario
+            Dim placa = d.Novo("equipamentos_especiais", "descricao", Unico("Placa"))
+            Dim config As New DigiconMcaNet.DadosConfiguracoes
+            config.EntradasDigitais(0).ProcessoId = d.Novo("processos", "descricao, equipamento_especial_id, tempos_reles", Unico("Abre"), placa, "0;4")
+            Dim idDigicon = d.Equipamento("tipo", DIGICON, "on_line", True, "config", MemoriaEquipamento.TextoConfig(config))
+            Dim idTecnibra = d.Equipamento("tipo", TECNIBRA, "on_line", True)
+            Dim log As String = IO.Path.Combine(d.Sessao.CaminhoApp, "log", "comunicacao_" & Now.ToString("yyyyMMdd") & ".txt")
+            Dim Depositos = Function(l As String()) l.Count(Function(x) x.EndsWith(idTecnibra.ToString("00000") & " - DEPOSITOU CARTAO NO COFRE"))
+            Dim antes As Integer = Depositos(If(IO.File.Exists(log), IO.File.ReadAllLines(log), {}))
+            d.ServidorOnline()
+
+            Entrada("equipamentos", idDigicon, "digital;2", "digital;1")
+            Entrada("equipamentos", idTecnibra, "cofre")
+
+            Assert.Equal({"reles;0;4;0"}, Enviados("equipamentos_especiais", placa, 1))
+            Assert.Equal(antes + 1, Depositos(Linhas(log, Function(l) Depositos(l) > antes)))
+        End Using
+    End Sub
+
     ''' <summary>Writes the lines to the input file of an equipment (Cadastro "equipamentos") or a board, its folder made anew.</summary>
     Private Shared Sub Entrada(ByVal Cadastro As String, ByVal ID As Integer, ByVal ParamArray Linhas() As String)
         Dim pasta As String = Kernel7x.ArquivosEquipamento.Pasta(Cadastro, ID)
@@ -102,16 +128,20 @@ Public Class ComunicacaoOnlineTests
         IO.File.Move(IO.Path.Combine(pasta, "escrevendo"), IO.Path.Combine(pasta, "entrada.txt"))
     End Sub
 
-    ''' <summary>The lines of the output file of an equipment or a board, once it holds Quantas of them (10 seconds at most).</summary>
+    ''' <summary>The lines of the output file of an equipment or a board, once it holds Quantas of them.</summary>
     Private Shared Function Enviados(ByVal Cadastro As String, ByVal ID As Integer, ByVal Quantas As Integer) As String()
-        Dim arquivo As String = IO.Path.Combine(Kernel7x.ArquivosEquipamento.Pasta(Cadastro, ID), "enviados.txt")
+        Return Linhas(IO.Path.Combine(Kernel7x.ArquivosEquipamento.Pasta(Cadastro, ID), "enviados.txt"), Function(l) l.Length >= Quantas)
+    End Function
+
+    ''' <summary>The lines of a file once they are Prontas (10 seconds at most).</summary>
+    Private Shared Function Linhas(ByVal Arquivo As String, ByVal Prontas As Func(Of String(), Boolean)) As String()
         Dim limite = Now.AddSeconds(10)
-        Dim linhas As String() = {}
+        Dim lidas As String() = {}
         Do
             Threading.Thread.Sleep(200)
-            If IO.File.Exists(arquivo) Then linhas = IO.File.ReadAllLines(arquivo)
-        Loop Until linhas.Length >= Quantas OrElse Now > limite
-        Return linhas
+            If IO.File.Exists(Arquivo) Then lidas = IO.File.ReadAllLines(Arquivo)
+        Loop Until Prontas(lidas) OrElse Now > limite
+        Return lidas
     End Function
 
 End Class
