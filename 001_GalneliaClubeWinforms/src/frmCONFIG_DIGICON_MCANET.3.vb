@@ -294,9 +294,9 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
             MsgBox(resposta.MensagemErro, MsgBoxStyle.Critical)
             Return
         Else
+            Me.Invoke(Sub() dgvSTATUSEQUIPAMENTO.DataSource = tiposDeStatus)
             ' Any parameterless Sub fits this delegate type, so it is reused for the equipment
             ' status grid.
-            Me.Invoke(Sub() dgvSTATUSEQUIPAMENTO.DataSource = tiposDeStatus)
             Me.Invoke(New AtualizarGradeStatusListaInvoke(AddressOf AtualizarGradeStatus))
         End If
     End Sub

@@ -15,7 +15,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         CarregarDados()
     End Sub
 
-    ''' <summary>The 17 combos, the default-state list of the outputs and the processes; the readers come last, as their choice loads the others.</summary>
+    ''' <summary>Every combo but cboPROCESSOS (CarregarDados fills it) and the default-state list of the outputs; the readers come last, as their choice loads the others.</summary>
     Private Sub EncherCombos()
         EncheOpcoes(cboCOMANDO, GetType(TipoComando), Nothing, "Bloquear equipamento", "Desbloquear equipamento", "Ativar modo emergência", "Desativar modo emergência")
         EncheOpcoes(cboAPAGARLISTA, GetType(TipoLista), Nothing, "Lista de acesso", "Biometrias", "Feriados")
@@ -350,7 +350,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         _alterouDados = True
     End Sub
 
-    ''' <summary>A date typed or picked in the mask (dd/MM/yyyy); Nothing while it is incomplete.</summary>
+    ''' <summary>A date typed or picked in the mask (dd/MM/yyyy, or with HH:mm); Nothing while it is incomplete.</summary>
     Private Shared Function LerData(ByVal Texto As String) As Date
         Dim data As Date
         Date.TryParseExact(Texto, {"dd/MM/yyyy", "dd/MM/yyyy HH:mm"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, data)
@@ -521,7 +521,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
 
 #Region "Comunicação"
 
-    ''' <summary>Runs one of the jobs of .3.vb beside the screen, with the communicating panel shown.</summary>
+    ''' <summary>Runs a job (those of .3.vb, or the backup request) beside the screen, with the communicating panel shown.</summary>
     Private Sub Comunicar(ByVal Trabalho As Threading.ThreadStart)
         HabilitarCampos(False)
         AguardaTrabalho(Trabalho)

@@ -26,7 +26,6 @@ Public Class frmRELATORIO
     Private Sub frmRELATORIO_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         DLLSessao.TraduzTela(Me)
         mAoCarregar.ForEach(Sub(acao) acao())
-        If mRotulosFiltros.Count > 0 Then EncheFiltros()
     End Sub
 
     Private Sub btnCANCELAR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCANCELAR.Click
@@ -129,6 +128,7 @@ Public Class frmRELATORIO
             mRotulosFiltros.Add(NovoRotulo("Filtro " & mRotulosFiltros.Count + 1))
             Linha(mRotulosFiltros.Last, {filtro})
         Next
+        mAoCarregar.Add(AddressOf EncheFiltros)
     End Sub
 
 #End Region

@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
-''' report themselves connected; their readings and turns come from the Entrada* calls (a simulator or
-''' a test), and the replies they are sent are kept in their memory and logged.
+''' report themselves connected; their readings and turns come from the Entrada* calls (a test, or
+''' the equipment's entrada.txt), and the replies they are sent are kept in their memory and logged.
 ''' </summary>
 Public Class CqsTca
     Inherits EquipamentoSimulado
@@ -78,10 +78,11 @@ Public Class CqsTca
 
     ''' <summary>Sends the reply to the equipment with this code.</summary>
     Public Sub EnviarRespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal EquipamentoCodigo As String)
+        Dim linha As String = LinhaResposta(Resposta)
         For Each equipamento In NaLinha(Function(e) e.Codigo = EquipamentoCodigo)
-            Registra(equipamento.ID, LinhaResposta(Resposta))
+            Registra(equipamento.ID, linha)
         Next
-        RaiseEvent GerouLog(TipoPacoteRegistro.Enviados, EquipamentoCodigo & " " & LinhaResposta(Resposta))
+        RaiseEvent GerouLog(TipoPacoteRegistro.Enviados, EquipamentoCodigo & " " & linha)
     End Sub
 
     Protected Overrides Sub AvisaAcesso(ByVal Equipamento As Equipamentos.stuEQUIPAMENTO, ByVal Matricula As String, ByVal Saida As Boolean, ByVal Periferico As TiposPerifericos)

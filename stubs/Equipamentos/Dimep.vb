@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' IniciarOnline ties it to one equipment and reports it connected; its readings come from
-''' EntradaAcesso (a simulator or a test) and the replies it is sent are kept in its memory.
+''' EntradaAcesso (a test, or the equipment's entrada.txt) and the replies it is sent are kept in its memory.
 ''' </summary>
 Public Class Dimep
     Inherits EquipamentoSimulado

@@ -8,8 +8,9 @@
 ''' Online it keeps the equipments on its link; what happens at one of them comes in through the Entrada* calls
 ''' (a test, or each line of equipamentos\&lt;id&gt;\entrada.txt beside the program, read every second: "entrada;1234"
 ''' or "saida;1234" a card read, "giro;entrada" or "giro;saida" the arm turned, "registros" records held offline, and
-''' the lines only some devices take, see AvisaLinha) and each device raises it as its own event. What a device is sent (replies, releases, messages) is kept in
-''' Enviados and appended to equipamentos\&lt;id&gt;\enviados.txt, one line each (a reply is "resposta;liberação;mensagem;tempo").
+''' the lines only some devices take, see AvisaLinha) and each device raises it as its own event. What a device is
+''' sent (replies, releases, messages) is kept in Enviados and appended to equipamentos\&lt;id&gt;\enviados.txt, one
+''' line each (a reply is "resposta;liberação;mensagem;tempo").
 ''' </summary>
 Public MustInherit Class EquipamentoSimulado
 
@@ -44,7 +45,7 @@ Public MustInherit Class EquipamentoSimulado
         Kernel7x.ArquivosEquipamento.Escreve(Kernel7x.ArquivosEquipamento.Pasta("equipamentos", EquipamentoID), Linha)
     End Sub
 
-    ''' <summary>The line kept for a reply sent online: liberacao;mensagem;tempo.</summary>
+    ''' <summary>The line kept for a reply sent online: resposta;liberacao;mensagem;tempo.</summary>
     Friend Shared Function LinhaResposta(ByVal Resposta As stuRESPOSTA_ONLINE) As String
         Return String.Format("resposta;{0};{1};{2}", CInt(Resposta.Liberacao), Resposta.Mensagem, Resposta.TempoMensagem)
     End Function
@@ -132,8 +133,9 @@ Public MustInherit Class EquipamentoSimulado
     ''' <summary>Takes one equipment (all of them with 0) off the link; returns those that were on it.</summary>
     Protected Function SaemDaLinha(Optional ByVal EquipamentoID As Integer = 0) As List(Of Equipamentos.stuEQUIPAMENTO)
         SyncLock emLinha
-            Dim saem As List(Of Equipamentos.stuEQUIPAMENTO) = emLinha.Where(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID).ToList
-            emLinha.RemoveAll(Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID)
+            Dim sai As Predicate(Of Equipamentos.stuEQUIPAMENTO) = Function(e) EquipamentoID = 0 OrElse e.ID = EquipamentoID
+            Dim saem As List(Of Equipamentos.stuEQUIPAMENTO) = emLinha.FindAll(sai)
+            emLinha.RemoveAll(sai)
             If emLinha.Count = 0 AndAlso leituraEntradas IsNot Nothing Then
                 leituraEntradas.Dispose()
                 leituraEntradas = Nothing

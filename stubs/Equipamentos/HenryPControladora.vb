@@ -40,7 +40,7 @@ Public Class HenryPControladora
         RaiseEvent MudouEstadoSensor(Me, NumSensor, NovoEstado)
     End Sub
 
-    ''' <summary>The stand-in keeps no link to the board: its input is no longer read.</summary>
+    ''' <summary>Stops reading the board's input.</summary>
     Public Sub Desconectar()
         leituraEntrada.Dispose()
     End Sub

@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
-''' readings come from EntradaAcesso (a simulator or a test) until polling stops; the replies are kept in its memory.
+''' readings come from EntradaAcesso (a test, or the equipment's entrada.txt) until polling stops; the replies are kept in its memory.
 ''' </summary>
 Public Class IRHandKey
     Inherits EquipamentoSimulado

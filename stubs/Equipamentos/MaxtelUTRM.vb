@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment, whose
-''' card readings come from EntradaAcesso (a simulator or a test) until it stops; the replies are kept in its memory.
+''' card readings come from EntradaAcesso (a test, or the equipment's entrada.txt) until it stops; the replies are kept in its memory.
 ''' </summary>
 Public Class MaxtelUTRM
     Inherits EquipamentoSimulado

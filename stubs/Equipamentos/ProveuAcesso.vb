@@ -3,7 +3,7 @@
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
 ''' report themselves connected; their readings, turns and stored records come from the Entrada*
-''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
+''' calls (a test, or the equipment's entrada.txt), and the replies and releases they are sent are kept in their memory.
 ''' </summary>
 Public Class ProveuAcesso
     Inherits EquipamentoSimulado

@@ -3,7 +3,7 @@
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, the equipments started with IniciarOnline
 ''' report themselves connected; their readings, turns and stored records come from the Entrada*
-''' calls (a simulator or a test), and the replies and releases they are sent are kept in their memory.
+''' calls (a test, or the equipment's entrada.txt), and the replies and releases they are sent are kept in their memory.
 ''' </summary>
 Public Class TrixXTM
     Inherits EquipamentoSimulado
@@ -102,10 +102,11 @@ Public Class TrixXTM
 
     ''' <summary>Sends the reply to the equipment with this code.</summary>
     Public Sub EnviarRespostaOnline(ByVal Resposta As stuRESPOSTA_ONLINE, ByVal Codigo As Byte)
+        Dim linha As String = LinhaResposta(Resposta)
         For Each equipamento In NaLinha(Function(e) Val(e.Codigo) = Codigo)
-            Registra(equipamento.ID, LinhaResposta(Resposta))
+            Registra(equipamento.ID, linha)
         Next
-        RaiseEvent SalvarLog(TipoPacoteRegistro.Enviados, LinhaResposta(Resposta))
+        RaiseEvent SalvarLog(TipoPacoteRegistro.Enviados, linha)
     End Sub
 
     ''' <summary>Releases the turnstile of an online equipment; False when it is not online here.</summary>

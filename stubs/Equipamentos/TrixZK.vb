@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline reports the equipment
-''' connected, and each reading given to EntradaAcesso (a simulator or a test) is reported as a record.
+''' connected, and each reading given to EntradaAcesso (a test, or the equipment's entrada.txt) is reported as a record.
 ''' </summary>
 Public Class TrixZK
     Inherits EquipamentoSimulado

@@ -3,7 +3,7 @@
 ''' <summary>
 ''' Offline work goes through EquipamentoSimulado. Online, IniciarOnline ties it to one equipment and
 ''' reports it connected; its readings, turns and stored records come from the Entrada* calls (a
-''' simulator or a test), and the replies it is sent are kept in its memory.
+''' test, or the equipment's entrada.txt), and the replies it is sent are kept in its memory.
 ''' </summary>
 Public Class Vetronic
     Inherits EquipamentoSimulado

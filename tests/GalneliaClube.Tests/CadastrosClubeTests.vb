@@ -110,11 +110,11 @@ Public Class CadastrosClubeTests
 
     ''' <summary>Settings of the clean-up, removed again when the scene ends.</summary>
     Private Shared Function Limpeza(ByVal d As Cenario, ByVal Dias As Integer, ByVal DiasDebito As Integer, ByVal ManterNumeros As Boolean) As LimpezaBanco
-        d.AoFim("delete from configs where nome in ('CfgLimpezaDesligarPessoasDias', 'DesligarPessoasEmDebitoDias', 'ManterNumerosPessoasDeligadas')")
+        d.AoFim("delete from configs where nome in ('CfgLimpezaDesligarPessoasDias', 'DesligarPessoasEmDebitoDias')")
         Dim l As New LimpezaBanco(d.Sessao)
         l.AlterarConfiguracoes(New LimpezaBanco.stCONFIG With {.DesligarPessoasDias = Dias, .DesligarPessoasDiasDebito = DiasDebito})
         ' keeping the numbers is set on the special settings screen (frmCONFIG_ESPECIAIS)
-        d.Sessao.SalvarConfig("ManterNumerosPessoasDeligadas", ManterNumeros.ToString)
+        d.Config("ManterNumerosPessoasDeligadas", ManterNumeros.ToString)
         Return l
     End Function
 

@@ -1,8 +1,9 @@
 Imports Galnelia.Comum
 
 ''' <summary>
-''' The rows one test of the reports writes, deleted again (newest first) on Dispose. Values are
-''' given as .NET values and written as SQL literals; settings saved through Config are removed too.
+''' The rows one test writes, deleted again (newest first) on Dispose, once the online server that ServidorOnline
+''' started is stopped. Values are given as .NET values and written as SQL literals; settings saved through Config
+''' are removed too.
 ''' The test runs in the program's culture (pt-BR: dd/MM dates, decimal comma), restored on Dispose.
 ''' </summary>
 Public Class Cenario
@@ -15,7 +16,7 @@ Public Class Cenario
     Private ReadOnly limpeza As New Stack(Of String)
     Private ReadOnly cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
     ''' <summary>The online server ServidorOnline started.</summary>
-    Public Servidor As Galnelia.Clube.ComunicacaoOnline
+    Private servidor As Galnelia.Clube.ComunicacaoOnline
 
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
@@ -65,11 +66,15 @@ Public Class Cenario
         Return Novo("classificacoes", "descricao", Unico("Classe"))
     End Function
 
-    ''' <summary>A device with a unique code; Extras: column, value pairs. The accesses and events the program writes for it go too.</summary>
+    ''' <summary>
+    ''' A device with a unique code; Extras: column, value pairs. The accesses and events the program writes for it,
+    ''' and the templates sent to it, go too.
+    ''' </summary>
     Public Function Equipamento(ByVal ParamArray Extras() As Object) As Integer
         Dim id As Integer = NovoCom("equipamentos", "codigo, descricao", {Unico("E"), Unico("Equipamento")}, Extras)
         AoFim("delete from eventos_registros where equipamento_id = " & id)
         AoFim("delete from eventos_acessos where equipamento_id = " & id)
+        AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
         Return id
     End Function
 

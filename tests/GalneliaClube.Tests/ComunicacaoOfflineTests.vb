@@ -20,7 +20,6 @@ Public Class ComunicacaoOfflineTests
     Private Function NovoEquipamento(ByVal Tipo As Integer, ByVal ParamArray Extras() As Object) As Integer
         Dim id As Integer = d.Equipamento({"tipo", Tipo}.Concat(Extras).ToArray)
         d.AoFim("delete from mensagens_especificas where equipamento_id = " & id)
-        d.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
         Return id
     End Function
 

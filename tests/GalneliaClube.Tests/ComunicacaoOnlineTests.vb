@@ -2,8 +2,9 @@ Imports System.ServiceModel
 Imports Galnelia.Comum
 
 ''' <summary>
-''' The online access server started here with a terminal registered as online, asked over a real NetTcp channel
-''' as the programs ask it.
+''' The online access server started here with terminals registered as online, asked over a real NetTcp channel
+''' as the programs ask it, or fed through the input files of its devices and boards (Entrada), its replies read
+''' from their output files (Enviados).
 ''' </summary>
 Public Class ComunicacaoOnlineTests
     Private Const TOPDATA As Integer = 5, HENRY As Integer = 1, TECNIBRA As Integer = 12, DIGICON As Integer = 22
@@ -12,8 +13,7 @@ Public Class ComunicacaoOnlineTests
     Public Sub DecideAcessosPeloCanalEGravaEmEventosAcessos()
         Using d As New Cenario
             Dim equip = d.Equipamento("tipo", TOPDATA, "on_line", True)
-            Dim livre = d.Novo("horarios", "nome", "Teste livre"), fechado = d.Novo("horarios", "nome", "Teste sem itens")
-            d.Novo("horarios_itens", "horario_id, inicio, fim, domingo, segunda, terca, quarta, quinta, sexta, sabado", livre, "00:00", "23:59", True, True, True, True, True, True, True)
+            Dim livre = HorarioLivre(d), fechado = d.Novo("horarios", "nome", "Teste sem itens")
             Dim Numero = Function() Unico("N").Replace(" ", "")
             Dim ativo = Numero(), bloqueado = Numero(), fora = Numero()
             Dim pessoas = {d.Pessoa("n_identificador", ativo, "horario_id", livre, "nivel_id", Nothing),
@@ -52,8 +52,7 @@ Public Class ComunicacaoOnlineTests
     Public Sub RespondeAosEquipamentosOnlineOsCartoesLidos()
         Using d As New Cenario
             Dim id7x = d.Equipamento("tipo", HENRY, "versao_epron", 7, "on_line", True), idInner = d.Equipamento("tipo", TOPDATA, "on_line", True)
-            Dim livre = d.Novo("horarios", "nome", "Teste livre")
-            d.Novo("horarios_itens", "horario_id, inicio, fim, domingo, segunda, terca, quarta, quinta, sexta, sabado", livre, "00:00", "23:59", True, True, True, True, True, True, True)
+            Dim livre = HorarioLivre(d)
             Dim ativo = Unico("N").Replace(" ", ""), desconhecido = "0" & Unico("N").Replace(" ", "")
             Dim pessoa = d.Pessoa("n_identificador", ativo, "horario_id", livre, "nivel_id", Nothing)
             d.ServidorOnline()
@@ -118,6 +117,13 @@ Public Class ComunicacaoOnlineTests
             Assert.Equal(antes + 1, Depositos(Linhas(log, Function(l) Depositos(l) > antes)))
         End Using
     End Sub
+
+    ''' <summary>A schedule open all day, every day of the week.</summary>
+    Private Shared Function HorarioLivre(ByVal d As Cenario) As Integer
+        Dim id As Integer = d.Novo("horarios", "nome", "Teste livre")
+        d.Novo("horarios_itens", "horario_id, inicio, fim, domingo, segunda, terca, quarta, quinta, sexta, sabado", id, "00:00", "23:59", True, True, True, True, True, True, True)
+        Return id
+    End Function
 
     ''' <summary>Writes the lines to the input file of an equipment (Cadastro "equipamentos") or a board, its folder made anew.</summary>
     Private Shared Sub Entrada(ByVal Cadastro As String, ByVal ID As Integer, ByVal ParamArray Linhas() As String)

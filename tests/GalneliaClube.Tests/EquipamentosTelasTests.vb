@@ -106,7 +106,6 @@ Public Class EquipamentosTelasTests
             Dim digital As New PessoasDigitais.stuDIGITAL With {.PessoaID = pessoa, .MatriculaDigital = numero, .Dedo = 0, .Template = {1, 2, 3},
                 .TemplateCodigo = numero & "-0", .TipoBiometria = CInt(ScannersDigitais.TiposBiometrias.Henry7x)}
             Assert.Equal(PessoasDigitais.ResultadoGravacaoDigital.Sucesso, New PessoasDigitais(d.Sessao).IncluirDigital(digital))
-            d.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
             d.AoFim("delete from pessoas_digitais where pessoa_id = " & pessoa)
             d.AoFim("delete from configs where nome like 'EnviarReceber_%'")
             memoria.InsereRegistro(New stuDADOSOFFLINE With {.EquipamentoID = id, .EquipamentoCodigo = "1", .Matricula = numero, .Data = Today,

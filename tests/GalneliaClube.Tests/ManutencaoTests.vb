@@ -76,7 +76,7 @@ Public Class ManutencaoTests
     Public Sub LimpezaDesligaQuemNaoVem()
         Using d As New Cenario
             DLLSessao = d.Sessao
-            d.AoFim("delete from configs where nome in ('CfgLimpezaDesligarPessoasDias', 'DesligarPessoasEmDebitoDias', 'ManterNumerosPessoasDeligadas')")
+            d.AoFim("delete from configs where nome in ('CfgLimpezaDesligarPessoasDias', 'DesligarPessoasEmDebitoDias')")
             Dim p = d.Pessoa()
 
             Using frm As New frmOPCOES_LIMPEZA

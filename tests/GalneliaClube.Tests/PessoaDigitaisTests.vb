@@ -25,12 +25,6 @@ Public Class PessoaDigitaisTests
         IO.Directory.CreateDirectory(mPasta)
     End Sub
 
-    Private Function NovoEquipamento(ByVal Tipo As Integer) As Integer
-        Dim id As Integer = c.Equipamento("tipo", Tipo)
-        c.AoFim("delete from pessoas_digitais_envios where equipamento_id = " & id)
-        Return id
-    End Function
-
     ''' <summary>The screen of this test's person, its Load run.</summary>
     Private Function Tela() As frmPESSOA_DIGITAIS
         Dim frm As New frmPESSOA_DIGITAIS()
@@ -72,7 +66,7 @@ Public Class PessoaDigitaisTests
 
     <Fact>
     Public Sub Inclui_duas_digitais_envia_ao_equipamento_e_exclui_uma()
-        Dim equip As Integer = NovoEquipamento(HENRY7X)
+        Dim equip As Integer = c.Equipamento("tipo", HENRY7X)
         Dim frm As frmPESSOA_DIGITAIS = Tela()
         Dim memoria As MemoriaEquipamento = MemoriaEquipamento.DoEquipamento(equip)
 
@@ -101,8 +95,8 @@ Public Class PessoaDigitaisTests
 
     <Fact>
     Public Sub Limite_de_digitais_contado_por_tipo_de_biometria()
-        NovoEquipamento(HENRY7X)
-        NovoEquipamento(ANVIZ)
+        c.Equipamento("tipo", HENRY7X)
+        c.Equipamento("tipo", ANVIZ)
         Dim digitais As New PessoasDigitais(c.Sessao)
         For dedo As Byte = 0 To 1
             Assert.Equal(PessoasDigitais.ResultadoGravacaoDigital.Sucesso, digitais.IncluirDigital(New PessoasDigitais.stuDIGITAL With {

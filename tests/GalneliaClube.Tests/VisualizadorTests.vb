@@ -9,7 +9,7 @@ Public Class VisualizadorTests
             Dim classif As String = Unico("Classif"), codigo As String = Unico("V")
             Dim c = d.Novo("classificacoes", "descricao", classif)
             Dim p = d.Pessoa("classificacao_id", c, "n_identificador", "4242")
-            Dim e = d.Novo("equipamentos", "codigo, descricao", codigo, "Portaria")
+            Dim e = d.Equipamento("codigo", codigo, "descricao", "Portaria")
             d.Acesso(p, e, Cenario.Dia, "08:05", Negado:=True)
 
             ' PreencheLista
