@@ -29,6 +29,8 @@ Public Class clsWEBCAM
 
     Private lwndC As Integer
 
+    Private parentHwnd As Integer
+
     Public iRunning As Boolean
 
     ''' <summary>
@@ -78,7 +80,9 @@ Public Class clsWEBCAM
         If iRunning = True Then
             closeCam()
             Application.DoEvents()
+            hHwnd = capCreateCaptureWindowA(iDevice, WS_VISIBLE Or WS_CHILD, 0, 0, OutputWidth, CShort(OutputHeight), parentHwnd, 0)
             If setCam() = False Then
+                DestroyWindow(hHwnd)
             End If
         End If
 
@@ -88,8 +92,10 @@ Public Class clsWEBCAM
 
         ' A second call while running is ignored, so the existing window is kept.
         If iRunning = True Then Exit Sub
+        parentHwnd = parentH
         hHwnd = capCreateCaptureWindowA(iDevice, WS_VISIBLE Or WS_CHILD, 0, 0, OutputWidth, CShort(OutputHeight), parentH, 0)
         If setCam = False Then
+            DestroyWindow(hHwnd)
         End If
 
     End Sub
