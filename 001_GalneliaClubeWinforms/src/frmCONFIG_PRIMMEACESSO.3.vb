@@ -417,8 +417,9 @@ Partial Public Class frmCONFIG_PRIMMEACESSO
 
         Dim config As sDadosConfigs = primme.RetornaConfig(dadosEquipamento.Config)
         primmeAcesso = (config.Modelo = Galnelia.Comum.HenryPrimmeAcesso.TiposModelo.Primme2000)
-        ' The status table is filled on the worker thread. The grid is bound to it only
-        ' afterwards, through Invoke.
+        ' The status table is filled on the worker thread. The grid is unbound first, through
+        ' Invoke, and bound to it again only afterwards, through Invoke.
+        Me.Invoke(Sub() dgvGRADE.DataSource = Nothing)
         dtStatus.Rows.Clear()
 
         resp = primme.RecebeStatus(dadosEquipamento, TiposStatus.ContaUsuarios, resposta)
