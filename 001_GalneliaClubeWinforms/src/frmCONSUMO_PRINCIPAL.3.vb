@@ -347,11 +347,11 @@ Partial Public Class frmCONSUMO_PRINCIPAL
                 lnkMENSAGENS.Text += " (" & xQuantMSG.ToString & ")"
                 ' A new Font is built from the current one, because a font's style cannot be
                 ' changed in place.
-                lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
+                If Not lnkMENSAGENS.Font.Bold Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
             Else
                 imgMensagemAviso.Visible = False
                 lnkMENSAGENS.Text = DLLSessao.TraduzPalavra("Mensagens", False, False)
-                lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Regular)
+                If lnkMENSAGENS.Font.Style <> FontStyle.Regular Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Regular)
             End If
         End Using
 
