@@ -72,6 +72,7 @@ Public Class frmLIBERA_CATRACA
         lstEQUIPAMENTOS.ValueMember = "id"
     End Sub
     Private _equipNaoPossuemLiberacao As New List(Of Integer)
+    Private ReadOnly _lockResultado As New Object
     Private Sub btnLIBERAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLIBERAR.Click
         Dim LiberouEDesativar As Integer
         Dim ContErro As Integer
@@ -119,24 +120,30 @@ Public Class frmLIBERA_CATRACA
         MsgErro = ""
         ContErro = 0
         LiberouEDesativar = 0
+        Dim Despachados As Integer = 0
 
         For Each Item As DataRowView In lstEQUIPAMENTOS.CheckedItems
+            If _equipNaoPossuemLiberacao.Contains(CInt(Item.Item("id"))) Then Continue For
+
             Dim worker = New dlgLiberarAcesso(AddressOf Me.LiberarAcesso)
 
+            Despachados += 1
             worker.BeginInvoke(CInt(Item.Item("id")),
                 Sub(ar)
                     Dim result As Boolean = worker.EndInvoke(ar)
 
-                    If Not result Then
-                        ContErro += 1
-                        If ContErro <= 10 Then MsgErro &= vbCrLf & ar.AsyncState.ToString & ", "
-                    End If
+                    SyncLock _lockResultado
+                        If Not result Then
+                            ContErro += 1
+                            If ContErro <= 10 Then MsgErro &= vbCrLf & ar.AsyncState.ToString & ", "
+                        End If
 
-                    LiberouEDesativar += 1
+                        LiberouEDesativar += 1
+                    End SyncLock
                 End Sub, Item.Item("descricao"))
         Next
 
-        Do While LiberouEDesativar <> lstEQUIPAMENTOS.CheckedItems.Count
+        Do While LiberouEDesativar <> Despachados
             Application.DoEvents()
             Threading.Thread.Sleep(100)
         Loop
@@ -145,7 +152,7 @@ Public Class frmLIBERA_CATRACA
 
         If ContErro > 10 Then MsgErro &= vbCrLf & DLLSessao.TraduzPalavra("Há mais equipamentos porém estes foram omitidos desta lista", False, False)
 
-        If ContEquipamentosNaoPermitem <> lstEQUIPAMENTOS.CheckedItems.Count Then
+        If Despachados > 0 Then
             If rbtLIBERA_UM_ACESSO.Checked Then
                 If MsgErro = "" Then
                     MsgBox(DLLSessao.TraduzPalavra("Acesso liberado com sucesso", False, False), MsgBoxStyle.Information)
@@ -178,6 +185,7 @@ Public Class frmLIBERA_CATRACA
 
     Private Function LiberarAcesso(ByVal EquipamentoId As Integer) As Boolean
         Dim result As Boolean = False
+        Dim factoryOnline As ChannelFactory(Of IWCFServicoOnline) = Nothing
 
         Try
             Dim LIBERACAO_MANUAL As New LiberacoesManuais.DadosLiberacoesManuais
@@ -199,7 +207,7 @@ Public Class frmLIBERA_CATRACA
             _tcpBinding.SendTimeout = New TimeSpan(0, 0, 30)
             _tcpBinding.ReceiveTimeout = New TimeSpan(0, 0, 30)
 
-            Dim factoryOnline As New ChannelFactory(Of IWCFServicoOnline)(_tcpBinding, "net.tcp://" & ipServer & ":" & portaServer)
+            factoryOnline = New ChannelFactory(Of IWCFServicoOnline)(_tcpBinding, "net.tcp://" & ipServer & ":" & portaServer)
             Dim proxyOnline = factoryOnline.CreateChannel()
 
             If rbtLIBERA_UM_ACESSO.Checked Then
@@ -233,6 +241,7 @@ Public Class frmLIBERA_CATRACA
             factoryOnline.Close()
         Catch ex As Exception
             GravaErro(ex)
+            If factoryOnline IsNot Nothing Then factoryOnline.Abort()
 
             Return False
         End Try
