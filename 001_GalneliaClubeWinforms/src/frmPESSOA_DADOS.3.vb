@@ -194,7 +194,7 @@ Partial Public Class frmPESSOA_DADOS
 
             .SelectedIndex = .FindStringExact(Item)
             ' The photo list never keeps free text and falls back to the first photo type.
-            If .SelectedIndex = -1 Then .SelectedIndex = 0
+            If .SelectedIndex = -1 AndAlso .Items.Count > 0 Then .SelectedIndex = 0
 
         End With
 
