@@ -255,6 +255,7 @@ Partial Public Class frmPESSOA_DADOS
             ' xID_PESSOA stays 0 unless the dependent form sets it. A dialog closed without a
             ' saved person therefore adds nothing.
             If frmDep.xID_PESSOA > 0 Then AdicionaDependente(frmDep.xID_PESSOA)
+            frmDep.Dispose()
         End If
         Me.pnlDEPENDENTES_ACAO.Visible = False
     End Sub
