@@ -327,6 +327,12 @@ Partial Public Class frmPESSOA_DIGITAIS
     ''' </summary>
     Private Sub ListaDigitais()
 
+        For J As Integer = Me.pnlDIG_CAPS.Controls.Count - 1 To 0 Step -1
+            Dim v_ctrl As Control = Me.pnlDIG_CAPS.Controls(J)
+            Dim v_fonte As Font = v_ctrl.Font
+            v_ctrl.Dispose()
+            If v_fonte IsNot Me.pnlDIG_CAPS.Font Then v_fonte.Dispose()
+        Next
         Me.pnlDIG_CAPS.Controls.Clear()
         For I = 0 To Me.lstTEMPLATES.Count - 1
 
@@ -397,8 +403,8 @@ Partial Public Class frmPESSOA_DIGITAIS
 
     Private Sub btnAPAGAR_ULTIMA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAPAGAR_ULTIMA.Click
 
-        ' Removing the last capture leaves melhor_template unchanged. Only an empty list resets
-        ' it, through LimparDigitais.
+        ' Removing the last capture picks melhor_template again from the remaining captures. An
+        ' empty list resets it, through LimparDigitais.
         If Me.lstTEMPLATES.Count <> 0 Then
             Me.lstTEMPLATES.RemoveAt(Me.lstTEMPLATES.Count - 1)
         End If
@@ -406,6 +412,12 @@ Partial Public Class frmPESSOA_DIGITAIS
         If lstTEMPLATES.Count = 0 Then
             LimparDigitais()
         Else
+            melhor_template = Nothing
+            For Each v_tmp In Me.lstTEMPLATES
+                If IsNothing(melhor_template.Template) OrElse melhor_template.Qualidade <= v_tmp.Qualidade Then
+                    melhor_template = v_tmp
+                End If
+            Next
             ListaDigitais()
         End If
 
