@@ -198,8 +198,9 @@ Partial Public Class frmPESSOA_DIGITAIS
         For i = 0 To EQUIPS.Length - 1
             ' Each equipment gets its own ComunicacaoOffline, disposed before the next one starts.
             Using comm As New ComunicacaoOffline(DLLSessao)
+                Dim RESP As New Comum.stuRESPOSTA_OFFLINE
                 If optCOM_ATUALIZAR.Checked Then
-                    ERRO = comm.EnviaDigitais(EQUIPS(i), DADOS, False)
+                    RESP = comm.EnviaDigitais(EQUIPS(i), DADOS, False)
                 Else
                     ' Anviz equipment are never sent a delete from here; the user only gets a
                     ' warning naming the brand, shown as BioIT when USAR_BIOIT is set.
@@ -212,15 +213,19 @@ Partial Public Class frmPESSOA_DIGITAIS
                         If usando_BioIT Then char_marca = "BioIT"
                         MsgBox(DLLSessao.TraduzPalavra("Para equipamentos " & char_marca & ", utilize a tela de manutenção de biometrias para excluir a biometria", False, False), MsgBoxStyle.Exclamation)
                     Else
-                        ERRO = comm.ApagarDigitais(EQUIPS(i), templates_excluir, False)
+                        RESP = comm.ApagarDigitais(EQUIPS(i), templates_excluir, False)
                     End If
+                End If
+                If RESP.ErroComunicacao Then
+                    ERRO.ErroComunicacao = True
+                    ERRO.MensagemErro &= If(ERRO.MensagemErro = "", "", vbCrLf) & RESP.MensagemErro
                 End If
             End Using
         Next
 
         Cursor.Current = Cursors.Default
-        ' ERRO holds only the result of the last equipment that returned one, and Anviz equipment
-        ' in delete mode leave it untouched, so only that last result is shown.
+        ' ERRO gathers the failures of every equipment that returned one, and Anviz equipment
+        ' in delete mode leave it untouched, so all gathered failures are shown.
         If ERRO.ErroComunicacao Then
             MsgBox(ERRO.MensagemErro, MsgBoxStyle.Critical)
         End If
