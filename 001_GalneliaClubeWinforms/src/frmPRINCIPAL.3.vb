@@ -12,8 +12,8 @@ Partial Public Class frmPRINCIPAL
         Dim _ExistFiltro As Boolean = False
         Dim _Usuarios As New Usuarios(DLLSessao)
 
-        ' The group is shown first and hidden again below if no filter ends up usable.
-        mnu2FILTROS.Visible = True
+        ' The group is shown first unless restricted, and hidden again below if no filter ends up usable.
+        mnu2FILTROS.Visible = Not _Usuarios.VerificaMenuRestrito(DLLSessao.DadosUsuario.ID, mnu2FILTROS.Name)
 
         If Not _Usuarios.VerificaMenuRestrito(DLLSessao.DadosUsuario.ID, mnu3FILTRO1.Name) Then
             Dim _Texto As String = DLLSessao.LerConfig("Nome_Filtro1_Plural")
@@ -417,6 +417,7 @@ Partial Public Class frmPRINCIPAL
         Dim frm As New frmLOGIN
         frm.TelaJaAberta = True
         frm.ShowDialog()
+        VerificaOpcoes()
         VerificaMenus()
         ArrumaMenusFiltros()
     End Sub
