@@ -251,11 +251,11 @@ Partial Public Class frmPRINCIPAL
                 ' The count is appended after translation so the translated key stays fixed text,
                 ' e.g. "Mensagens Recebidas (3)".
                 lnkMENSAGENS.Text &= " (" & qtdMensagens.ToString & ")"
-                lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
+                If lnkMENSAGENS.Font.Style <> FontStyle.Bold Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
             Else
                 imgMensagemAviso.Visible = False
                 lnkMENSAGENS.Text = DLLSessao.TraduzPalavra("Mensagens", False, False)
-                lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Regular)
+                If lnkMENSAGENS.Font.Style <> FontStyle.Regular Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Regular)
             End If
 
         Catch ex As Exception
