@@ -6,11 +6,14 @@ Public Class frmREL_PERSONALIZADOS_DADOS_SQL
     Private _alterouComandoSql As Boolean
     Private _ehComandoSqlValido As Boolean
     Private _dadosRelatorio As New DadosRelatorioPersonalizado With {.DadosSql = New DadosSql(DLLSessao)}
+    Private _dadosOriginais As DadosRelatorioPersonalizado
 
     Public Sub InformarDados(dados As DadosRelatorioPersonalizado)
-        _dadosRelatorio = dados
+        _dadosOriginais = dados
+        _dadosRelatorio = New DadosRelatorioPersonalizado With {.DadosSql = New DadosSql(DLLSessao)}
+        _dadosRelatorio.DadosSql.InformarComandoSql(dados.DadosSql.ComandoSql)
 
-        For Each item As DadosSql.Coluna In _dadosRelatorio.DadosSql.Parametros
+        For Each item As DadosSql.Coluna In dados.DadosSql.Parametros
             Dim edtNome = item.Nome
             Dim col = _dadosRelatorio.DadosSql.Parametros.FirstOrDefault(Function(x) x.Nome = edtNome)
             If col IsNot Nothing Then
@@ -18,7 +21,7 @@ Public Class frmREL_PERSONALIZADOS_DADOS_SQL
             End If
         Next
 
-        txtSQL.Text = _dadosRelatorio.DadosSql.ComandoSql
+        txtSQL.Text = dados.DadosSql.ComandoSql
         AtualizarGradeParametros()
 
         ' Setting txtSQL.Text above raises TextChanged. This reset stops the loaded command from
@@ -44,7 +47,9 @@ Public Class frmREL_PERSONALIZADOS_DADOS_SQL
             Exit Sub
         End If
 
-        _dadosRelatorio.DadosSql = _dadosRelatorio.DadosSql
+        If _dadosOriginais IsNot Nothing Then
+            _dadosOriginais.DadosSql = _dadosRelatorio.DadosSql
+        End If
         Me.Close()
     End Sub
 
