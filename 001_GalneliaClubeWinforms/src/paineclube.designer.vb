@@ -22,6 +22,7 @@ Partial Class paineclube
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Me.tmrPRINCIPAL = New System.Windows.Forms.Timer(Me.components)
         Me.tmrINATIVIDADE = New System.Windows.Forms.Timer(Me.components)
         Me.Panel3 = New System.Windows.Forms.Panel
