@@ -42,7 +42,7 @@ Partial Public Class AccessViewerWindow
 
     Private Sub lnkFECHAR_EQUIPAMENTOS_MouseDown(sender As Object,
             e As System.Windows.Input.MouseButtonEventArgs) Handles lnkFECHAR_EQUIPAMENTOS.PreviewMouseDown
-        If IsNumeric(txtLIMPAR_SEGUNDOS.Text) AndAlso CDbl(txtLIMPAR_SEGUNDOS.Text) > 0 Then
+        If IsNumeric(txtLIMPAR_SEGUNDOS.Text) AndAlso CInt(txtLIMPAR_SEGUNDOS.Text) > 0 Then
             tmrLIMPAR.Interval = TimeSpan.FromSeconds(CInt(txtLIMPAR_SEGUNDOS.Text))
         Else
             If chkNaoLimpar.IsChecked = False Then
@@ -82,7 +82,11 @@ Partial Public Class AccessViewerWindow
 
     Private Sub tmrACESSOS_Tick(sender As Object, e As System.EventArgs) Handles tmrACESSOS.Tick
         tmrACESSOS.Stop()
-        TestaAcessos()
+        Try
+            TestaAcessos()
+        Catch ex As System.Exception
+            tmrACESSOS.Start()
+        End Try
     End Sub
 
     Private Sub tmrLIMPAR_Tick(sender As Object, e As System.EventArgs) Handles tmrLIMPAR.Tick
@@ -154,7 +158,7 @@ Partial Public Class AccessViewerWindow
         chkMAXIMIZAR_EM_ACESSOS.IsChecked = My.Settings.MaximizarEmAcessos
         chkNaoLimpar.IsChecked = My.Settings.NaoLimparDados
         If chkNaoLimpar.IsChecked = False Then
-            If String.IsNullOrEmpty(My.Settings.TempoLimparTela) Then
+            If Not IsNumeric(My.Settings.TempoLimparTela) OrElse CInt(My.Settings.TempoLimparTela) <= 0 Then
                 txtLIMPAR_SEGUNDOS.Text = "3"
             Else
                 txtLIMPAR_SEGUNDOS.Text = My.Settings.TempoLimparTela
@@ -339,14 +343,20 @@ Partial Public Class AccessViewerWindow
                 xBinding.SendTimeout = xBinding.OpenTimeout
                 xBinding.ReceiveTimeout = xBinding.OpenTimeout
                 Dim xFabrica As New ChannelFactory(Of Galnelia.Comum.IWCFServicoOnline)(xBinding, "net.tcp://" & Ip & ":" & Porta)
-                Dim xCanal = xFabrica.CreateChannel
-                permissao = CInt(DLLSessao.LerConfig("Permitir_Acessos_Via_Visualizador"))
-                Dim resposta As Galnelia.Comum.stuRESPOSTA_ONLINE
+                Try
+                    Dim xCanal = xFabrica.CreateChannel
+                    permissao = CInt(DLLSessao.LerConfig("Permitir_Acessos_Via_Visualizador"))
+                    Dim resposta As Galnelia.Comum.stuRESPOSTA_ONLINE
 
-                resposta = xCanal.ProcuraPessoaServidor(N_identificador, permissao)
-                LiberarAcesso(xCanal, permissao, resposta)
+                    resposta = xCanal.ProcuraPessoaServidor(N_identificador, permissao)
+                    LiberarAcesso(xCanal, permissao, resposta)
 
-                xFabrica.Close()
+                    CType(xCanal, IClientChannel).Close()
+                    xFabrica.Close()
+                Catch
+                    xFabrica.Abort()
+                    Throw
+                End Try
             Catch ex As EndpointNotFoundException
                 MsgBox(DLLSessao.TraduzPalavra("Não foi possível conectar com o servidor online", False, False), MsgBoxStyle.Exclamation)
             Catch ex As System.Exception
@@ -569,6 +579,8 @@ Partial Public Class AccessViewerWindow
             foto.Save( _
                 ms,
                 System.Drawing.Imaging.ImageFormat.Gif)
+            foto.Dispose()
+            ms.Position = 0
 
             Dim b = New System.Windows.Media.Imaging.BitmapImage()
 
