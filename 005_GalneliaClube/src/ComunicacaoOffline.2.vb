@@ -34,6 +34,7 @@ Partial Public Class ComunicacaoOffline
             End If
         End If
 
+        Try
         If ComunicarPeloServidor(stuEquip) And Not ComunicandoServidor Then
             Try
 
@@ -44,11 +45,15 @@ Partial Public Class ComunicacaoOffline
                 bind.ReceiveTimeout = TimeSpan.MaxValue
 
                 Dim dpf As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
-                Dim cliente As IWCFServicoOnline = dpf.CreateChannel
+                Try
+                    Dim cliente As IWCFServicoOnline = dpf.CreateChannel
 
-                mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, False)
+                    mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, False)
 
-                dpf.Close()
+                    dpf.Close()
+                Finally
+                    dpf.Abort()
+                End Try
 
             Catch ex1 As EndpointNotFoundException
                 mRet.ErroComunicacao = True
@@ -163,14 +168,15 @@ Partial Public Class ComunicacaoOffline
                     mRet = objMADIS.EnviarPessoas(stuEquip)
             End Select
         End If
+        Finally
+            If Not ComunicandoServidor Then
+                If stuEquip.Online Then
+                    EnviaComandoConectar(stuEquip.ID, True)
+                End If
 
-        If Not ComunicandoServidor Then
-            If stuEquip.Online Then
-                EnviaComandoConectar(stuEquip.ID, True)
+                objEquip.MarcaComunicando(IDEquipamento, False)
             End If
-
-            objEquip.MarcaComunicando(IDEquipamento, False)
-        End If
+        End Try
 
         Return mRet
     End Function
@@ -203,6 +209,7 @@ Partial Public Class ComunicacaoOffline
             End If
         End If
 
+        Try
         If ComunicarPeloServidor(stuEquip) And Not ComunicandoServidor Then
 
             Try
@@ -214,11 +221,15 @@ Partial Public Class ComunicacaoOffline
                 bind.ReceiveTimeout = TimeSpan.MaxValue
 
                 Dim dpf As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
-                Dim cliente As IWCFServicoOnline = dpf.CreateChannel
+                Try
+                    Dim cliente As IWCFServicoOnline = dpf.CreateChannel
 
-                mRet = cliente.RecebeRegistros(IDEquipamento, dtREJEITADOS)
+                    mRet = cliente.RecebeRegistros(IDEquipamento, dtREJEITADOS)
 
-                dpf.Close()
+                    dpf.Close()
+                Finally
+                    dpf.Abort()
+                End Try
 
             Catch ex1 As EndpointNotFoundException
                 mRet.ErroComunicacao = True
@@ -485,13 +496,15 @@ Partial Public Class ComunicacaoOffline
             End Select
         End If
 
-        If Not ComunicandoServidor Then
-            If stuEquip.Online Then
-                EnviaComandoConectar(stuEquip.ID, True)
-            End If
+        Finally
+            If Not ComunicandoServidor Then
+                If stuEquip.Online Then
+                    EnviaComandoConectar(stuEquip.ID, True)
+                End If
 
-            objEquip.MarcaComunicando(IDEquipamento, False)
-        End If
+                objEquip.MarcaComunicando(IDEquipamento, False)
+            End If
+        End Try
 
         Return mRet
     End Function
