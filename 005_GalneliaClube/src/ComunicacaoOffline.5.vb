@@ -35,9 +35,11 @@ Partial Public Class ComunicacaoOffline
             If Equipamento.Online Then EnviaComandoDescontectar(Equipamento.ID, True)
         End If
 
+        Try
         'Tem que ser comunicado pelo servidor de comunicações
         If ComunicarPeloServidor(Equipamento) And Not ComunicandoServidor Then
 
+            Dim canal As System.ServiceModel.ChannelFactory(Of IWCFServicoOnline) = Nothing
             Try
                 Dim tcp As New System.ServiceModel.NetTcpBinding
                 tcp.Security.Mode = System.ServiceModel.SecurityMode.None
@@ -47,7 +49,7 @@ Partial Public Class ComunicacaoOffline
                 tcp.SendTimeout = System.TimeSpan.MaxValue
                 tcp.ReceiveTimeout = System.TimeSpan.MaxValue
 
-                Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
+                canal = New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim objOnline As IWCFServicoOnline = canal.CreateChannel
 
                 Retorno = objOnline.RecebeDigitais(IDEquipamento, Lista)
@@ -60,6 +62,8 @@ Partial Public Class ComunicacaoOffline
                 Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
                 Retorno.ErroComunicacao = True
                 Retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
+            Finally
+                If canal IsNot Nothing Then canal.Abort()
             End Try
 
         Else
@@ -163,12 +167,14 @@ Partial Public Class ComunicacaoOffline
             End Select
         End If
 
+        Finally
         ' The online link is resumed and the busy mark released only when this call set them up,
         ' that is when it was not running inside the server.
         If Not ComunicandoServidor Then
             If Equipamento.Online Then EnviaComandoConectar(Equipamento.ID, True)
             objEQUIP.MarcaComunicando(IDEquipamento, False) 'Libera o equipamento
         End If
+        End Try
 
         Return Retorno
 
@@ -194,6 +200,8 @@ Partial Public Class ComunicacaoOffline
 
         ' Taken before any communication so every row gets the same send timestamp.
         Dim DataEnvio As DateTime = Date.Now
+        Dim Marcado As Boolean = False
+        Dim Pausado As Boolean = False
 
         Try
 
@@ -213,6 +221,7 @@ Partial Public Class ComunicacaoOffline
                         Retorno.MensagemErro = MSG_JA_COMUNICANDO
                         Return Retorno
                     End If
+                    Marcado = True
                 End If
 
             End If
@@ -226,12 +235,14 @@ Partial Public Class ComunicacaoOffline
 
                 'Parar de comunicar online para cadastrar as digitais
                 If Not ComunicandoServidor Then
+                    Pausado = Equipamento.Online
                     If Equipamento.Online Then EnviaComandoDescontectar(Equipamento.ID, True)
                 End If
 
                 'Tem que ser comunicado pelo servidor de comunicações
                 If ComunicarPeloServidor(Equipamento) And Not ComunicandoServidor Then
 
+                    Dim canal As System.ServiceModel.ChannelFactory(Of IWCFServicoOnline) = Nothing
                     Try
                         Dim tcp As New System.ServiceModel.NetTcpBinding
                         tcp.Security.Mode = System.ServiceModel.SecurityMode.None
@@ -243,7 +254,7 @@ Partial Public Class ComunicacaoOffline
                         tcp.MaxBufferSize = 1024 * 1024
                         tcp.MaxReceivedMessageSize = 1024 * 1024
 
-                        Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
+                        canal = New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
                         Dim objOnline As IWCFServicoOnline = canal.CreateChannel
 
                         ' The server receives the caller's unfiltered Lista, not LISTA_ENVIO; the
@@ -260,6 +271,8 @@ Partial Public Class ComunicacaoOffline
                         Retorno.ErroComunicacao = True
                         Retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor", False, False)
 
+                    Finally
+                        If canal IsNot Nothing Then canal.Abort()
                     End Try
 
                 Else
@@ -401,6 +414,8 @@ Partial Public Class ComunicacaoOffline
 
         Catch ex As Exception
             Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
+            If Pausado Then EnviaComandoConectar(Equipamento.ID, True)
+            If Marcado Then objEQUIP.MarcaComunicando(IDEquipamento, False)
 
         End Try
 
@@ -433,6 +448,7 @@ Partial Public Class ComunicacaoOffline
             Exit Function
         End If
 
+        Dim canal As System.ServiceModel.ChannelFactory(Of IWCFServicoOnline) = Nothing
         Try
             Dim TimeoutPadrao As New System.TimeSpan(0, 0, 2)
             Dim tcp As New System.ServiceModel.NetTcpBinding
@@ -441,7 +457,7 @@ Partial Public Class ComunicacaoOffline
             tcp.ReceiveTimeout = TimeoutPadrao
             tcp.SendTimeout = TimeoutPadrao
 
-            Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
+            canal = New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
             canal.Open(TimeoutPadrao)
 
             Dim objOnline As IWCFServicoOnline = canal.CreateChannel
@@ -454,6 +470,8 @@ Partial Public Class ComunicacaoOffline
         Catch ex As Exception
             Return False
 
+        Finally
+            If canal IsNot Nothing Then canal.Abort()
         End Try
     End Function
 
@@ -474,6 +492,7 @@ Partial Public Class ComunicacaoOffline
             Exit Function
         End If
 
+        Dim canal As System.ServiceModel.ChannelFactory(Of IWCFServicoOnline) = Nothing
         Try
             Dim TimeoutPadrao As New System.TimeSpan(0, 0, 2)
             Dim tcp As New System.ServiceModel.NetTcpBinding
@@ -482,7 +501,7 @@ Partial Public Class ComunicacaoOffline
             tcp.ReceiveTimeout = TimeoutPadrao
             tcp.SendTimeout = TimeoutPadrao
 
-            Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
+            canal = New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
             canal.Open(TimeoutPadrao)
 
             Dim objOnline As IWCFServicoOnline = canal.CreateChannel
@@ -495,6 +514,8 @@ Partial Public Class ComunicacaoOffline
         Catch ex As Exception
             Return False
 
+        Finally
+            If canal IsNot Nothing Then canal.Abort()
         End Try
     End Function
 
