@@ -103,6 +103,7 @@ Partial Public Class ComunicacaoOffline
 
         Dim objARQ As New StreamReader(strDIRENV)
 
+        Try
         'percorre o arquivo linha por linha
         While objARQ.EndOfStream = False
 
@@ -258,6 +259,10 @@ Partial Public Class ComunicacaoOffline
             End If
 
         End While
+        Catch
+            objARQ.Close()
+            Throw
+        End Try
 
         objARQ.Close()
         objARQ.Dispose()
@@ -343,7 +348,7 @@ FimProc:
         ' the current directory.
         strDIRENV = strDIRAPP.Substring(0, pos + 1)
 
-        Dim objARQ As StreamWriter
+        Dim objARQ As StreamWriter = Nothing
 
         Try
             dtHOR = objCon.RetornaTabela("select * from horarios_itens order by horario_id", 0, False)
@@ -390,6 +395,7 @@ FimProc:
             dtHOR.Dispose()
 
         Catch ex As Exception
+            If objARQ IsNot Nothing Then objARQ.Close()
             stRESPOSTA.ErroComunicacao = True
             stRESPOSTA.MensagemErro = minhaSESSAO.TraduzPalavra("Erro ao abrir tabela") & " " & minhaSESSAO.TraduzPalavra("de").ToLower & " " & minhaSESSAO.TraduzPalavra("horários").ToLower
             GoTo FimProcedure
@@ -545,6 +551,7 @@ FimProcedure:
 
         ' ComunicandoServidor True means this call is already running on the server. Marking,
         ' reconnecting and forwarding are then skipped.
+        Try
         If ComunicarPeloServidor(stEQU) And Not ComunicandoServidor Then
 
             Try
@@ -558,10 +565,15 @@ FimProcedure:
                 mBinding.ReceiveTimeout = TimeSpan.MaxValue
 
                 Dim wcfService As ChannelFactory(Of IWCFServicoOnline) = New ChannelFactory(Of IWCFServicoOnline)(mBinding, "net.tcp://" & ip_servidor & ":" & porta)
+                Try
                 Dim comunicacaoProxy As IWCFServicoOnline = wcfService.CreateChannel
 
                 stRESPOSTA = comunicacaoProxy.EnviaMensagensEspeficicas(id_equip)
                 wcfService.Close()
+                Catch
+                    wcfService.Abort()
+                    Throw
+                End Try
 
             Catch ex As EndpointNotFoundException
 
@@ -599,12 +611,14 @@ FimProcedure:
         End If
 
         ' This runs on every path except the early return for a busy equipment.
-        If Not ComunicandoServidor Then
-            If stEQU.Online Then
-                EnviaComandoConectar(stEQU.ID, True)
+        Finally
+            If Not ComunicandoServidor Then
+                If stEQU.Online Then
+                    EnviaComandoConectar(stEQU.ID, True)
+                End If
+                objEquip.MarcaComunicando(id_equip, False)
             End If
-            objEquip.MarcaComunicando(id_equip, False)
-        End If
+        End Try
 
         Return stRESPOSTA
 
