@@ -53,7 +53,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                retorno = s.EnviaComandoEquipamento(IdEquipamento, comando)
+                Try
+                    retorno = s.EnviaComandoEquipamento(IdEquipamento, comando)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 cf.Close()
 
@@ -145,7 +150,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                retorno = s.AtualizarFirmware(IdEquipamento, caminho)
+                Try
+                    retorno = s.AtualizarFirmware(IdEquipamento, caminho)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 cf.Close()
 
@@ -228,7 +238,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                retorno = s.SolicitarBackupDeAcessos(IdEquipamento, dataInicial, dataFim, datatableRejeitados)
+                Try
+                    retorno = s.SolicitarBackupDeAcessos(IdEquipamento, dataInicial, dataFim, datatableRejeitados)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 cf.Close()
 
@@ -317,7 +332,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                retorno = s.EnviarListaFeriados(IdEquipamento)
+                Try
+                    retorno = s.EnviarListaFeriados(IdEquipamento)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 cf.Close()
 
@@ -397,7 +417,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                lista = s.ReceberStatusEquipamento(IdEquipamento)
+                Try
+                    lista = s.ReceberStatusEquipamento(IdEquipamento)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 ' Only a Nothing list marks an error. An empty table counts as success.
                 If Not lista Is Nothing Then
@@ -493,7 +518,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                lista = s.RetornarListaEquipamento(IdEquipamento)
+                Try
+                    lista = s.RetornarListaEquipamento(IdEquipamento)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 If Not lista Is Nothing Then
                     retorno.ErroComunicacao = False
@@ -587,7 +617,12 @@ Partial Public Class ComunicacaoOffline
                 Dim cf As New System.ServiceModel.ChannelFactory(Of Comum.IWCFServicoOnline)(n, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim s As Comum.IWCFServicoOnline = cf.CreateChannel()
 
-                retorno = s.ApagarLista(IdEquipamento, tipo)
+                Try
+                    retorno = s.ApagarLista(IdEquipamento, tipo)
+                Catch
+                    cf.Abort()
+                    Throw
+                End Try
 
                 cf.Close()
 
