@@ -49,8 +49,13 @@ Partial Public Class ComunicacaoOffline
                 Dim objCanal As ChannelFactory(Of Comum.IWCFServicoOnline) = New ChannelFactory(Of Comum.IWCFServicoOnline)(objBinding, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim ObjetoWCF As Comum.IWCFServicoOnline = objCanal.CreateChannel()
 
-                ObjetoWCF.CancelarComunicacaoOffline(idEquipamento)
-                objCanal.Close()
+                Try
+                    ObjetoWCF.CancelarComunicacaoOffline(idEquipamento)
+                    objCanal.Close()
+                Catch
+                    objCanal.Abort()
+                    Throw
+                End Try
             Catch EX As ServiceModel.EndpointNotFoundException
             Catch ex As Exception
                 modPUBLICO.GravaErro(minhaSESSAO, ex)
