@@ -79,14 +79,16 @@ Partial Public Class ComunicacaoOffline
             End If
         End If
 
+        Try
         If ComunicarPeloServidor(stuEquip) And Not ComunicandoServidor Then
+            Dim fact As ChannelFactory(Of Comum.IWCFServicoOnline) = Nothing
             Try
                 Dim tcp As New NetTcpBinding
                 tcp.Security.Mode = SecurityMode.None
                 tcp.OpenTimeout = New TimeSpan(0, 0, 3)
                 tcp.SendTimeout = TimeSpan.MaxValue
                 tcp.ReceiveTimeout = TimeSpan.MaxValue
-                Dim fact = New ChannelFactory(Of Comum.IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
+                fact = New ChannelFactory(Of Comum.IWCFServicoOnline)(tcp, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim proxy As Comum.IWCFServicoOnline = fact.CreateChannel()
                 objRESPOSTA_OFFLINE = proxy.EnviarDataHora(IDEquipamento)
                 fact.Close()
@@ -97,6 +99,8 @@ Partial Public Class ComunicacaoOffline
                 modPUBLICO.GravaErro(minhaSESSAO, ex)
                 objRESPOSTA_OFFLINE.ErroComunicacao = True
                 objRESPOSTA_OFFLINE.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
+            Finally
+                If fact IsNot Nothing AndAlso fact.State <> CommunicationState.Closed Then fact.Abort()
             End Try
         Else
 
@@ -220,6 +224,7 @@ Partial Public Class ComunicacaoOffline
 
         End If
 
+        Finally
         If ComunicandoServidor = False Then
             'Retorna o equipamento para online caso tenha sido desconectado do online
             If stuEquip.Online Then
@@ -228,6 +233,7 @@ Partial Public Class ComunicacaoOffline
 
             objEquip.MarcaComunicando(IDEquipamento, False)
         End If
+        End Try
 
         Return objRESPOSTA_OFFLINE
     End Function
