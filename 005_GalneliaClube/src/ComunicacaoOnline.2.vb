@@ -612,9 +612,9 @@ Partial Public Class ComunicacaoOnline
                         key.Finalizar()
                     Next
                     objEQUIP_ONLINE.Clear()
-                Else
-                    ' The Dictionary indexer throws KeyNotFoundException for an ID that is not
-                    ' in the batch. The handler below then makes Finalizar return False.
+                ElseIf objEQUIP_ONLINE.ContainsKey(IDEquipamento) Then
+                    ' Only an ID that is in the batch is stopped and removed here. Any other
+                    ' ID was already handled by the loop above.
                     objEQUIP_ONLINE(IDEquipamento).Finalizar()
                     objEQUIP_ONLINE.Remove(IDEquipamento)
                 End If
