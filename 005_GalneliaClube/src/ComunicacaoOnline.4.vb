@@ -129,6 +129,7 @@ Partial Public Class ComunicacaoOnline
                     If DiasCiclo > DatAux.Rows(LinhaCont).Item("dias_escala") Then
                         DiasCiclo = 1
                         LinhaCont += 1
+                        If LinhaCont >= DatAux.Rows.Count Then Exit For
                     End If
 
                     If Cont = DiasCont Then 'Achou o ciclo 
@@ -306,7 +307,8 @@ Partial Public Class ComunicacaoOnline
             Dat.Dispose()
 
         Catch ex As Exception
-            ' The response keeps whatever value it had when the error occurred.
+            ' An error denies access; the message keeps whatever value it had when the error occurred.
+            RespostaOnline.Liberacao = TiposRespostaOnline.Negado
             RaiseEvent GerouException(ex)
             ReiniciarServicoOnline()
         End Try
@@ -402,7 +404,7 @@ Partial Public Class ComunicacaoOnline
         ' inside the window. Otherwise Dentro keeps the value set above and the direction is
         ' ignored.
         If HorarioEscala.TMinimoSentido <> HorariosItens.TSentidoTempoMinimo.QualquerSentido And Dentro = True Then
-            If HoraSegundos(UltimoAcessoTipo.Hora) >= HorarioEscala.Inicio And HoraSegundos(UltimoAcessoTipo.Hora) <= HorarioEscala.Fim Then
+            If HoraAcesso >= HorarioEscala.Inicio And HoraAcesso <= HorarioEscala.Fim Then
                 TestaCurto = True
             Else
                 TestaCurto = False
