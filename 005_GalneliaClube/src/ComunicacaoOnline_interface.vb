@@ -249,6 +249,7 @@ Partial Public Class ComunicacaoOnline
                 RetTemplates.Imagem.Save(streamImagem, System.Drawing.Imaging.ImageFormat.Jpeg)
                 RetTemplates.BytesImagem = streamImagem.ToArray
             End Using
+            RetTemplates.Imagem.Dispose()
             RetTemplates.Imagem = Nothing
         End If
 
@@ -295,7 +296,12 @@ Partial Public Class ComunicacaoOnline
                 ' This thread blocks until the capture returns. CancelaCapturarUmaDigital is the
                 ' way to stop a capture that is still waiting.
                 Dim scanner As TemplateScanner
-                scanner = CapturarUmaDigital(tipoScanner, templateComparar, fazerCadastro)
+                Try
+                    scanner = CapturarUmaDigital(tipoScanner, templateComparar, fazerCadastro)
+                Catch ex As Exception
+                    RaiseEvent GerouException(ex)
+                    scanner = New TemplateScanner With {.Falha = True, .MensagemFalha = ex.Message}
+                End Try
                 resultado.Concluir(scanner)
                 callback(resultado)
 
