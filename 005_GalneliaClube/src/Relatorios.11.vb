@@ -167,16 +167,12 @@ Partial Public Class Relatorios
             End If
 
             ' The mask here is dd/MM. Characters 0-1 are the day and 3-4 the month, so "05/03"
-            ' gives day 5 and month 3. Day and month are compared as separate bounds.
+            ' gives day 5 and month 3. Month and day are compared together as month * 100 + day.
             If Dados.aniversario_ini <> "__/__" And Dados.aniversario_fim <> "__/__" Then
-                rtfFORMULA.Append(" and day(p.nascimento) >= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_ini.Substring(0, 2)))
-                rtfFORMULA.Append(" and month(p.nascimento) >= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_ini.Substring(3, 2)))
-                rtfFORMULA.Append(" and day(p.nascimento) <= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_fim.Substring(0, 2)))
-                rtfFORMULA.Append(" and month(p.nascimento) <= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_fim.Substring(3, 2)))
+                rtfFORMULA.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) >= ")
+                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_ini.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_ini.Substring(0, 2)))
+                rtfFORMULA.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) <= ")
+                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_fim.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_fim.Substring(0, 2)))
             End If
 
             If Dados.inclusao_inicio <> "__/__/____" And Dados.inclusao_fim <> "__/__/____" Then
