@@ -139,6 +139,7 @@ Partial Public Class Relatorios
         End If
 
         dt.Rows.InsertAt(dr, 0)
+        saldo = CDbl(dr("saldo"))
 
         ' Running balance is previous balance + entrada − saida, with nulls counted as zero.
         ' Example: 1000 opening, then a day with 200 in and 50 out, gives 1150.
@@ -216,7 +217,7 @@ Partial Public Class Relatorios
 
         ' For each day, the inner loop finds the last row dated before it. When a row with that
         ' exact date exists, nothing is inserted.
-        For i = 0 To span.Days - 1
+        For i = 0 To span.Days
             PosSaldo = -1
             Saldo = 0
 

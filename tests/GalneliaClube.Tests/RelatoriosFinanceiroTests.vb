@@ -187,8 +187,8 @@ Public Class RelatoriosFinanceiroTests
         Using d As New Cenario
             Dim cc = Caixa(d)
             Dim dt = New Relatorios(d.Sessao).DtRelFluxoCaixaGrafico(1, Dia, Dia.AddDays(3), cc, 0, False, Nothing).DT
-            Assert.Equal({Dia.AddDays(-1), Dia, Dia.AddDays(1), Dia.AddDays(2)}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("data"))))
-            Assert.Equal({110.0, 110.0, 80.0, 120.0}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("saldo"))))
+            Assert.Equal({Dia.AddDays(-1), Dia, Dia.AddDays(1), Dia.AddDays(2), Dia.AddDays(3)}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("data"))))
+            Assert.Equal({110.0, 110.0, 80.0, 120.0, 120.0}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("saldo"))))
         End Using
     End Sub
 
