@@ -148,10 +148,10 @@ Partial Public Class Relatorios
         Select Case Filtros.Ordenacao
             Case ConsumoTipoOrdem.Codigo
 
-                Sql.Append(" order by p.codigo")
+                Sql.Append(" order by p.codigo, p.id")
             Case ConsumoTipoOrdem.Descricao
 
-                Sql.Append(" order by p.descricao")
+                Sql.Append(" order by p.descricao, p.id")
         End Select
 
         ' These columns come after the chosen product order. They keep each product's movements in
@@ -693,9 +693,8 @@ Partial Public Class Relatorios
             End If
 
             ' Every filter starts with " AND " (5 characters), and Substring(5) removes the first
-            ' one so the clause begins with a condition. At least one filter must be set for there
-            ' to be anything to cut.
-            .Append(" WHERE " & sqlFiltros.ToString.Substring(5))
+            ' one so the clause begins with a condition. With no filter set, no WHERE is added.
+            If sqlFiltros.Length > 0 Then .Append(" WHERE " & sqlFiltros.ToString.Substring(5))
         End With
 
         VDT.DT = oConsultas.RetornaTabela(Sql.ToString)
