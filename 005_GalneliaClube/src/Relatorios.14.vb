@@ -108,14 +108,10 @@ Partial Public Class Relatorios
         ' The mask is dd/mm. Characters 0–1 are the day and 3–4 the month, so "07/09" gives 07 and
         ' 09.
         If (DADOS.aniversario_ini <> "__/__") And (DADOS.aniversario_fim <> "__/__") Then
-            t.Append(" AND DAY(pessoas.nascimento) >= ")
-            t.Append(DADOS.aniversario_ini.Substring(0, 2))
-            t.Append(" AND MONTH(pessoas.nascimento) >= ")
-            t.Append(DADOS.aniversario_ini.Substring(3, 2))
-            t.Append(" AND DAY(pessoas.nascimento) <= ")
-            t.Append(DADOS.aniversario_fim.Substring(0, 2))
-            t.Append(" AND MONTH(pessoas.nascimento) <= ")
-            t.Append(DADOS.aniversario_fim.Substring(3, 2))
+            t.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) >= ")
+            t.Append(DADOS.aniversario_ini.Substring(3, 2) & DADOS.aniversario_ini.Substring(0, 2))
+            t.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) <= ")
+            t.Append(DADOS.aniversario_fim.Substring(3, 2) & DADOS.aniversario_fim.Substring(0, 2))
         End If
         If (DADOS.inclusao_inicio <> "__/__/____") And (DADOS.inclusao_fim <> "__/__/____") Then
             t.Append(" AND pessoas.criacao_data >= ")
@@ -247,7 +243,7 @@ Partial Public Class Relatorios
 
                     .Clear()
                     .Append("  ")
-                    .Append(minhaSESSAO.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Provisório").PadRight(20))
+                    .Append(minhaSESSAO.RetornaNomeCampo("CONFIG_Nome_Pessoas_NFolha", "Nº Folha").PadRight(20))
                     .Append(PE.NFolha)
                     dt2.Rows.Add(PE.ID, ArrumarLinhaWeb(.ToString))
 
