@@ -444,7 +444,8 @@ Partial Public Class Relatorios
                     textoTemp.Append(texto.Substring(i, tam))
                     textoTemp.Append(vbCrLf)
 
-                    i += tam + 1
+                    i += tam
+                    If i < texto.Length AndAlso texto.Substring(i, 1) = " " Then i += 1
                 End While
 
                 texto = textoTemp.ToString
