@@ -164,11 +164,13 @@ Partial Public Class Relatorios
                 sSQL.Append("WHERE ")
                 sSQL.Append(sSQLWhere.ToString)
                 sSQL.Append(" GROUP BY ea.pessoa_id) t ")
-                ' Joining back on hour and person returns every event at the earliest hour.
-                ' MIN(ea.id) then keeps a single event per person when several share that
-                ' hour.
+                ' Joining back on hour and person, under the same ea conditions, returns every
+                ' matching event at the earliest hour. MIN(ea.id) then keeps a single event per
+                ' person when several share that hour.
                 sSQL.Append("INNER JOIN eventos_acessos ea ON ea.hora = t.hora AND ea.pessoa_id = t.pessoa_id ")
-                sSQL.Append("GROUP BY t.pessoa_id ")
+                sSQL.Append("WHERE ")
+                sSQL.Append(sSQLWhere.ToString)
+                sSQL.Append(" GROUP BY t.pessoa_id ")
                 sSQL.Append(")")
             Else
                 sSQL.Append(" AND ")
@@ -312,7 +314,7 @@ Partial Public Class Relatorios
 
             ' -1 means no entry is open. It is set before the loop, so the first change of
             ' person adds no row.
-            If SomenteIncompletos And (.DefaultView.Count <> 0) Then
+            If SomenteIncompletos Then
                 Entrada = -1
             End If
 
