@@ -396,6 +396,15 @@ Partial Public Class Relatorios
             Next
 
             allDatas.Dispose()
+
+            ' Placeholder rows are put back into the order the SQL uses, so each one sits inside
+            ' its own person and day.
+            If SomentePrimeiraEUltima Then
+                DT_ACESSOS_PESSOAL.DefaultView.Sort = "pessoa_id, data, hora"
+            Else
+                DT_ACESSOS_PESSOAL.DefaultView.Sort = "data, hora"
+            End If
+            DT_ACESSOS_PESSOAL = DT_ACESSOS_PESSOAL.DefaultView.ToTable()
         End If
 
         With DT_ACESSOS_PESSOAL
@@ -501,7 +510,7 @@ Partial Public Class Relatorios
     Public Function DtAcessosPessoalRelPresenca(ByVal DataInicio As Date, ByVal DataFim As Date, ByVal PessoaID As Integer, Optional ByVal HoraInicio As String = "", Optional ByVal HoraFim As String = "", Optional ByVal FiltroTipoAcesso As Integer = 0, Optional ByVal FiltroSentido As Integer = 0, Optional ByVal Equipamentos As String = "", Optional ByVal FuncaoID As Integer = 0, Optional ByVal CamposAdicionais As Boolean = False, Optional ByVal SomentePrimeiraEUltima As Boolean = False, Optional ByVal Periferico As TiposPerifericos = 255, Optional ByVal MostrarDiasEmBranco As Boolean = False, Optional ByVal EmpresaID As Integer = 0, Optional ByVal ClassificacaoID As Integer = 0, Optional ByVal Filtro1ID As Integer = 0, Optional ByVal Filtro2ID As Integer = 0, Optional ByVal Filtro3ID As Integer = 0, Optional ByVal Filtro4ID As Integer = 0, Optional ByVal Filtro5ID As Integer = 0, Optional ByVal listaAdicionalPessoasId() As Integer = Nothing) As stuRELATORIO
 
         ' Runs the full listing with the same filters, then pairs its events.
-        Dim dataAcessosLivre As stuRELATORIO = DtAcessosPessoal(DataInicio, DataFim, PessoaID, HoraInicio, HoraFim, FiltroTipoAcesso, FiltroSentido, Equipamentos, FuncaoID, CamposAdicionais, SomentePrimeiraEUltima, Periferico, MostrarDiasEmBranco, EmpresaID, ClassificacaoID, Filtro1ID, Filtro2ID, Filtro3ID, Filtro4ID, Filtro5ID, listaAdicionalPessoasId)
+        Dim dataAcessosLivre As stuRELATORIO = DtAcessosPessoal(DataInicio, DataFim, PessoaID, HoraInicio, HoraFim, FiltroTipoAcesso, FiltroSentido, Equipamentos, FuncaoID, True, SomentePrimeiraEUltima, Periferico, MostrarDiasEmBranco, EmpresaID, ClassificacaoID, Filtro1ID, Filtro2ID, Filtro3ID, Filtro4ID, Filtro5ID, listaAdicionalPessoasId)
 
 
         Return DtAcessosPessoalRelPresenca(dataAcessosLivre)
