@@ -50,14 +50,14 @@ Partial Public Class Relatorios
                                   SomentePrimeiraEUltima,
                                   Periferico,
                                   False,
-                                  0,
-                                  0,
-                                  0,
-                                  0,
-                                  0,
-                                  0,
-                                  0,
-                                  Nothing)
+                                  EmpresaID,
+                                  ClassificacaoID,
+                                  Filtro1ID,
+                                  Filtro2ID,
+                                  Filtro3ID,
+                                  Filtro4ID,
+                                  Filtro5ID,
+                                  listaAdicionalPessoasId)
 
         Dim dtExportar As DataTable = RELATORIO.DT
 
@@ -682,14 +682,10 @@ Partial Public Class Relatorios
 
         ' Expects "dd/MM" text. "05/03" gives day 05 and month 03.
         If (DADOS.aniversario_ini <> "__/__") And (DADOS.aniversario_fim <> "__/__") Then
-            WHERE.Append(" AND DAY(pessoas.nascimento) >= ")
-            WHERE.Append(DADOS.aniversario_ini.Substring(0, 2))
-            WHERE.Append(" AND MONTH(pessoas.nascimento) >= ")
-            WHERE.Append(DADOS.aniversario_ini.Substring(3, 2))
-            WHERE.Append(" AND DAY(pessoas.nascimento) <= ")
-            WHERE.Append(DADOS.aniversario_fim.Substring(0, 2))
-            WHERE.Append(" AND MONTH(pessoas.nascimento) <= ")
-            WHERE.Append(DADOS.aniversario_fim.Substring(3, 2))
+            WHERE.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) >= ")
+            WHERE.Append(DADOS.aniversario_ini.Substring(3, 2) & DADOS.aniversario_ini.Substring(0, 2))
+            WHERE.Append(" AND (MONTH(pessoas.nascimento) * 100 + DAY(pessoas.nascimento)) <= ")
+            WHERE.Append(DADOS.aniversario_fim.Substring(3, 2) & DADOS.aniversario_fim.Substring(0, 2))
         End If
 
         ' The end date gets 23:59:59 so people created during the last day are included. For an
