@@ -172,7 +172,7 @@ Partial Public Class Relatorios
 
     ''' <summary>
     ''' The ByRef TempoGeral is added to and never reset here, so the caller's starting value is
-    ''' part of every total. Mostrar 1 lists only people with accesses that pass the limits, 2 lists
+    ''' part of the overall total. Mostrar 1 lists only people with accesses that pass the limits, 2 lists
     ''' only people with no access, and 0 lists both.
     ''' </summary>
     Public Function DtRelResumoDeAcessos(DataInicio As Date, DataFim As Date, ClassificacaoID As Integer, EmpresaID As Integer, _
@@ -187,6 +187,8 @@ Partial Public Class Relatorios
         Dim Dr, DR2 As DataRow
         Dim Compareceu As Boolean
         Dim N, N2 As Integer
+        Dim TempoPessoa As Long
+        Dim LogoEmpresaID As Integer
         Dim Datinha As Date
 
         Dim retorno As stuRELATORIO = New stuRELATORIO
@@ -273,12 +275,12 @@ Partial Public Class Relatorios
         DtBase.Columns.Add("n_acessos", GetType(Integer))
         DtBase.Columns.Add("tempo_total", GetType(String))
 
-        ' EmpresaID is overwritten here and is always > 0 from now on. The no-access query below
-        ' therefore filters by this one company, never by the user's restriction list.
+        ' The logo follows the first row's company, or company 1 when no row was found. EmpresaID
+        ' keeps its value for the no-access query below.
         If DtBase.Rows.Count > 0 Then
-            EmpresaID = DtBase.Rows(0).Item("empresa_id")
+            LogoEmpresaID = DtBase.Rows(0).Item("empresa_id")
         Else
-            EmpresaID = 1
+            LogoEmpresaID = 1
         End If
 
         ' Collects the ids found above as "(3, 7, 12)", so the no-access query can skip them. If
@@ -321,6 +323,7 @@ Partial Public Class Relatorios
 
                 N = 0
                 N2 = 0
+                TempoPessoa = 0
                 Datinha = Nothing
 
                 ' Non-denied events are paired in date/hour order. The first of each pair opens a
@@ -350,7 +353,7 @@ Partial Public Class Relatorios
                                         N2 = 0
                                     End If
                                 End If
-                                TempoGeral += CInt(.Item("hora").ToString) - N2
+                                TempoPessoa += CInt(.Item("hora").ToString) - N2
                                 N2 = 0
                                 Datinha = Nothing
                             End If
@@ -362,9 +365,10 @@ Partial Public Class Relatorios
                 ' CalcularBatidasImpares is set. Otherwise it is dropped.
                 If N2 > 0 Then
                     If CalcularBatidasImpares Then
-                        TempoGeral += Segundos("24:00") - N2
+                        TempoPessoa += Segundos("24:00") - N2
                     End If
                 End If
+                TempoGeral += TempoPessoa
 
                 ' Como os controles de limites são colocados na interface gráfica como horas e minutos
                 ' logo os dados não podem ser filtrados diretamente porque o valor armazenado está em segundos
@@ -378,15 +382,15 @@ Partial Public Class Relatorios
                     Compareceu = True
                 End If
 
-                ' LimiteTempo is in minutes, so TempoGeral (seconds) goes through HoraSegundos and
+                ' LimiteTempo is in minutes, so TempoPessoa (seconds) goes through HoraSegundos and
                 ' Minutos before the comparison.
-                If LimiteTempo > 0 And LimiteTempo >= Minutos(HoraSegundos(TempoGeral)) Then
+                If LimiteTempo > 0 And LimiteTempo >= Minutos(HoraSegundos(TempoPessoa)) Then
                     Compareceu = True
                 End If
 
                 If Not Compareceu Then
                     With Dados.Rows
-                        .Add(Dr("n_identificador").ToString, Dr("nome").ToString, Dr("telefone").ToString, Dr("celular").ToString, Dr("email").ToString, N, HoraSegundos(TempoGeral))
+                        .Add(Dr("n_identificador").ToString, Dr("nome").ToString, Dr("telefone").ToString, Dr("celular").ToString, Dr("email").ToString, N, HoraSegundos(TempoPessoa))
                     End With
                 End If
             Next
@@ -465,7 +469,7 @@ Partial Public Class Relatorios
         Dados.DefaultView.Sort = "nome asc"
         retorno.DT = Dados.DefaultView.ToTable()
 
-        retorno.Logo = ClasseEmpresas.RetornaLogo(EmpresaID)
+        retorno.Logo = ClasseEmpresas.RetornaLogo(LogoEmpresaID)
         Return retorno
     End Function
 
