@@ -395,6 +395,8 @@ Partial Public Class Relatorios
         Dim objFiltro4 As Galnelia.Comum.Filtro4
         Dim objFiltro5 As Galnelia.Comum.Filtro5
         Dim objPessoas As Pessoas
+        Dim objUsuarios As New Usuarios(minhaSESSAO)
+        Dim restricoesEmpresas As String
 
         objPessoas = New Pessoas(minhaSESSAO)
         objEmpresas = New Empresas(minhaSESSAO, False, False)
@@ -442,6 +444,12 @@ Partial Public Class Relatorios
             filtro.Append(": ")
             filtro.Append(objEmpresas.RetornaNome(EmpresaID))
             filtro.Append(". ")
+        Else
+            restricoesEmpresas = objUsuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If String.IsNullOrEmpty(restricoesEmpresas) = False Then
+                sql.Append(" and p.empresa_id in ")
+                sql.Append(restricoesEmpresas)
+            End If
         End If
 
         If ClassificacaoID > 0 Then
@@ -451,6 +459,12 @@ Partial Public Class Relatorios
             filtro.Append(": ")
             filtro.Append(objClassificacoes.RetornaDescricao(ClassificacaoID))
             filtro.Append(". ")
+        Else
+            restricoesEmpresas = objUsuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+            If String.IsNullOrEmpty(restricoesEmpresas) = False Then
+                sql.Append(" and p.classificacao_id in ")
+                sql.Append(restricoesEmpresas)
+            End If
         End If
 
         ' The in-test is on a left-joined column, so only rows with a matching service remain and
