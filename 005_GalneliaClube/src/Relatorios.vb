@@ -181,12 +181,24 @@ Partial Public Class Relatorios
 		' The builder is cleared so it can be reused for the payments query.
 		strSQL.Length = 0
 		strSQL.Append("select cr.pessoa_id, sum(crp.pagto_valor) total_pago ")
-		strSQL.Append("from contas_receber cr, contas_receber_pagtos crp ")
+		strSQL.Append("from contas_receber cr inner join contas_receber_pagtos crp on crp.conta_receber_id = cr.id ")
+		If stuFILTRO.TipoServicoID > 0 Then
+			strSQL.Append(" inner join servicos on servicos.tipo_servico_id =  ")
+			strSQL.Append(stuFILTRO.TipoServicoID.ToString())
+			strSQL.Append(" and servicos.id = cr.servico_id ")
+		End If
+		If stuFILTRO.TipoProdutoID > 0 Then
+			strSQL.Append(" inner join produtos on produtos.tipo_produto_id =  ")
+			strSQL.Append(stuFILTRO.TipoProdutoID.ToString())
+			strSQL.Append(" and produtos.id = cr.produto_id ")
+		End If
 		strSQL.Append("where cr.vencimento < ")
 		strSQL.Append(cnnBanco.DataSQL(Date.Now.Date))
 		strSQL.Append(" and quitado = ")
 		strSQL.Append(cnnBanco.BooleanSQL(False))
 		strSQL.Append(" and crp.conta_receber_id = cr.id ")
+		If stuFILTRO.Servico > 0 Then strSQL.Append(" and cr.servico_id = " & stuFILTRO.Servico.ToString)
+		If stuFILTRO.ProdutoID > 0 Then strSQL.Append(" and cr.produto_id = " & stuFILTRO.ProdutoID.ToString)
 		strSQL.Append(" group by cr.pessoa_id ")
 
 		Dim tabelaPagtos As DataTable = objCONSULTA.RetornaTabela(strSQL.ToString(), 0, False)
@@ -306,15 +318,15 @@ Partial Public Class Relatorios
 		' In payables mode the company slot shows NomeAluno instead of NomeEmpresa.
 		If ModoContasPagar = False Then strTexto(6) = Dados.NomeEmpresa Else strTexto(6) = Dados.NomeAluno
 
-		If Dados.CnpjCPF.Trim.Length > 0 Then
+		If (ModoContasPagar = False And Dados.CnpjCPF.Trim.Length > 0) Or (ModoContasPagar And Dados.CnpjCredor.Trim.Length > 0) Then
 			If ModoContasPagar = False Then strTexto(7) = Dados.CnpjCPF & vbNewLine Else strTexto(7) = Dados.CnpjCredor & vbNewLine
 		End If
 
-		If Dados.Endereco.Trim.Length > 0 Then
+		If (ModoContasPagar = False And Dados.Endereco.Trim.Length > 0) Or (ModoContasPagar And Dados.EnderecoCredor.Trim.Length > 0) Then
 			If ModoContasPagar = False Then strTexto(7) += Dados.Endereco & vbNewLine Else strTexto(7) += Dados.EnderecoCredor & vbNewLine
 		End If
 
-		If Dados.Fone.Trim.Length > 0 Then
+		If (ModoContasPagar = False And Dados.Fone.Trim.Length > 0) Or (ModoContasPagar And Dados.FoneCredor.Trim.Length > 0) Then
 			If ModoContasPagar = False Then
 				strTexto(7) += Dados.Fone
 				If Dados.Cidade.Trim.Length > 0 Then strTexto(7) += " - "
