@@ -127,20 +127,14 @@ Partial Public Class Relatorios
         End If
 
         ' Values are "dd/MM": "15/03" gives day 15 from Substring(0, 2) and month 03 from
-        ' Substring(3, 2). Day and month are compared independently.
+        ' Substring(3, 2). Month and day are combined as month * 100 + day and compared as one number.
         If DADOS.aniversario_ini <> "__/__" And
            DADOS.aniversario_fim <> "__/__" Then
-            Filtro.Append(" and day(t.nascimento) >= ")
-            Filtro.Append(DADOS.aniversario_ini.Substring(0, 2))
+            Filtro.Append(" and (month(t.nascimento) * 100 + day(t.nascimento)) >= ")
+            Filtro.Append(CInt(DADOS.aniversario_ini.Substring(3, 2)) * 100 + CInt(DADOS.aniversario_ini.Substring(0, 2)))
 
-            Filtro.Append(" and month(t.nascimento) >= ")
-            Filtro.Append(DADOS.aniversario_ini.Substring(3, 2))
-
-            Filtro.Append(" and day(t.nascimento) <= ")
-            Filtro.Append(DADOS.aniversario_fim.Substring(0, 2))
-
-            Filtro.Append(" and month(t.nascimento) <= ")
-            Filtro.Append(DADOS.aniversario_fim.Substring(3, 2))
+            Filtro.Append(" and (month(t.nascimento) * 100 + day(t.nascimento)) <= ")
+            Filtro.Append(CInt(DADOS.aniversario_fim.Substring(3, 2)) * 100 + CInt(DADOS.aniversario_fim.Substring(0, 2)))
         End If
 
         'Inserção de Pessoa
@@ -219,6 +213,7 @@ Partial Public Class Relatorios
             Case Else
                 Filtro.Append("t.nome")
         End Select
+        Filtro.Append(", t.id")
 
         ' Every Filtro piece starts with " and", so it chains onto this WHERE, and the ORDER BY at
         ' the end of Filtro lands last in the statement.
@@ -383,17 +378,11 @@ Partial Public Class Relatorios
 
         If Dados.aniversario_ini <> "__/__" And
            Dados.aniversario_fim <> "__/__" Then
-            Filtro.Append(" and day(p.nascimento) >= ")
-            Filtro.Append(Dados.aniversario_ini.Substring(0, 2))
+            Filtro.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) >= ")
+            Filtro.Append(CInt(Dados.aniversario_ini.Substring(3, 2)) * 100 + CInt(Dados.aniversario_ini.Substring(0, 2)))
 
-            Filtro.Append(" and month(p.nascimento) >= ")
-            Filtro.Append(Dados.aniversario_ini.Substring(3, 2))
-
-            Filtro.Append(" and day(p.nascimento) <= ")
-            Filtro.Append(Dados.aniversario_fim.Substring(0, 2))
-
-            Filtro.Append(" and month(p.nascimento) <= ")
-            Filtro.Append(Dados.aniversario_fim.Substring(3, 2))
+            Filtro.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) <= ")
+            Filtro.Append(CInt(Dados.aniversario_fim.Substring(3, 2)) * 100 + CInt(Dados.aniversario_fim.Substring(0, 2)))
         End If
 
         If Dados.inclusao_inicio <> "__/__/____" And
