@@ -248,7 +248,7 @@ Partial Public Class Relatorios
                 comando.Append("p.nome")
             Case TipoOrdenacaoContasReceber.Matricula
                 comando.Append("p.n_folha")
-            Case TipoOrdenacaoContasReceber.Servico
+            Case TipoOrdenacaoContasReceber.Servico, TipoOrdenacaoContasReceber.Produto
                 comando.Append("s.descricao")
             Case TipoOrdenacaoContasReceber.NConta
                 comando.Append("cr.id")
@@ -425,8 +425,9 @@ Partial Public Class Relatorios
         End If
 
         If TipoServicoID > 0 Then
-            comandoDiv.Append(" and s.tipo_servico_id = ")
+            comandoDiv.Append(" and cr.servico_id in (select ts.id from servicos ts where ts.tipo_servico_id = ")
             comandoDiv.Append(TipoServicoID.ToString())
+            comandoDiv.Append(")")
 
             periodoTxt.Append(minhaSESSAO.TraduzPalavra("Tipo de Serviço", False, False))
             periodoTxt.Append(": ")
@@ -627,7 +628,7 @@ Partial Public Class Relatorios
             comandoDiv.Append(" and cr.produto_id = ")
             comandoDiv.Append(ProdutoID.ToString())
 
-            periodoTxt.Append(minhaSESSAO.TraduzPalavra("Serviço", False, False))
+            periodoTxt.Append(minhaSESSAO.TraduzPalavra("Produto", False, False))
             periodoTxt.Append(": ")
             periodoTxt.Append(ProdutoNome)
             periodoTxt.Append(". ")
@@ -719,7 +720,7 @@ Partial Public Class Relatorios
 
         ' The product description is the first sort key so rows group by product. Decrescente
         ' affects only the key chosen by Ordem.
-        If Ordem <> TipoOrdenacaoContasReceber.Servico Then
+        If Ordem <> TipoOrdenacaoContasReceber.Produto Then
             comando.Append("pr.descricao, ")
         End If
 
@@ -732,7 +733,7 @@ Partial Public Class Relatorios
                 comando.Append("p.nome")
             Case TipoOrdenacaoContasReceber.Matricula
                 comando.Append("p.n_folha")
-            Case TipoOrdenacaoContasReceber.Produto
+            Case TipoOrdenacaoContasReceber.Produto, TipoOrdenacaoContasReceber.Servico
                 comando.Append("pr.descricao")
             Case TipoOrdenacaoContasReceber.NConta
                 comando.Append("cr.id")
