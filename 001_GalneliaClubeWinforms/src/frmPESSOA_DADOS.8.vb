@@ -124,6 +124,7 @@ Partial Public Class frmPESSOA_DADOS
         Dim frmHOR As New frmMINI_HOR()
         frmHOR.Carrega_horario(cboHORARIO.SelectedValue)
         frmHOR.ShowDialog()
+        frmHOR.Dispose()
     End Sub
 
     Private Sub btnM_NIVEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnM_NIVEL.Click
@@ -132,6 +133,7 @@ Partial Public Class frmPESSOA_DADOS
         Dim frmNI As New frmMINI_NIVEL()
         frmNI.Carrega_nivel(cboNIVEL.SelectedValue)
         frmNI.ShowDialog()
+        frmNI.Dispose()
     End Sub
 
     Private Sub btnVALIDADE_INICIO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVALIDADE_INICIO.Click
