@@ -106,8 +106,8 @@ Partial Public Class frmCONSUMO_PRINCIPAL
         cboTIPO_FOTO.DataSource = dt
         cboTIPO_FOTO.DisplayMember = "descricao"
         cboTIPO_FOTO.ValueMember = "id"
-        ' Setting index 0 needs fotos_cadastro to return at least one row.
-        cboTIPO_FOTO.SelectedIndex = 0
+        ' With no row in fotos_cadastro the list stays without a selection.
+        If cboTIPO_FOTO.Items.Count > 0 Then cboTIPO_FOTO.SelectedIndex = 0
 
         dt = New DataTable("BCA")
 
@@ -248,7 +248,12 @@ Partial Public Class frmCONSUMO_PRINCIPAL
             Dim factory As New ChannelFactory(Of IWCFServicoOnline)(netTCP, "net.tcp://" & ip & ":" & porta)
             Dim channel As IWCFServicoOnline = factory.CreateChannel
 
-            retorno = channel.ConsultaTemplateServidor(Template, tipo)
+            Try
+                retorno = channel.ConsultaTemplateServidor(Template, tipo)
+            Catch
+                factory.Abort()
+                Throw
+            End Try
             factory.Close()
 
             ' An empty reply means no match; the panel stays open with its close button so the
