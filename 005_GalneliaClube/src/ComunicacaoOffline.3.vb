@@ -294,6 +294,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
 
         ' With ComunicandoServidor True the device is always addressed directly. The final
         ' reconnect and the MarcaComunicando reset are then skipped.
+        Try
         If ComunicarPeloServidor(DadosEquip) And Not ComunicandoServidor Then
             Try
 
@@ -307,8 +308,13 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
 
                 Dim objNetTcpFactory As New ChannelFactory(Of IWCFServicoOnline)(objNetTcpBinding, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim objWCFServicoOnline As IWCFServicoOnline = objNetTcpFactory.CreateChannel
-                resp = objWCFServicoOnline.EnviarConfiguracoes(IDEquipamento)
-                objNetTcpFactory.Close()
+                Try
+                    resp = objWCFServicoOnline.EnviarConfiguracoes(IDEquipamento)
+                    objNetTcpFactory.Close()
+                Catch
+                    objNetTcpFactory.Abort()
+                    Throw
+                End Try
 
             Catch ex As EndpointNotFoundException
                 resp.ErroComunicacao = True
@@ -407,13 +413,15 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
             End If
         End If
 
-        If Not ComunicandoServidor Then
-            If DadosEquip.Online Then
-                EnviaComandoConectar(DadosEquip.ID, True)
-            End If
+        Finally
+            If Not ComunicandoServidor Then
+                If DadosEquip.Online Then
+                    EnviaComandoConectar(DadosEquip.ID, True)
+                End If
 
-            ComandoEquipamento.MarcaComunicando(IDEquipamento, False)
-        End If
+                ComandoEquipamento.MarcaComunicando(IDEquipamento, False)
+            End If
+        End Try
 
         Return resp
     End Function
@@ -440,6 +448,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
             Return resp
         End If
 
+        Try
         If DadosEquip.Online Then
             EnviaComandoDescontectar(DadosEquip.ID, True)
         End If
@@ -470,11 +479,13 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
         End If
 
 
-        If DadosEquip.Online Then
-            EnviaComandoConectar(DadosEquip.ID, True)
-        End If
+        Finally
+            If DadosEquip.Online Then
+                EnviaComandoConectar(DadosEquip.ID, True)
+            End If
 
-        ComandoEquipamento.MarcaComunicando(IDEquipamento, False)
+            ComandoEquipamento.MarcaComunicando(IDEquipamento, False)
+        End Try
 
         Return resp
     End Function
