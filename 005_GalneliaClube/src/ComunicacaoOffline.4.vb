@@ -28,6 +28,7 @@ Partial Public Class ComunicacaoOffline
         End If
 
 
+        Try
         If (ComunicarPeloServidor(infoEQUIPAMENTO) And (ComunicandoServidor = False)) Then
             Try
                 Dim WCFConexao As New NetTcpBinding
@@ -39,8 +40,13 @@ Partial Public Class ComunicacaoOffline
                 WCFConexao.MaxReceivedMessageSize = 1048576
                 Dim CANAL As New ChannelFactory(Of IWCFServicoOnline)(WCFConexao, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim ObjetoWCF As IWCFServicoOnline = CANAL.CreateChannel
-                resposta = ObjetoWCF.RecebeListaDigitais(IDEquipamento, Lista)
-                CANAL.Close()
+                Try
+                    resposta = ObjetoWCF.RecebeListaDigitais(IDEquipamento, Lista)
+                    CANAL.Close()
+                Catch
+                    CANAL.Abort()
+                    Throw
+                End Try
             Catch erro As System.ServiceModel.EndpointNotFoundException
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -138,12 +144,14 @@ Partial Public Class ComunicacaoOffline
             End Select
         End If
 
-        If ComunicandoServidor = False Then
-            If infoEQUIPAMENTO.Online = True Then
-                EnviaComandoConectar(infoEQUIPAMENTO.ID, True)
+        Finally
+            If ComunicandoServidor = False Then
+                If infoEQUIPAMENTO.Online = True Then
+                    EnviaComandoConectar(infoEQUIPAMENTO.ID, True)
+                End If
+                objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
             End If
-            objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
-        End If
+        End Try
 
         Return resposta
     End Function
@@ -181,8 +189,13 @@ Partial Public Class ComunicacaoOffline
                 WCFConexao.ReceiveTimeout = TimeSpan.MaxValue
                 Dim CANAL As New ChannelFactory(Of IWCFServicoOnline)(WCFConexao, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim ObjetoWCF As IWCFServicoOnline = CANAL.CreateChannel
-                resposta = ObjetoWCF.ApagarDigitaisTodas(IDEquipamento)
-                CANAL.Close()
+                Try
+                    resposta = ObjetoWCF.ApagarDigitaisTodas(IDEquipamento)
+                    CANAL.Close()
+                Catch
+                    CANAL.Abort()
+                    Throw
+                End Try
             Catch erro As System.ServiceModel.EndpointNotFoundException
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
@@ -327,8 +340,13 @@ Partial Public Class ComunicacaoOffline
                 WCFConexao.ReceiveTimeout = TimeSpan.MaxValue
                 Dim CANAL As New ChannelFactory(Of IWCFServicoOnline)(WCFConexao, "net.tcp://" & ip_servidor & ":" & porta)
                 Dim ObjetoWCF As IWCFServicoOnline = CANAL.CreateChannel
-                resposta = ObjetoWCF.ApagarDigitais(IDEquipamento, ArrayDigitais)
-                CANAL.Close()
+                Try
+                    resposta = ObjetoWCF.ApagarDigitais(IDEquipamento, ArrayDigitais)
+                    CANAL.Close()
+                Catch
+                    CANAL.Abort()
+                    Throw
+                End Try
             Catch erro As System.ServiceModel.EndpointNotFoundException
                 resposta.ErroComunicacao = True
                 resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Não foi possível conectar com o servidor", False, False)
