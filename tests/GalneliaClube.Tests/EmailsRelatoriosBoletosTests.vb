@@ -65,6 +65,12 @@ Public Class EmailsRelatoriosBoletosTests
 
             Assert.False(tela.IsDisposed)
             Assert.Equal("select nome from pessoas where id = @Pessoa", dados.DadosSql.ComandoSql)
+
+            tela.txtSQL.Text = "select nome from pessoas where nome = @Nome"
+            Janelas.Invoca(tela, "AtualizarParametros")
+            tela.btnCANCELAR.PerformClick()
+            Assert.Equal("select nome from pessoas where id = @Pessoa", dados.DadosSql.ComandoSql)
+            Assert.Equal({"Pessoa"}, dados.DadosSql.Parametros.Select(Function(p) p.Nome))
         End Using
     End Sub
 

@@ -144,6 +144,18 @@ Public Class PessoaDadosTests
         Assert.Equal(CLng(titular), CLng(Valor("select pessoa_id from pessoas_dependentes where dependente_id = " & dependenteID)))
     End Sub
 
+    ''' <summary>With no photo types the record still loads (the lists after the photo list are filled).</summary>
+    <Fact>
+    Public Sub Ficha_abre_sem_tipos_de_foto()
+        d.AoFim("insert into fotos_cadastro overriding system value select * from json_populate_recordset(null::fotos_cadastro, " &
+                Cenario.L(Valor("select coalesce(json_agg(f), '[]')::text from fotos_cadastro f")) & ")")
+        Executa("delete from fotos_cadastro")
+        Dim frm As frmPESSOA_DADOS = Ficha()
+        Assert.Equal(0, frm.cboFOTOS.Items.Count)
+        Assert.Equal(2, frm.cboSEXO.Items.Count)
+        frm.Close()
+    End Sub
+
     <Fact>
     Public Sub Ficha_de_inscricao_com_os_dados_da_pessoa()
         d.Config("FichaInscricaoRTF", "{\rtf1 Ficha de <NOME> - <EMPRESA>}")

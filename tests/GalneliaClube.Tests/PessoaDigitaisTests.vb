@@ -124,6 +124,33 @@ Public Class PessoaDigitaisTests
         frm.Close()
     End Sub
 
+    ''' <summary>Apagar Última after a better capture: the best of the captures left is enrolled.</summary>
+    <Fact>
+    Public Sub Apagar_ultima_captura_inclui_a_melhor_das_restantes()
+        c.Equipamento("tipo", HENRY7X)
+        Dim frm As frmPESSOA_DIGITAIS = Tela()
+        Dim primeira As Byte()
+
+        Using msg As New Janelas()
+            frm.btnINCLUIR.PerformClick()
+            PoeDedo()
+            IO.File.WriteAllText(IO.Path.Combine(mPasta, "qualidade.txt"), "40")
+            primeira = IO.File.ReadAllBytes(IO.Path.Combine(mPasta, "digital.bin"))
+            frm.cmdCAPTURAR.PerformClick()
+            frm.cmdCAPTURAR.PerformClick()
+            PoeDedo()
+            IO.File.WriteAllText(IO.Path.Combine(mPasta, "qualidade.txt"), "90")
+            frm.cmdCAPTURAR.PerformClick()
+            frm.btnAPAGAR_ULTIMA.PerformClick()
+            frm.cmdCAP_OK.PerformClick()
+            frm.btnDIG_OK.PerformClick()
+            Assert.Empty(msg.Textos)
+        End Using
+
+        Assert.Equal(primeira, CType(Valor("select template from pessoas_digitais where pessoa_id = " & mPessoaID), Byte()))
+        frm.Close()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If IO.Directory.Exists(mPasta) Then IO.Directory.Delete(mPasta, True)
         c.Dispose()

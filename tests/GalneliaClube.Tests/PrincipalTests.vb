@@ -9,11 +9,15 @@ Public Class PrincipalTests
         Using d As New Cenario
             DLLSessao = d.SessaoRestrita(Nothing, Nothing, Nothing)
             d.Liga("usuarios_restricoes_menus", "usuario_id, menu", DLLSessao.DadosUsuario.ID, "mnu2ESTADOCIVIL")
+            d.Liga("usuarios_restricoes_menus", "usuario_id, menu", DLLSessao.DadosUsuario.ID, "mnu2FILTROS")
+            d.Config("Nome_Filtro1_Plural", "Setores")
 
             Using frm As New frmPRINCIPAL
                 frm.VerificaMenus()
                 Assert.False(frm.mnu2ESTADOCIVIL.Available)
                 Assert.True(frm.mnu2FERIADOS.Available)
+                frm.ArrumaMenusFiltros()
+                Assert.False(frm.mnu2FILTROS.Available)
 
                 DLLSessao.DadosUsuario = New Usuarios.stuUSUARIOS With {.ID = 1}
                 frm.VerificaMenus()
