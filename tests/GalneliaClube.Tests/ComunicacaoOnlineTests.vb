@@ -15,7 +15,10 @@ Public Class ComunicacaoOnlineTests
             Dim equip = d.Equipamento("tipo", TOPDATA, "on_line", True)
             Dim livre = HorarioLivre(d), fechado = d.Novo("horarios", "nome", "Teste sem itens")
             Dim Numero = Function() Unico("N").Replace(" ", "")
-            Dim ativo = Numero(), bloqueado = Numero(), fora = Numero()
+            Dim ativo = Numero(), bloqueado = Numero(), fora = Numero(), naEscala = Numero()
+            Dim escala = d.Novo("horarios", "nome, escala_tamanho, escala_data", "Teste escala", 3, Today.AddDays(-2))
+            d.Novo("horarios_itens", "horario_id, inicio, fim, ciclo, dias_escala", escala, "00:00", "23:59", 1, 2)
+            d.Pessoa("n_identificador", naEscala, "horario_id", escala, "nivel_id", Nothing)
             Dim pessoas = {d.Pessoa("n_identificador", ativo, "horario_id", livre, "nivel_id", Nothing),
                            d.Pessoa("n_identificador", bloqueado, "horario_id", livre, "nivel_id", Nothing, "estado", 1),
                            d.Pessoa("n_identificador", fora, "horario_id", fechado, "nivel_id", Nothing)}
@@ -24,7 +27,8 @@ Public Class ComunicacaoOnlineTests
                                                                     "net.tcp://" & d.ServidorOnline() & ":8090")
             Dim proxy As IWCFServicoOnline = fabrica.CreateChannel()
             Dim respostas As stuRESPOSTA_ONLINE() = {proxy.ProcuraPessoaServidor(ativo, equip), proxy.ProcuraPessoaServidor(bloqueado, equip),
-                proxy.ProcuraPessoaServidor("0" & Numero(), equip), proxy.ProcuraPessoaServidor(fora, equip)}
+                proxy.ProcuraPessoaServidor("0" & Numero(), equip), proxy.ProcuraPessoaServidor(fora, equip),
+                proxy.ProcuraPessoaServidor(naEscala, equip)}
             Dim liberou As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Liberar})
             Dim negado As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Negar})
             fabrica.Close()
@@ -35,6 +39,7 @@ Public Class ComunicacaoOnlineTests
             Assert.Equal(TipoAcessoNegado.MatriculaNaoEncontrado, respostas(2).TipoAcessoNegado)
             Assert.Equal(TiposRespostaOnline.NaoAutorizado, respostas(3).Liberacao)
             Assert.Equal(TipoAcessoNegado.ForaHorario, respostas(3).TipoAcessoNegado)
+            Assert.Equal(TiposRespostaOnline.Entrada, respostas(4).Liberacao)
             Assert.True(liberou)
             Assert.False(negado)
             Assert.Contains(MemoriaEquipamento.DoEquipamento(equip).Enviados, Function(l) l.Contains("Acesso          Liberado"))
