@@ -18,11 +18,15 @@ Public Class RegrasRelatoriosTests
             d.Acesso(p, e2, Dia, "09:00")
             d.Acesso(outraClasse, e1, Dia, "10:00")
             d.Acesso(outraEmpresa, e1, Dia, "11:00")
+            Dim conta = d.Conta(p, Dia, 10)
+            d.Conta(outraClasse, Dia, 10)
+            d.Conta(outraEmpresa, Dia, 10)
             Dim r As New Relatorios(d.SessaoRestrita({c1}, {1}, {e1, d.Equipamento()}))
 
             Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.dtAcompanhamentos(False, "", "", 0, 50), "nome"))
             Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.DtAcessosDiario(Dia).DT, "nome"))
             Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.PessoasListagemSimples(Filtros.Filtros()).dt, "nome"))
+            Assert.Equal({CStr(conta)}, Cenario.Coluna(r.DtContasReceber(Dia, Dia).DT, "id"))
             ' A classification chosen in the filter replaces the user's list of classifications.
             Assert.Equal({d.Nome(outraClasse)}, Cenario.Coluna(r.DtAcessosDiario(Dia, ClassificacaoID:=c2).DT, "nome"))
         End Using

@@ -43,6 +43,10 @@ Public Class RelatoriosFinanceiroTests
             Assert.Equal(150.0, CDbl(dt.Rows(0)("valor")))
             f.DiasAtraso = 11
             Assert.Empty(New Relatorios(d.Sessao).DtContasReceberEmAtraso(f).Rows)
+            f.Servico = d.Novo("servicos", "descricao", "Mensalidade")
+            d.Conta(p, Today.AddDays(-5), 100, "servico_id", f.Servico)
+            f.DiasAtraso = 0
+            Assert.Equal(100.0, CDbl(New Relatorios(d.Sessao).DtContasReceberEmAtraso(f).Rows(0)("valor")))
         End Using
     End Sub
 
@@ -117,6 +121,9 @@ Public Class RelatoriosFinanceiroTests
             Dim resumido = r.DtRelContasReceberServicoResumido(Dia, Dia.AddDays(30), p, "", 0, "", 0, "", 0, "", 0, "", 0, "", 0, 0, 0, False, Ordem.DataPrevisto, False, False).DT
             Assert.Equal(1, resumido.Rows.Count)
             Assert.Equal({"2", "140.00", "1", "140.00"}, {"quantidade", "valor", "quitados", "pagto_valor"}.Select(Function(c) Cenario.Coluna(resumido, c)(0)))
+            Dim tipo = CInt(Valor("select tipo_servico_id from servicos where id = " & s))
+            Assert.Equal(1, r.DtRelContasReceberServicoResumido(Dia, Dia.AddDays(30), p, "", 0, "", 0, "", tipo, "", 0, "", 0, "", 0, 0, 0, False, Ordem.DataPrevisto, False, False).DT.Rows.Count)
+            Assert.Equal(2, r.DtRelContasReceberServicoCompleto(Dia, Dia.AddDays(30), p, "", 0, "", 0, "", 0, "", 0, "", 0, "", 0, 0, 0, False, Ordem.Produto, False, False).DT.Rows.Count)
         End Using
     End Sub
 
@@ -130,6 +137,7 @@ Public Class RelatoriosFinanceiroTests
             Assert.Equal({"25.00"}, Cenario.Coluna(completo, "valor"))
             Dim resumido = r.DtRelContasReceberProdutoResumido(Dia, Dia.AddDays(30), p, "", 0, "", 0, "", 0, "", 0, "", 0, 0, 0, False, Ordem.DataPrevisto, False, False).DT
             Assert.Equal({"1", "25.00", "0", ""}, {"quantidade", "valor", "quitados", "pagto_valor"}.Select(Function(c) Cenario.Coluna(resumido, c)(0)))
+            Assert.Equal(1, r.DtRelContasReceberProdutoCompleto(Dia, Dia.AddDays(30), p, "", 0, "", 0, "", 0, "", 0, "", 0, 0, 0, False, Ordem.Servico, False, False).DT.Rows.Count)
         End Using
     End Sub
 
@@ -214,10 +222,15 @@ Public Class RelatoriosFinanceiroTests
     Public Sub FluxoDeEstoqueComOEstoqueInicial()
         Using d As New Cenario
             Dim a As Integer
-            Dim dt = New Relatorios(d.Sessao).DtRelConsumoFluxoEstoque(Consumo(Produtos(d, a))).DT
+            Dim f = Consumo(Produtos(d, a))
+            Dim dt = New Relatorios(d.Sessao).DtRelConsumoFluxoEstoque(f).DT
             Assert.Equal({10.0, -3, 5, 0, -1}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("quantidade"))))
             Assert.Equal({"A", "A", "A", "B", "B"}, Cenario.Coluna(dt, "codigo"))
             Assert.Equal("Estoque Inicial", dt.Rows(3)("obs"))
+            Executa("update produtos set descricao = 'Doce' where tipo_produto_id = " & f.TipoProdutoID)
+            d.Novo("produtos_estoque", "produto_id, data, hora, quantidade, criacao_usu_id", a, Dia.AddDays(3), "09:00", 1, 1)
+            f.Ordenacao = Relatorios.ConsumoTipoOrdem.Descricao
+            Assert.Equal(2, New Relatorios(d.Sessao).DtRelConsumoFluxoEstoque(f).DT.Select("obs = 'Estoque Inicial'").Length)
         End Using
     End Sub
 
