@@ -47,6 +47,10 @@ Public Class RelatoriosAcessosTests
             Assert.Equal({"08:00:00", "12:00:00"}, Cenario.Coluna(r.DtAcessosDiario(Dia, PessoaID:=p).DT, "hora_c"))
             Assert.Equal({"12:00:00"}, Cenario.Coluna(r.DtAcessosDiario(Dia, PessoaID:=p, FiltroSentido:=2).DT, "hora_c"))
             Assert.Equal({"08:00:00"}, Cenario.Coluna(r.DtAcessosDiario(Dia, PessoaID:=p, SomentePrimeiroAcessoDoDia:=True).DT, "hora_c"))
+            Dim q = d.Pessoa()
+            d.Acesso(q, e, Dia, "08:00", Negado:=True)
+            Dim liberado = d.Acesso(q, e, Dia, "08:00")
+            Assert.Equal({liberado.ToString}, Cenario.Coluna(r.DtAcessosDiario(Dia, PessoaID:=q, FiltroTipoAcesso:=2, SomentePrimeiroAcessoDoDia:=True).DT, "id"))
         End Using
     End Sub
 
@@ -62,6 +66,7 @@ Public Class RelatoriosAcessosTests
             Assert.Equal(1, dt.Rows.Count)
             Assert.Equal({"08:00:00", "12:00:00", "13:00:00", "17:30:00", "08:30:00"},
                          {"Entrada1", "Saida1", "Entrada2", "Saida2", "Total"}.Select(Function(n) dt.Rows(0)(n).ToString))
+            Assert.Equal(0, New Relatorios(d.Sessao).DtAcessosDiarioRelPresenca(Dia, PessoaID:=d.Pessoa(), SomenteIncompletos:=True).DT.Rows.Count)
         End Using
     End Sub
 
@@ -75,6 +80,13 @@ Public Class RelatoriosAcessosTests
             Assert.Equal({"08:00:00", "-1", "09:00:00"}, dt.Rows.Cast(Of DataRow).Select(Function(r) If(CInt(r("hora")) < 0, "-1", r("hora_c").ToString)))
             Assert.Equal({Dia, Dia.AddDays(1), Dia.AddDays(2)}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("data"))))
             Assert.All(Cenario.Coluna(dt, "nome"), Sub(n) Assert.Equal(d.Nome(p), n))
+            Dim q = d.Pessoa()
+            For Each h In {"08:00", "12:00", "18:00"}
+                d.Acesso(q, e, Dia, h)
+            Next
+            d.Acesso(q, e, Dia.AddDays(2), "09:00")
+            dt = New Relatorios(d.Sessao).DtAcessosPessoal(Dia, Dia.AddDays(2), q, CamposAdicionais:=True, SomentePrimeiraEUltima:=True, MostrarDiasEmBranco:=True).DT
+            Assert.Equal({"08:00:00", "18:00:00", "-1", "09:00:00"}, dt.Rows.Cast(Of DataRow).Select(Function(r) If(CInt(r("hora")) < 0, "-1", r("hora_c").ToString)))
         End Using
     End Sub
 
@@ -106,6 +118,10 @@ Public Class RelatoriosAcessosTests
             Try
                 Dim txt = New Relatorios(d.Sessao).ArquivoExportacaoAcessosPessoal(Dia, Dia, p, Periferico:=CType(255, TiposPerifericos)).ToString
                 Assert.Equal("INICIO" & vbCrLf & "001;004321;100320210805" & vbCrLf & "FIM", txt.Replace(Environment.NewLine, vbCrLf))
+                Dim classif = d.Classificacao()
+                d.Acesso(d.Pessoa("n_identificador", "5678", "classificacao_id", classif), e, Dia, "10:00")
+                txt = New Relatorios(d.Sessao).ArquivoExportacaoAcessosPessoal(Dia, Dia, 0, Periferico:=CType(255, TiposPerifericos), ClassificacaoID:=classif).ToString
+                Assert.Equal("INICIO" & vbCrLf & "001;005678;100320211000" & vbCrLf & "FIM", txt.Replace(Environment.NewLine, vbCrLf))
             Finally
                 Executa("delete from layout_acesso_pessoal")
             End Try
@@ -157,6 +173,14 @@ Public Class RelatoriosAcessosTests
             Assert.Equal(4, linha("n_acessos"))
             Assert.Equal("07:30:00", linha("tempo_total"))
             Assert.Equal("-", dt.Select("nome = '" & d.Nome(faltou) & "'")(0)("tempo_total"))
+            Dim outra = d.Classificacao()
+            For Each x In {d.Pessoa("classificacao_id", outra), d.Pessoa("classificacao_id", outra)}
+                d.Acesso(x, e, Dia, "08:00")
+                d.Acesso(x, e, Dia, "09:00")
+            Next
+            tempo = 0
+            dt = New Relatorios(d.Sessao).DtRelResumoDeAcessos(Dia, Dia, outra, 0, 0, 0, tempo, 0, False, -1, Relatorios.TiposSituacaoFinanceira.Todos).DT
+            Assert.Equal({"01:00:00", "01:00:00"}, Cenario.Coluna(dt, "tempo_total"))
         End Using
     End Sub
 
