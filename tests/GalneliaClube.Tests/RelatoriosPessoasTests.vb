@@ -123,13 +123,36 @@ Public Class RelatoriosPessoasTests
     Public Sub FichaCadastralComPerguntasAdicionais()
         Using d As New Cenario
             Dim c = d.Classificacao()
-            Dim p = d.Pessoa("classificacao_id", c, "endereco", "Rua A, 10")
+            Dim p = d.Pessoa("classificacao_id", c, "endereco", "Rua A, 10", "n_folha", "F-7")
             Dim pergunta = d.Novo("perguntas_adicionais", "descricao, grupo, ordem", "Pratica esportes?", "Saúde", 1)
             d.Liga("pessoas_respostas", "pessoa_id, pergunta_id, resposta", p, pergunta, "Sim")
             Dim linhas = Cenario.Coluna(New Relatorios(d.Sessao).PessoasFichaCadastral(Filtros(c)).dt, "linha")
             Assert.Contains("  " & "NOME".PadRight(20) & d.Nome(p), linhas)
+            Assert.Contains("  " & "Nº Folha".PadRight(20) & "F-7", linhas)
             Assert.Contains("  " & "ENDEREÇO".PadRight(20) & "Rua A, 10", linhas)
             Assert.Contains("  " & "Pratica esportes?".PadRight(40) & "Sim", linhas)
+        End Using
+    End Sub
+
+    ''' <summary>A birthday range spanning two months (15/03 to 10/04) keeps a person born 20/03 in every people report.</summary>
+    <Fact>
+    Public Sub AniversarioComparaMesEDiaJuntos()
+        Using d As New Cenario
+            Dim c = d.Classificacao(), turma = d.Novo("turmas", "nome, horario_id", Unico("Turma"), 1)
+            Dim p = d.Pessoa("classificacao_id", c, "nascimento", #3/20/1990#)
+            d.Liga("pessoas_dependentes", "pessoa_id, dependente_id", p, d.Pessoa())
+            d.Liga("pessoas_turmas", "pessoa_id, turma_id", p, turma)
+            d.Config("FichaInscricaoRTF", "<nome>")
+            Dim f = Filtros(c)
+            f.aniversario_ini = "15/03"
+            f.aniversario_fim = "10/04"
+            f.TurmaID = turma
+            Dim r As New Relatorios(d.Sessao)
+            Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.PessoasListagemSimples(f).dt, "nome"))
+            Assert.Contains("  " & "NOME".PadRight(20) & d.Nome(p), Cenario.Coluna(r.PessoasFichaCadastral(f).dt, "linha"))
+            Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.DtRelFichaInscricao(f).dt, "texto"))
+            Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.DtRelTitularesDependentes(f, 0, 0, 0).dt, "nome"))
+            Assert.Equal({d.Nome(p)}, Cenario.Coluna(r.DtRelTurmas(f).dt, "nome"))
         End Using
     End Sub
 
