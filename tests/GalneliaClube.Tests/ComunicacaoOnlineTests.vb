@@ -113,6 +113,7 @@ Public Class ComunicacaoOnlineTests
             Dim log As String = IO.Path.Combine(d.Sessao.CaminhoApp, "log", "comunicacao_" & Now.ToString("yyyyMMdd") & ".txt")
             Dim Depositos = Function(l As String()) l.Count(Function(x) x.EndsWith(idTecnibra.ToString("00000") & " - DEPOSITOU CARTAO NO COFRE"))
             Dim antes As Integer = Depositos(If(IO.File.Exists(log), IO.File.ReadAllLines(log), {}))
+            Entrada("equipamentos_especiais", placa)
             d.ServidorOnline()
 
             Entrada("equipamentos", idDigicon, "digital;2", "digital;1")
