@@ -19,7 +19,7 @@ if [ "$(su postgres -c "psql -tAc \"select 1 from pg_database where datname = 'c
   PGPASSWORD=clube psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U clube -d clube -f database/clube.sql >/dev/null
 fi
 
-pasta=001_GalneliaClubeWinforms/src/bin/Debug
+pasta=GalneliaClubeWinforms/src/bin/Debug
 if [ ! -f "$pasta/GalneliaClubeWinforms.exe" ] || [ -n "$(find . \( -name bin -o -name obj \) -prune -o \
      \( -name '*.vb' -o -name '*.vbproj' -o -name '*.resx' \) -newer "$pasta/GalneliaClubeWinforms.exe" -print -quit)" ]; then
   dotnet build GalneliaClube.sln -nologo -v q -clp:ErrorsOnly
@@ -35,7 +35,7 @@ case "$qual" in
   consumo) exec mono "$pasta/GalneliaClubeWinforms.exe" -con ;;
   online)  exec mono "$pasta/ClubeNet_SOnline_Agente.exe" 1 ;;
   tarefas)
-    servico=002_GalneliaClubeNetGerTarefas/src/bin/Debug/GalneliaClubeNetGerTarefas.exe
+    servico=GalneliaClubeNetGerTarefas/src/bin/Debug/GalneliaClubeNetGerTarefas.exe
     cp database/conexao_db.ini "$(dirname "$servico")/"
     # the short date format Windows always has, read by the service
     chave="/etc/mono/registry/Users/.default/control panel/international"

@@ -1,6 +1,6 @@
 Imports Galnelia.DBA
 
-''' <summary>The accesses taken by the equipments (table eventos_acessos). 005 also uses it as Galnelia.Clube.Acessos.</summary>
+''' <summary>The accesses taken by the equipments (table eventos_acessos). GalneliaClube also uses it as Galnelia.Clube.Acessos.</summary>
 Partial Public Class Acessos
     Private minhaSESSAO As Sessao
 

@@ -1,6 +1,6 @@
 Imports Galnelia.DBA
 
-''' <summary>The companies (table empresas) with their logo. 005 also uses it as Galnelia.Clube.Empresas.</summary>
+''' <summary>The companies (table empresas) with their logo. GalneliaClube also uses it as Galnelia.Clube.Empresas.</summary>
 Partial Public Class Empresas
     Private minhaSESSAO As Sessao
 

@@ -5,7 +5,7 @@ Imports Galnelia.DBA
 ''' <summary>
 ''' The people register (table pessoas): the record and its checks, the two numbers and their
 ''' history (numeros_historico, classificacao_historico), photos, dependants, extra levels,
-''' schedules per device function and the defaults offered for a new person. 005 also uses it as
+''' schedules per device function and the defaults offered for a new person. GalneliaClube also uses it as
 ''' Galnelia.Clube.Pessoas.
 ''' </summary>
 Partial Public Class Pessoas

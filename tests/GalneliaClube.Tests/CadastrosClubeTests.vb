@@ -1,7 +1,7 @@
 Imports Galnelia.Comum
 Imports Galnelia.Clube
 
-''' <summary>Access levels, product types, point-of-sale settings, the clean-up of the base and the import from another base (005).</summary>
+''' <summary>Access levels, product types, point-of-sale settings, the clean-up of the base and the import from another base (GalneliaClube).</summary>
 Public Class CadastrosClubeTests
 
     Private Shared Function Nivel(ByVal Descricao As String) As Niveis.stuNIVEL

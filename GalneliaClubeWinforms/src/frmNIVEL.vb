@@ -2,7 +2,7 @@ Imports Galnelia.Comum
 Imports Galnelia.DBA
 
 ''' <summary>
-''' The access levels (005 Niveis) and their items: the devices of the level, each with its schedule
+''' The access levels (GalneliaClube Niveis) and their items: the devices of the level, each with its schedule
 ''' and its place in the route (table niveis_itens, written with the level).
 ''' </summary>
 Public Class frmNIVEL

@@ -1,4 +1,4 @@
-''' <summary>The clean-up of the base (005 LimpezaBanco): its settings, a run with its progress, and the cancel.</summary>
+''' <summary>The clean-up of the base (GalneliaClube LimpezaBanco): its settings, a run with its progress, and the cancel.</summary>
 Public Class frmOPCOES_LIMPEZA
     Private WithEvents mLimpeza As Clube.LimpezaBanco
 

@@ -1,4 +1,4 @@
-''' <summary>Galnelia.Comum.Empresas under the name 005 and the forms also use.</summary>
+''' <summary>Galnelia.Comum.Empresas under the name GalneliaClube and the forms also use.</summary>
 Public Class Empresas
     Inherits Comum.Empresas
 

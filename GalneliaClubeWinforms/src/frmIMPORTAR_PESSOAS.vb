@@ -1,5 +1,5 @@
 ''' <summary>
-''' The import of people from a text file (005 ImportacaoPessoas). The file named here is also the
+''' The import of people from a text file (GalneliaClube ImportacaoPessoas). The file named here is also the
 ''' one the scheduled task imports (config ImpPesArquivo).
 ''' </summary>
 Public Class frmIMPORTAR_PESSOAS

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The import of companies, departments and people from another base (005 ImportarBancos): where
+''' The import of companies, departments and people from another base (GalneliaClube ImportarBancos): where
 ''' that base is, the run with its progress, and the cancel.
 ''' </summary>
 Public Class frmIMPORTAR_BANCOS

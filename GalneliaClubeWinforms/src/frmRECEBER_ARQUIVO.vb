@@ -1,5 +1,5 @@
 ''' <summary>
-''' Receives a punch file (005 ArquivoImportacao) into the accesses. Renomear keeps the file under a
+''' Receives a punch file (GalneliaClube ArquivoImportacao) into the accesses. Renomear keeps the file under a
 ''' new name instead of deleting it; the scheduled task reads that choice too (config ImpRegRenomear).
 ''' </summary>
 Public Class frmRECEBER_ARQUIVO

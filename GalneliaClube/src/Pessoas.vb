@@ -1,4 +1,4 @@
-''' <summary>Galnelia.Comum.Pessoas under the name 005 and the forms also use.</summary>
+''' <summary>Galnelia.Comum.Pessoas under the name GalneliaClube and the forms also use.</summary>
 Public Class Pessoas
     Inherits Comum.Pessoas
 

@@ -1,6 +1,6 @@
 Imports Galnelia.Comum
 
-''' <summary>The product types (005 TiposProdutos): the list, and the one picked added, changed or deleted.</summary>
+''' <summary>The product types (GalneliaClube TiposProdutos): the list, and the one picked added, changed or deleted.</summary>
 Public Class frmTIPOS_PRODUTOS
     Private mTipoID As Integer
 
