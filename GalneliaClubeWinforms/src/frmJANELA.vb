@@ -1,7 +1,7 @@
 ''' <summary>
 ''' A titled window of the main menu whose screen this source does not hold yet: its Name is its
 ''' class's and its title is translated at Load. The screens listed in README as belonging to the
-''' larger program stay like this; the others are filled by the issue of their screen.
+''' larger program stay like this.
 ''' </summary>
 Public Class frmJANELA
     Inherits System.Windows.Forms.Form

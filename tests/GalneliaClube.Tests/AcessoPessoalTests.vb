@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 11: the personal access screen (frmACESSOPESSOAL) on a screen under Xvfb, through its own
+''' The personal access screen (frmACESSOPESSOAL) on a screen under Xvfb, through its own
 ''' handlers as its buttons and links run them. Each test lists a person of its own on Cenario.Dia.
 ''' </summary>
 Public Class AcessoPessoalTests

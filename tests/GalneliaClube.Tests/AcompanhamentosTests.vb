@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 17: the live access monitor (frmACOMP_ACESSOS, with frmACOMP_ACESSOS_DADOS and
+''' The live access monitor (frmACOMP_ACESSOS, with frmACOMP_ACESSOS_DADOS and
 ''' frmACOMP_ACESSOS_AVISO) and the roll call (frmREL_LISTA_CHAMADA), through their own handlers
 ''' on a screen under Xvfb. The monitor watches only the test's own device.
 ''' </summary>

@@ -1,6 +1,6 @@
 Imports Galnelia.Comum
 
-''' <summary>The rules of modPUBLICO (issue 4): the weekday columns, hours in seconds, the display texts.</summary>
+''' <summary>The rules of modPUBLICO: the weekday columns, hours in seconds, the display texts.</summary>
 Public Class ComumTests
 
     <Fact>

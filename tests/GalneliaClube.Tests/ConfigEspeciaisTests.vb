@@ -1,7 +1,7 @@
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 13: the special settings (frmCONFIG_ESPECIAIS) load what is stored; Concluir saves it back and the main
+''' The special settings (frmCONFIG_ESPECIAIS) load what is stored; Concluir saves it back and the main
 ''' window shows the changed options.
 ''' </summary>
 Public Class ConfigEspeciaisTests

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 16: the point of sale (frmCONSUMO_PRINCIPAL) through its own handlers, as its keys and
+''' The point of sale (frmCONSUMO_PRINCIPAL) through its own handlers, as its keys and
 ''' buttons run them, on a screen under Xvfb: the member found by number, the products typed by
 ''' code, the sale closed.
 ''' </summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Galnelia.Comum
 Imports Galnelia.DBA
 
-''' <summary>The data layer (issue 3): IDBConnection, Consultas and conexao_db.ini.</summary>
+''' <summary>The data layer: IDBConnection, Consultas and conexao_db.ini.</summary>
 Public Class DadosTests
 
     Private Function IncluiNivel(ByVal bd As IDBConnection, ByVal Descricao As String) As Integer

@@ -1,7 +1,7 @@
 Imports Galnelia.ClubeWinforms
 Imports Galnelia.Comum
 
-''' <summary>Screens of issue 17 through their own code: e-mail to people, custom reports, bank return files.</summary>
+''' <summary>Screens through their own code: e-mail to people, custom reports, bank return files.</summary>
 Public Class EmailsRelatoriosBoletosTests
 
     <Fact>

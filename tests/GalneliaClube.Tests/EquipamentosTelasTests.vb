@@ -3,7 +3,7 @@ Imports Galnelia.ClubeWinforms
 Imports Galnelia.Comum
 
 ''' <summary>
-''' Issue 12: the device screens through their own buttons on a screen under Xvfb, against the device
+''' The device screens through their own buttons on a screen under Xvfb, against the device
 ''' stand-ins (what a device was sent is read back from MemoriaEquipamento) and, for the turnstile
 ''' release and the status, the online server started on a loopback address of its own.
 ''' </summary>

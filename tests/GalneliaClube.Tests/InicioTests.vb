@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Galnelia.Comum
 Imports Galnelia.ClubeWinforms
 
-''' <summary>The start of GalneliaClubeWinforms (issue 9): Inicia_APP, the login, the notices and the registers, through the forms' code.</summary>
+''' <summary>The start of GalneliaClubeWinforms: Inicia_APP, the login, the notices and the registers, through the forms' code.</summary>
 Public Class InicioTests
 
     ''' <summary>A session on the test database with nobody logged in, as the start leaves it before the login.</summary>

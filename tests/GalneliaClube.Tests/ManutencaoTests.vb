@@ -2,7 +2,7 @@ Imports System.IO
 Imports Galnelia.Comum
 Imports Galnelia.ClubeWinforms
 
-''' <summary>The maintenance screens of the main menu (issue 19), each through its own code.</summary>
+''' <summary>The maintenance screens of the main menu, each through its own code.</summary>
 Public Class ManutencaoTests
 
     Private Shared Function ArquivoTemporario(ByVal ParamArray Linhas() As String) As String

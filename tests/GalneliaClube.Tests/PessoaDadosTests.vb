@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 14: the person record (frmPESSOA_DADOS) through its own handlers, as its buttons run
+''' The person record (frmPESSOA_DADOS) through its own handlers, as its buttons run
 ''' them, on a screen under Xvfb. Each test uses a classification and a level of its own.
 ''' </summary>
 Public Class PessoaDadosTests

@@ -3,7 +3,7 @@ Imports Galnelia.ClubeWinforms
 Imports Galnelia.Comum
 
 ''' <summary>
-''' Issue 15: the fingerprints of a person (frmPESSOA_DIGITAIS) through its own handlers, as its
+''' The fingerprints of a person (frmPESSOA_DIGITAIS) through its own handlers, as its
 ''' buttons run them, on a screen under Xvfb. The desk scanner reads what the test puts in the
 ''' folder scanner beside the program; what a device was sent is read back from its memory.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports Galnelia.Comum
 Imports Galnelia.ClubeWinforms
 
-''' <summary>The main window's menus (issue 9).</summary>
+''' <summary>The main window's menus.</summary>
 Public Class PrincipalTests
 
     <Fact>
@@ -27,7 +27,7 @@ Public Class PrincipalTests
     End Sub
 
     ''' <summary>
-    ''' Ligar Online (issue 25) starts ClubeNet_SOnline_Agente.exe 1 from the program's folder: the online server runs
+    ''' Ligar Online starts ClubeNet_SOnline_Agente.exe 1 from the program's folder: the online server runs
     ''' on the database of the conexao_db.ini beside it. The process is killed at the end.
     ''' </summary>
     <Fact>

@@ -3,7 +3,7 @@ Imports Galnelia.Comum
 Imports Galnelia.ClubeWinforms
 
 ''' <summary>
-''' Issue 18: the report screens through their own OK button, on data the test writes; what is
+''' The report screens through their own OK button, on data the test writes; what is
 ''' checked is the rows that reach the report window (the report stand-in lists each registered
 ''' table in a tab of its window).
 ''' </summary>

@@ -1,6 +1,6 @@
 Imports Galnelia.Comum
 
-''' <summary>The members the WPF access viewer (VisuClubeNet AccessViewerWindow) calls, through its own calls (issue 20).</summary>
+''' <summary>The members the WPF access viewer (VisuClubeNet AccessViewerWindow) calls, through its own calls.</summary>
 Public Class VisualizadorTests
 
     <Fact>
