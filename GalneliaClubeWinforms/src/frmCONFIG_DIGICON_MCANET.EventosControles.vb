@@ -521,7 +521,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
 
 #Region "Comunicação"
 
-    ''' <summary>Runs a job (those of .3.vb, or the backup request) beside the screen, with the communicating panel shown.</summary>
+    ''' <summary>Runs a job (those of DadosComunicacao.vb, or the backup request) beside the screen, with the communicating panel shown.</summary>
     Private Sub Comunicar(ByVal Trabalho As Threading.ThreadStart)
         HabilitarCampos(False)
         AguardaTrabalho(Trabalho)

@@ -70,7 +70,7 @@ Partial Public Class frmCONFIG_PRIMMEACESSO
         EncheOpcoes(cboTipoPlacaCatraca, GetType(Byte), "Padrão", "Alternativa")
     End Sub
 
-    ''' <summary>The handlers of .3.vb and .4.vb, which name no event.</summary>
+    ''' <summary>The handlers of ConsisteEnviaRecebe.vb and OpcoesComunicacao.vb, which name no event.</summary>
     Private Sub JuntaEventos()
         AddHandler btnRECEBER.Click, AddressOf btnRECEBER_Click
         AddHandler btnENVIAR.Click, AddressOf btnENVIAR_Click
