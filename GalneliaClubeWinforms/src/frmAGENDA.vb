@@ -1,4 +1,4 @@
-''' <summary>Register of table agenda (FORMS.md rule 3).</summary>
+''' <summary>Register of table agenda.</summary>
 Public Class frmAGENDA
     Inherits frmTABELA
 

@@ -1,7 +1,7 @@
 Imports Galnelia.DBA
 
 ''' <summary>
-''' Register of table agenda_comunicacao (FORMS.md rule 3). Beside the grid, the devices the chosen schedule
+''' Register of table agenda_comunicacao. Beside the grid, the devices the chosen schedule
 ''' communicates with (agenda_comunicacao_equips, which the task service reads): the ticks of each row the user
 ''' chose are kept and written at Salvar; those of a deleted schedule go with it.
 ''' </summary>

@@ -1,4 +1,4 @@
-''' <summary>Register of table ambientes (FORMS.md rule 3).</summary>
+''' <summary>Register of table ambientes.</summary>
 Public Class frmAMBIENTE
     Inherits frmTABELA
 

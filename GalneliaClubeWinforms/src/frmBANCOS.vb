@@ -1,4 +1,4 @@
-''' <summary>Register of table bancos (FORMS.md rule 3).</summary>
+''' <summary>Register of table bancos.</summary>
 Public Class frmBANCOS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table bloqueios_extras (FORMS.md rule 3).</summary>
+''' <summary>Register of table bloqueios_extras.</summary>
 Public Class frmBLOQUEIOEXTRA
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table boletos_layouts (FORMS.md rule 3).</summary>
+''' <summary>Register of table boletos_layouts.</summary>
 Public Class frmBOLETOS_LAYOUTS
     Inherits frmTABELA
 

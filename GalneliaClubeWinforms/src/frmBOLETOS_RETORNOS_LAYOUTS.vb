@@ -1,4 +1,4 @@
-''' <summary>Register of table boletos_retornos_layouts (FORMS.md rule 3).</summary>
+''' <summary>Register of table boletos_retornos_layouts.</summary>
 Public Class frmBOLETOS_RETORNOS_LAYOUTS
     Inherits frmTABELA
 

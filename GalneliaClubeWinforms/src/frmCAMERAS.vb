@@ -1,4 +1,4 @@
-''' <summary>Register of table cameras (FORMS.md rule 3).</summary>
+''' <summary>Register of table cameras.</summary>
 Public Class frmCAMERAS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table classificacoes (FORMS.md rule 3).</summary>
+''' <summary>Register of table classificacoes.</summary>
 Public Class frmCLASSIFICACAO
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>The notices shown at start (table avisos_sistema, read by Comum.AvisosSistema; FORMS.md rule 3).</summary>
+''' <summary>The notices shown at start (table avisos_sistema, read by Comum.AvisosSistema).</summary>
 Public Class frmCONFIG_AVISOS
     Inherits frmTABELA
 

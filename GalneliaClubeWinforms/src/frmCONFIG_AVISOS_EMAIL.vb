@@ -1,4 +1,4 @@
-''' <summary>The scheduled e-mail notices: tasks of agenda_tarefas with tipo_tarefa 5 (FORMS.md rule 3).</summary>
+''' <summary>The scheduled e-mail notices: tasks of agenda_tarefas with tipo_tarefa 5.</summary>
 Public Class frmCONFIG_AVISOS_EMAIL
     Inherits frmTABELA
 
