@@ -30,7 +30,7 @@ Public Class frmAVISO_TAREFAS
 
 #Region " Form "
 
-    Private Sub frmAGENDA_TAREFAS_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAVISO_TAREFAS_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         DLLSessao.TraduzTela(Me)
     End Sub
 

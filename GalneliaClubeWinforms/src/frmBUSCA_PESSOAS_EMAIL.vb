@@ -88,7 +88,7 @@ Public Class frmBUSCA_PESSOAS_EMAIL
 
     End Sub
 
-    Private Sub frmBUSCA_GRUPO_PESSOAS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmBUSCA_PESSOAS_EMAIL_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         DLLSessao.TraduzTela(Me, ToolTip, False, False)
 

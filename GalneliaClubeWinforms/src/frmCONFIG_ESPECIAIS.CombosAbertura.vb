@@ -292,7 +292,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
 #Region "Rotinas de acesso ao banco de dados"
 
-    Private Sub frmRECEPCAO_CONFIG_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCONFIG_ESPECIAIS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every option panel is stacked at the same point beside the option list.
         pnlPASTAS_SISTEMA.Location = New System.Drawing.Point(168, 12)
         pnlGERAIS.Location = New System.Drawing.Point(168, 12)
