@@ -138,11 +138,11 @@ Public Class clsWEBCAM
     End Function
 
     Public Function copyFrame() As System.Drawing.Bitmap
-        Dim dHand As System.Drawing.Bitmap
+        Dim quadro As System.Drawing.Bitmap
         Dim oClip As IDataObject
 
         If iRunning = True Then
-            dHand = Nothing
+            quadro = Nothing
 
             ' WM_CAP_COPY puts the frame on the clipboard and replaces what was there. The bitmap
             ' is then read back from the clipboard.
@@ -150,12 +150,12 @@ Public Class clsWEBCAM
             oClip = Clipboard.GetDataObject()
 
             If oClip.GetDataPresent(GetType(System.Drawing.Bitmap)) Then
-                dHand = DirectCast(oClip.GetData(GetType(System.Drawing.Bitmap)), System.Drawing.Bitmap)
+                quadro = DirectCast(oClip.GetData(GetType(System.Drawing.Bitmap)), System.Drawing.Bitmap)
             End If
 
 
             ' Returns Nothing when the clipboard holds no bitmap.
-            Return dHand
+            Return quadro
         Else
             Return Nothing
         End If

@@ -89,15 +89,15 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
 
         ' Default output states are stored as 1 for normally closed and 0 for normally open. Their
         ' indices match the output indices used in AtualizarListaAcionamentos.
-        Dim estado0 = 0
+        Dim saidaInicial = 0
         ' A turnstile skips outputs 0 and 1. With relay equipment this loop then runs from 2 to 1,
         ' which is zero times.
         If _dadosEquipamento.Catraca Then
-            estado0 = 2
+            saidaInicial = 2
         End If
 
         ' Relay equipment covers outputs 0 to 1, and solenoid equipment covers 0 to 2.
-        For auxiliar As Integer = estado0 To If(_configuracoesEquipamento.TipoDoEquipamento = DigiconMcaNet.DadosConfiguracoes.TipoEquipamento.Rele, 1, 2)
+        For auxiliar As Integer = saidaInicial To If(_configuracoesEquipamento.TipoDoEquipamento = DigiconMcaNet.DadosConfiguracoes.TipoEquipamento.Rele, 1, 2)
             _estadoPadraoSaidasDigitais(auxiliar) = If(_configuracoesEquipamento.AcionamentosPadraoNormalmenteFechado(auxiliar), 1, 0)
         Next
 
