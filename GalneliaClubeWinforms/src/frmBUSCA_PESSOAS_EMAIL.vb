@@ -220,7 +220,7 @@ Public Class frmBUSCA_PESSOAS_EMAIL
             ' Unless the box is checked, rows with estado 3 are left out. In person mode the box
             ' is forced off, so this clause is always added there.
             FiltroPessoas.Append(" and pessoas.estado <> ")
-            FiltroPessoas.Append(CInt(3).ToString)
+            FiltroPessoas.Append(CInt(Comum.modPUBLICO.enumSTATUS.Excluido).ToString)
         End If
 
         'Verifica se o usuário conectado possui alguma restrição de classificação para as pessoas que podem ser

@@ -136,7 +136,7 @@ Partial Public Class frmCONFIG_DIGICON_MCANET
         ' Must run before the AtualizarListaAcionamentos call below, which casts
         ' cboLEITORA.SelectedValue to LeitoraDigicon.
         cboLEITORA.SelectedIndex = 0
-        nudNIVEL_CONFERENCIA_BIOMETRICA.Value = CInt(_configuracoesEquipamento.NivelConferenciaBiometrica)
+        nudNIVEL_CONFERENCIA_BIOMETRICA.Value = _configuracoesEquipamento.NivelConferenciaBiometrica
         cboQUANTIDADEMAXIMA.SelectedValue = _configuracoesEquipamento.QuantidadeMaximaDeBiometrias
         cboMODOCONTROLE.SelectedValue = _configuracoesEquipamento.TipoListaAcesso
         chkCADASTRARBIOMETRIASONLINE.Checked = _configuracoesEquipamento.CadastrarBiometriasOnline
