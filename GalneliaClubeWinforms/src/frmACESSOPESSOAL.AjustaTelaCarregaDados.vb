@@ -82,8 +82,7 @@ Partial Public Class frmACESSOPESSOAL
         Try
             ' The period is kept as "start;end". If the setting has no ";", reading valores(1)
             ' throws after the start date is already filled, so only the start is restored.
-            Dim valor As String = My.Settings.UltimoPeriodoAcessoPessoal
-            Dim valores = valor.Split(";"c)
+            Dim valores = My.Settings.UltimoPeriodoAcessoPessoal.Split(";"c)
             mskDATA_INI.Text = valores(0)
             mskDATA_FIM.Text = valores(1)
         Catch ex As Exception
