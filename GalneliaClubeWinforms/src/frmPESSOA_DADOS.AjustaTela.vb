@@ -13,14 +13,14 @@ Partial Public Class frmPESSOA_DADOS
     ''' Call it once per form: the title and the grids are appended to, not reset.
     ''' </summary>
     Private Sub Ajusta_Tela()
-        Dim Tab As New Galnelia.Comum.Consultas(DLLSessao)
+        Dim consulta As New Galnelia.Comum.Consultas(DLLSessao)
         Dim Eqto As Integer
         Dim Tipo As Integer
         Dim Marca As String
         Dim Tabela As DataTable
         Dim linha As DataRow
 
-        Dim Tab_Classificacao As DataTable
+        Dim tabOpcoes As DataTable
         Dim col_combo As DataGridViewComboBoxColumn
         Dim Equipamentos As New Galnelia.Comum.ListaEquipamentosDisponiveis(DLLSessao, False)
         Dim tbUsuario As New Galnelia.Comum.Usuarios(DLLSessao)
@@ -74,7 +74,7 @@ Partial Public Class frmPESSOA_DADOS
         lblPROVISORIO.Text = lnkPROVISORIO.Text
         lblPROVISORIO_TITULO.Text = DLLSessao.RetornaNomeCampo("CONFIG_Nome_Pessoas_NProvisorio", "Provisório")
 
-        Tabela = Tab.RetornaTabela("select tipo from equipamentos", 0, False)
+        Tabela = consulta.RetornaTabela("select tipo from equipamentos", 0, False)
 
         Marca = ""
 
@@ -116,7 +116,7 @@ Partial Public Class frmPESSOA_DADOS
             txtMATRICULA.Text = "(" & DLLSessao.TraduzPalavra("Automático", False, False) & ")"
         End If
 
-        Tabela = Tab.RetornaTabela("select id as funcao_id, descricao as funcao_descricao from equipamentos_funcoes order by descricao", 0, False)
+        Tabela = consulta.RetornaTabela("select id as funcao_id, descricao as funcao_descricao from equipamentos_funcoes order by descricao", 0, False)
 
         ' With no device functions, the link is hidden and the grid is never bound.
         If Tabela.Rows.Count = 0 Then
@@ -141,11 +141,11 @@ Partial Public Class frmPESSOA_DADOS
             ' below so the value shows only once.
             col_combo.DataPropertyName = dgvFUNCOES_HORARIOS.Columns("horario").DataPropertyName
 
-            Tab_Classificacao = Tab.RetornaTabela("select nome from horarios where id > 2 order by nome", 0, False)
+            tabOpcoes = consulta.RetornaTabela("select nome from horarios where id > 2 order by nome", 0, False)
 
             col_combo.Items.Add(NENHUM_HORARIO)
 
-            For Each linha In Tab_Classificacao.Rows
+            For Each linha In tabOpcoes.Rows
                 col_combo.Items.Add(linha("nome"))
             Next
 
@@ -200,15 +200,15 @@ Partial Public Class frmPESSOA_DADOS
         col_combo.Width = ((Me.dgvDEPENDENTES.Width \ 6) * 2) - 20
 
         col_combo.Items.Add("(" & DLLSessao.TraduzPalavra("Em Branco", False, False) & ")")
-        Tab_Classificacao = Tab.RetornaTabela("select descricao from grau_parentesco order by descricao", 0, False)
+        tabOpcoes = consulta.RetornaTabela("select descricao from grau_parentesco order by descricao", 0, False)
 
         ' The lookup table is disposed even if filling the combo fails.
         Try
-            For Each linha In Tab_Classificacao.Rows
+            For Each linha In tabOpcoes.Rows
                 col_combo.Items.Add(linha("descricao"))
             Next
         Finally
-            If Tab_Classificacao IsNot Nothing Then Tab_Classificacao.Dispose()
+            If tabOpcoes IsNot Nothing Then tabOpcoes.Dispose()
         End Try
 
         Me.dgvDEPENDENTES.Columns.Add(col_combo)
