@@ -148,7 +148,7 @@ Partial Public Class frmCONSUMO_PRINCIPAL
     End Function
 
     Private Sub ImprimeTicket(xDADOS As ContasReceber.stuCONTA_RECEBER)
-        Dim Cls As New Comum.Diebold(DLLSessao)
+        Dim impressora As New Comum.Diebold(DLLSessao)
         'Imprime o cabeçalho da empresa
         Dim Linha As String, Valor_Total As Double, Men_Erro As String = ""
         Valor_Total = 0
@@ -156,66 +156,66 @@ Partial Public Class frmCONSUMO_PRINCIPAL
         Dim xEMP As New Clube.Empresas.stuEMPRESA
         ' The ticket header always uses company id 1.
         dEMP.LocalizarEmpresa(1, xEMP)
-        Cls.DesativarLog(Comum.Diebold.TLogCamada.Todos)
-        Men_Erro = Cls.AbrirComunicacao(Galnelia.Comum.Diebold.TComunicacao.Impressora, 0)
+        impressora.DesativarLog(Comum.Diebold.TLogCamada.Todos)
+        Men_Erro = impressora.AbrirComunicacao(Galnelia.Comum.Diebold.TComunicacao.Impressora, 0)
         ' If the printer cannot be opened, only a message is shown. The sale is already recorded
         ' by then.
         If Not String.IsNullOrEmpty(Men_Erro) Then
             MsgBox(Men_Erro, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        Cls.ConfigurarTimeout(2000, 5000)
-        Cls.IniciaImpressao()
-        Cls.Escrever(xEMP.Nome, Comum.Diebold.TEstiloFonte.Inverso)
-        Cls.NovaLinha()
-        Cls.Escrever(xEMP.Endereco, Comum.Diebold.TEstiloFonte.Normal)
-        Cls.NovaLinha()
-        Cls.Escrever(xEMP.Bairro & " - " & xEMP.Cidade & " - " & xEMP.UF, Comum.Diebold.TEstiloFonte.Normal)
-        Cls.NovaLinha()
-        Cls.Escrever(DLLSessao.TraduzPalavra("CEP", False, False) & ": " & xEMP.CEP & " - " & DLLSessao.TraduzPalavra("Fone", False, False) & ": " & xEMP.Telefone, Comum.Diebold.TEstiloFonte.Normal)
-        Cls.NovaLinha()
-        Cls.Escrever(DLLSessao.TraduzPalavra("CNPJ", False, False) & ": " & xEMP.CNPJ, Comum.Diebold.TEstiloFonte.Normal)
-        Cls.NovaLinha()
-        Cls.Escrever(DLLSessao.TraduzPalavra("Inscrição", False, False) & ": " & xEMP.Inscricao, Comum.Diebold.TEstiloFonte.Normal)
-        Cls.NovaLinha()
-        Cls.NovaLinha()
-        Cls.NovaLinha()
-        Cls.NovaLinha()
+        impressora.ConfigurarTimeout(2000, 5000)
+        impressora.IniciaImpressao()
+        impressora.Escrever(xEMP.Nome, Comum.Diebold.TEstiloFonte.Inverso)
+        impressora.NovaLinha()
+        impressora.Escrever(xEMP.Endereco, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.Escrever(xEMP.Bairro & " - " & xEMP.Cidade & " - " & xEMP.UF, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.Escrever(DLLSessao.TraduzPalavra("CEP", False, False) & ": " & xEMP.CEP & " - " & DLLSessao.TraduzPalavra("Fone", False, False) & ": " & xEMP.Telefone, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.Escrever(DLLSessao.TraduzPalavra("CNPJ", False, False) & ": " & xEMP.CNPJ, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.Escrever(DLLSessao.TraduzPalavra("Inscrição", False, False) & ": " & xEMP.Inscricao, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.NovaLinha()
+        impressora.NovaLinha()
+        impressora.NovaLinha()
 
         Linha = FormataCampo(DLLSessao.TraduzPalavra("Código", False, False), 8)
         Linha = Linha & FormataCampo(DLLSessao.TraduzPalavra("Descrição", False, False), 19)
         Linha = Linha & FormataCampo(DLLSessao.TraduzPalavra("Valor", False, False), 7)
         Linha = Linha & FormataCampo(DLLSessao.TraduzPalavra("Qtde", False, False), 7)
         Linha = Linha & FormataCampo(DLLSessao.TraduzPalavra("Total", False, False), 7)
-        Cls.Escrever(Linha, Comum.Diebold.TEstiloFonte.Inverso)
-        Cls.NovaLinha()
+        impressora.Escrever(Linha, Comum.Diebold.TEstiloFonte.Inverso)
+        impressora.NovaLinha()
         For Each dr As DataRow In dtITENS.Rows
             Linha = FormataCampo(dr("codigo").ToString, 8)
             Linha = Linha & FormataCampo(dr("descricao").ToString, 19)
             Linha = Linha & FormataCampo(Comum.modPUBLICO.AcertaSeparador(CDbl(dr("valor"))), 7)
             Linha = Linha & FormataCampo(Comum.modPUBLICO.AcertaSeparador(CDbl(dr("quantidade"))), 7)
             Linha = Linha & FormataCampo(Comum.modPUBLICO.AcertaSeparador(CDbl(dr("total"))), 7)
-            Cls.Escrever(Linha, Comum.Diebold.TEstiloFonte.Normal)
-            Cls.NovaLinha()
+            impressora.Escrever(Linha, Comum.Diebold.TEstiloFonte.Normal)
+            impressora.NovaLinha()
             Valor_Total = Valor_Total + CDbl(dr("total"))
         Next
-        Cls.NovaLinha()
+        impressora.NovaLinha()
         Linha = DLLSessao.TraduzPalavra("Total", False, False) & ": "
         ' The label is padded so the total's last 7 characters end at column 48, matching the
         ' header widths 8+19+7+7+7. "Total: " is 7 long, so 48 - 14 = 34 spaces are added. A label
         ' longer than 41 characters makes StrDup throw.
         Linha = Linha & StrDup(48 - (Linha.Length + 7), " ")
-        Cls.Escrever(Linha, Comum.Diebold.TEstiloFonte.Inverso)
-        Cls.Escrever(Comum.modPUBLICO.AcertaSeparador(Valor_Total), Comum.Diebold.TEstiloFonte.Inverso)
+        impressora.Escrever(Linha, Comum.Diebold.TEstiloFonte.Inverso)
+        impressora.Escrever(Comum.modPUBLICO.AcertaSeparador(Valor_Total), Comum.Diebold.TEstiloFonte.Inverso)
 
-        Cls.NovaLinha()
-        Cls.NovaLinha()
-        Cls.Escrever(DLLSessao.TraduzPalavra("Atendente", False, False) & ": ", Comum.Diebold.TEstiloFonte.Inverso)
-        Cls.Escrever(DLLSessao.DadosUsuario.Nome, Comum.Diebold.TEstiloFonte.Normal)
+        impressora.NovaLinha()
+        impressora.NovaLinha()
+        impressora.Escrever(DLLSessao.TraduzPalavra("Atendente", False, False) & ": ", Comum.Diebold.TEstiloFonte.Inverso)
+        impressora.Escrever(DLLSessao.DadosUsuario.Nome, Comum.Diebold.TEstiloFonte.Normal)
 
-        Cls.NovaLinha()
-        Cls.FinalizaImpressao()
-        Cls.FecharDispositivo()
+        impressora.NovaLinha()
+        impressora.FinalizaImpressao()
+        impressora.FecharDispositivo()
 
     End Sub
     ''' <summary>
