@@ -213,7 +213,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
         Dim objSecBio As New BiometriaGalnelia(DLLSessao)
         Dim configBio As New BiometriaGalnelia.ConfiguracaoGeral
-        Dim ObjTelas As AvisosVencimento
+        Dim objAvisos As AvisosVencimento
         Dim objConfigTelas As ConfigTelasPessoas
         Dim tmpConfig As AvisosVencimento.stuCONFIG_AVISOS
         Dim valor As Integer
@@ -334,7 +334,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         'PORTA SMTP
         DLLSessao.SalvarConfig("Email_Porta_SMTP", Me.txtPORTA_SMTP.Text)
 
-        ObjTelas = New AvisosVencimento(DLLSessao)
+        objAvisos = New AvisosVencimento(DLLSessao)
         tmpConfig = New AvisosVencimento.stuCONFIG_AVISOS
 
         If Me.chkEXIBIR_AVISO_VENCIMENTO_ANTES.Checked Then
@@ -364,7 +364,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
 
         tmpConfig.NaoExibirDependentes = Me.chkNAO_EXIBIR_AVISO_VENCIMENTO_DEPENDENTES.Checked
 
-        ObjTelas.SalvarConfigAvisosVencimento(tmpConfig)
+        objAvisos.SalvarConfigAvisosVencimento(tmpConfig)
 
         'TECNIBRA
         DLLSessao.SalvarConfig("IHM_Qualidade_Minima", Me.nudTEC_QUALIDADE_MINIMA.Value.ToString)
