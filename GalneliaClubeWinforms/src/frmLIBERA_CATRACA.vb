@@ -26,18 +26,18 @@ Public Class frmLIBERA_CATRACA
         Dim ListaEQUIPAMENTOS As New ListaEquipamentosDisponiveis(DLLSessao, False)
         Dim sql As New System.Text.StringBuilder
         Dim Tabela As DataTable
-        Dim TodosEquipamentos As String
+        Dim RestricoesEquipamentos As String
         Dim ok As Boolean
         Dim usuarioAux As New Usuarios(DLLSessao)
 
         ListaMarcas = ListaEQUIPAMENTOS.RetornarListaMarcasComLiberacao()
 
         sql.Append("select id, codigo + ' - ' + descricao as descricao, tipo, catraca, on_line from equipamentos")
-        TodosEquipamentos = usuarioAux.RetornaRestricoesEquipamentos(DLLSessao.DadosUsuario.ID)
+        RestricoesEquipamentos = usuarioAux.RetornaRestricoesEquipamentos(DLLSessao.DadosUsuario.ID)
 
-        If Not String.IsNullOrEmpty(TodosEquipamentos) Then
+        If Not String.IsNullOrEmpty(RestricoesEquipamentos) Then
             sql.Append(" where id in ")
-            sql.Append(TodosEquipamentos)
+            sql.Append(RestricoesEquipamentos)
         End If
 
         sql.Append(" order by codigo")
