@@ -306,9 +306,7 @@ Partial Public Class frmCONFIG_ESPECIAIS
         ' All screen configurations are deleted before the rows are re-inserted. An empty table
         ' leaves none, and an exception inside the loop leaves only the rows inserted so far.
         objConfigTelas.ApagaConfigTela()
-        For Each drwClassConfig As DataRow In Me.dtConfigTelasClassif.Rows
-            Dim drwLinha = CType(drwClassConfig, Global.System.Data.DataRow)
-
+        For Each drwLinha As DataRow In Me.dtConfigTelasClassif.Rows
             Dim tmpConfigTela As New ConfigTelasPessoas.stuConfigTela
             tmpConfigTela.ClassificacaoID = CInt(drwLinha.Item("classificacao_id"))
             ' The column holds a packed ARGB integer. For example, -16777216 is opaque black.
