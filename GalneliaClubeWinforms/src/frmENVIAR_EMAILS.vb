@@ -338,8 +338,7 @@ Public Class frmENVIAR_EMAILS
         Next
         sql.Append(")")
 
-        Dim datatable As DataTable = consulta.RetornaTabela(sql.ToString, 0)
-        Return datatable
+        Return consulta.RetornaTabela(sql.ToString, 0)
     End Function
 
     Private Function PrepararListaDestinatarios(ByVal datatableEmailPessoas As DataTable) As List(Of String)
