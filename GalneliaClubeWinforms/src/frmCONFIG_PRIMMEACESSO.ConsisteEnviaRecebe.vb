@@ -156,7 +156,7 @@ Partial Public Class frmCONFIG_PRIMMEACESSO
         ' The current terminal's own id is excluded, so saving its unchanged port does not count
         ' as a clash. The id is an Integer, so only digits reach the query text. The loop stops at
         ' the first client-mode terminal found on the same port.
-        For Each drEquipamentro As DataRow In consultas.RetornaTabela("select config from equipamentos where tipo = 17 and id <> " & CStr(equipamentoId), 0, False).Rows
+        For Each drEquipamentro As DataRow In consultas.RetornaTabela("select config from equipamentos where tipo = " & CInt(TipoHenry.HenryPrimme) & " and id <> " & CStr(equipamentoId), 0, False).Rows
             Dim config As sDadosConfigs = primme.RetornaConfig(drEquipamentro(0).ToString())
 
             If config.ModoTcp = ModoTCP.TcpClient AndAlso config.PortaTCP = portaTCP Then
