@@ -115,10 +115,10 @@ Partial Public Class frmCONSUMO_PRINCIPAL
         dt.Columns.Add("descricao", GetType(String))
         ' These ids are passed directly as Pessoas.CamposPesquisa, so they must match that enum's
         ' values.
-        dt.Rows.Add(0, lblN_IDENTIFICADOR.Text)
-        dt.Rows.Add(2, lblN_FOLHA.Text)
-        dt.Rows.Add(3, DLLSessao.TraduzPalavra("RG", , False))
-        dt.Rows.Add(4, DLLSessao.TraduzPalavra("CPF", , False))
+        dt.Rows.Add(CInt(Comum.Pessoas.CamposPesquisa.NIdentificador), lblN_IDENTIFICADOR.Text)
+        dt.Rows.Add(CInt(Comum.Pessoas.CamposPesquisa.NFolha), lblN_FOLHA.Text)
+        dt.Rows.Add(CInt(Comum.Pessoas.CamposPesquisa.RG), DLLSessao.TraduzPalavra("RG", , False))
+        dt.Rows.Add(CInt(Comum.Pessoas.CamposPesquisa.CPF), DLLSessao.TraduzPalavra("CPF", , False))
 
         cboBUSCA_TIPO.DataSource = dt
         cboBUSCA_TIPO.DisplayMember = "descricao"
