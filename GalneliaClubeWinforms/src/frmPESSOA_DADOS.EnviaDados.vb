@@ -31,8 +31,8 @@ Partial Public Class frmPESSOA_DADOS
         Dim objConsultas As Consultas
         objConsultas = New Consultas(DLLSessao)
 
-        Dim Outr As Clube.Pessoas
-        Outr = New Clube.Pessoas(DLLSessao)
+        Dim objPessoas As Clube.Pessoas
+        objPessoas = New Clube.Pessoas(DLLSessao)
         Dim obj As New stuPESSOA
         Dim h7xConfig As Comum.Henry7x.Config7xPessoa
         Dim h7x As Comum.Henry7x
@@ -243,11 +243,11 @@ Partial Public Class frmPESSOA_DADOS
         obj.ContaCorrenteNumero = txtN_CONTA_CORRENTE.Text
         obj.ContaCorrenteDigito = txtCONTA_CORRENTE_DIGITO.Text
 
-        Dim enr As ResultadoGravacaoPessoa
+        Dim resultado As ResultadoGravacaoPessoa
         ' An id of 0 means a new record. Its id is only known after IncluirPessoa, from
         ' RetornaUltimoID further down.
         If xID_PESSOA = 0 Then
-            enr = Outr.IncluirPessoa(obj)
+            resultado = objPessoas.IncluirPessoa(obj)
         Else
             ' Dependants are replaced as a whole (delete all, then insert each grid row). This
             ' happens before AlterarPessoa, so it is done even when that call returns a validation
@@ -256,21 +256,21 @@ Partial Public Class frmPESSOA_DADOS
                 Dim grauParentesco As GrausParentesco
                 grauParentesco = New GrausParentesco(DLLSessao)
 
-                Outr.DependentesExcluir(xID_PESSOA)
+                objPessoas.DependentesExcluir(xID_PESSOA)
 
                 For Each linha As DataGridViewRow In dgvDEPENDENTES.Rows
                     ' The grid's degree-of-kinship text is mapped back to its id. Each row's "id"
                     ' cell holds the dependant's person id.
-                    Outr.DependentesIncluir(xID_PESSOA, CInt(linha.Cells("id").Value), grauParentesco.RetornaID(linha.Cells("grau_parentesco").Value.ToString))
+                    objPessoas.DependentesIncluir(xID_PESSOA, CInt(linha.Cells("id").Value), grauParentesco.RetornaID(linha.Cells("grau_parentesco").Value.ToString))
                 Next
             End If
 
-            enr = Outr.AlterarPessoa(xID_PESSOA, obj)
+            resultado = objPessoas.AlterarPessoa(xID_PESSOA, obj)
         End If
 
         ' Every failure result names the offending field. Where the field sits on a hidden panel,
         ' the panel is opened first so the field can be shown and focused.
-        Select Case enr
+        Select Case resultado
             Case ResultadoGravacaoPessoa.NomeNaoInformado
                 Mens_erro(DLLSessao.TraduzPalavra("Preencha o campo") & " " & DLLSessao.TraduzPalavra("nome") & " " & DLLSessao.TraduzPalavra("corretamente"), False, txtNOME)
             Case ResultadoGravacaoPessoa.InconsistenciaBairro
@@ -456,7 +456,7 @@ Partial Public Class frmPESSOA_DADOS
 
         ' Any other result stops here, so photos, vehicles, levels, schedules and classes are
         ' written only after the person itself was saved.
-        If enr <> ResultadoGravacaoPessoa.Sucesso Then
+        If resultado <> ResultadoGravacaoPessoa.Sucesso Then
             Return False
         End If
 
@@ -464,7 +464,7 @@ Partial Public Class frmPESSOA_DADOS
         ' generated n_identificador is read back and displayed, so a second save sends the real
         ' value instead of the placeholder.
         If txtMATRICULA.ReadOnly And txtMATRICULA.Text = "(" & DLLSessao.TraduzPalavra("Automático") & ")" Then
-            xID_PESSOA = Outr.RetornaUltimoID
+            xID_PESSOA = objPessoas.RetornaUltimoID
             Dim dt As DataTable
             dt = objConsultas.RetornaTabela("select n_identificador from pessoas where id = " & xID_PESSOA.ToString)
             ' Assumes the row for the last inserted id exists. An empty table would throw here.
@@ -475,7 +475,7 @@ Partial Public Class frmPESSOA_DADOS
         ' Covers new records with a typed identifier. Every step below keys on xID_PESSOA, so this
         ' must come before them.
         If xID_PESSOA = 0 Then
-            xID_PESSOA = Outr.RetornaUltimoID
+            xID_PESSOA = objPessoas.RetornaUltimoID
         End If
 
         GC.Collect()
@@ -486,7 +486,7 @@ Partial Public Class frmPESSOA_DADOS
             Dim ps As New Comum.PessoasServicos(DLLSessao)
             ps.ExcluirPessoaServico(xID_PESSOA)
 
-            Outr.DependentesExcluir(xID_PESSOA)
+            objPessoas.DependentesExcluir(xID_PESSOA)
         End If
 
         Dim I As Integer
@@ -511,7 +511,7 @@ Partial Public Class frmPESSOA_DADOS
 
                 ' Only changed slots are written. Untouched photos are not resent.
                 If mudouFoto(I) Then
-                    Outr.SalvaFoto(xID_PESSOA, CInt(dtFotos.Rows(I)("id")), img)
+                    objPessoas.SalvaFoto(xID_PESSOA, CInt(dtFotos.Rows(I)("id")), img)
                 End If
             Next
         End If
@@ -547,11 +547,11 @@ Partial Public Class frmPESSOA_DADOS
         If xID_PESSOA <> 0 Then
             ' Extra levels are always cleared. They are rebuilt only when the option is checked
             ' and the level combo is enabled.
-            Outr.ApagarNiveisPessoa(xID_PESSOA)
+            objPessoas.ApagarNiveisPessoa(xID_PESSOA)
 
             If chkOUTROS_NIVEIS.Checked And cboNIVEL.Enabled Then
                 For Each dr As DataRow In dtOUTROS_NIVEIS.Rows
-                    Outr.IncluirNivelPessoa(xID_PESSOA, CInt(dr("id")))
+                    objPessoas.IncluirNivelPessoa(xID_PESSOA, CInt(dr("id")))
                 Next
             End If
         End If
@@ -561,13 +561,13 @@ Partial Public Class frmPESSOA_DADOS
         If dgvFUNCOES_HORARIOS.Rows.Count <> 0 Then
             Dim objHorarios As New Clube.Horarios(DLLSessao)
 
-            Outr.ApagaHorarioFuncao(xID_PESSOA)
+            objPessoas.ApagaHorarioFuncao(xID_PESSOA)
 
             For Each row As DataGridViewRow In dgvFUNCOES_HORARIOS.Rows
                 ' A role set to NENHUM_HORARIO is not inserted, so after the delete that role has
                 ' no schedule.
                 If row.Cells("horario").Value.ToString <> NENHUM_HORARIO Then
-                    Outr.IncluiHorarioFuncao(xID_PESSOA, objHorarios.RetornaID(row.Cells("horario").Value.ToString), CInt(row.Cells("funcao_id").Value))
+                    objPessoas.IncluiHorarioFuncao(xID_PESSOA, objHorarios.RetornaID(row.Cells("horario").Value.ToString), CInt(row.Cells("funcao_id").Value))
                 End If
             Next
         End If

@@ -67,7 +67,7 @@ Partial Public Class frmPESSOA_DIGITAIS
             Dim objPessoasDigitais As New PessoasDigitais(DLLSessao)
             Dim tpl_digital As New PessoasDigitais.stuDIGITAL
             Dim objHenry7x As New Henry7x(DLLSessao)
-            Dim objGalneliaBio As New Inner(DLLSessao)
+            Dim objInner As New Inner(DLLSessao)
             Dim strCodigo As String = ""
             Dim lista As New List(Of System.Drawing.Image)
             ' The finger letter becomes a zero-based offset: "A" gives 0, "C" gives 2. An empty
@@ -146,7 +146,7 @@ Partial Public Class frmPESSOA_DIGITAIS
 
                 ' Both Digicon captures are merged into the single saved template; the first
                 ' capture's images come first in lista, then the second's.
-                tpl_digital.Template = objGalneliaBio.CriaTemplateInner(tpl_digital.MatriculaDigital, tmp_antes, tpl_digital.Template)
+                tpl_digital.Template = objInner.CriaTemplateInner(tpl_digital.MatriculaDigital, tmp_antes, tpl_digital.Template)
             End If
 
             For i As Integer = 0 To lstTEMPLATES.Count - 1
