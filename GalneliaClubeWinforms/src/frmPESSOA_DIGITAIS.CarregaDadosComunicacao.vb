@@ -241,7 +241,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         oEQUIP.LocalizarEquipamento(idEQUIP, newEQUIP)
 
         ' The brand is compared in upper case, so any casing of "Anviz" matches.
-        If oLISTA.RetornaMarca(CInt(newEQUIP.Tipo), False, False).ToUpper = "ANVIZ" Then
+        If oLISTA.RetornaMarca(newEQUIP.Tipo, False, False).ToUpper = "ANVIZ" Then
             Return True
         Else
             Return False
@@ -325,7 +325,7 @@ Partial Public Class frmPESSOA_DIGITAIS
                     ' ************* Demitido *******************
                     ' ******************************************
                     todos_equip = True
-                ElseIf Pessoa.Estado = Comum.TipoEstadoPessoa.Normal AndAlso CInt(Pessoa.HorarioID) > 1 Then
+                ElseIf Pessoa.Estado = Comum.TipoEstadoPessoa.Normal AndAlso Pessoa.HorarioID > 1 Then
                     ' ********************************************************************
                     ' ************* Envio de digitais para os equipamentos que permitem acesso *********
                     ' ************* Pessoa E/S Flex *******************************

@@ -82,7 +82,7 @@ Public Class frmREL_LISTA_CHAMADA
                 If dayCount < 24 Then
                     ' Keeps the first five characters of the current culture's date text, which is
                     ' "dd/MM" under a dd/MM/yyyy culture.
-                    nRelatorio.Dictionary.Variables("data" & dayCount).Value = CDate(dataInicio).ToString.Substring(0, 5)
+                    nRelatorio.Dictionary.Variables("data" & dayCount).Value = dataInicio.ToString.Substring(0, 5)
                     dataInicio = dataInicio.AddDays(1)
                 Else
                     MsgBox(DLLSessao.TraduzPalavra("O limite de dias do relatório foi excedido, portando, alguns dias foram omitidos", False, False), MsgBoxStyle.Exclamation)
