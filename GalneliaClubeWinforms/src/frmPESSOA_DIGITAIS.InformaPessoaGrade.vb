@@ -266,9 +266,7 @@ Partial Public Class frmPESSOA_DIGITAIS
             Next
         End With
 
-        Dim grade As DataGridView
-        grade = Me.dgvGRADE
-        With grade
+        With Me.dgvGRADE
 
             ' Clearing before rebinding regenerates the columns in query order. Indexes 0 to 10
             ' follow the SELECT list and 11 to 14 the four added columns, so reordering either one
