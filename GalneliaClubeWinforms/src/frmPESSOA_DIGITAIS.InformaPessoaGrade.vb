@@ -124,18 +124,18 @@ Partial Public Class frmPESSOA_DIGITAIS
         EncheComboBiometria(False)
 
         ' With exactly one reader type it is selected automatically. The master option is allowed
-        ' only for types 0, 4 and -1, and is otherwise cleared and disabled.
+        ' only for fingerprint, iris or no type (-1), and is otherwise cleared and disabled.
         If tipos_scanner.Length = 1 Then
             tipo_biometria_selecionada = tipos_scanner(0)
-            If tipo_biometria_selecionada = 0 Or tipo_biometria_selecionada = 4 Or tipo_biometria_selecionada = -1 Then
+            If tipo_biometria_selecionada = TiposBiometrias.FingerPrint Or tipo_biometria_selecionada = TiposBiometrias.Iris Or tipo_biometria_selecionada = -1 Then
                 chkMASTER.Enabled = True
             Else
                 chkMASTER.Checked = False
                 chkMASTER.Enabled = False
             End If
 
-            ' Type 7 also disables btnCOM_ABRIR.
-            If (tipo_biometria_selecionada = 7) Then
+            ' The Galnelia reader also disables btnCOM_ABRIR.
+            If (tipo_biometria_selecionada = TiposBiometrias.Galnelia) Then
                 btnCOM_ABRIR.Enabled = False
             End If
         End If

@@ -319,7 +319,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         Dim usarBioIT As Boolean
 
         If Not EsconderNaoInformado Then
-            dtTiposBiometria.Rows.Add(CType(-1, TiposBiometrias), "Não Informado")
+            dtTiposBiometria.Rows.Add(TiposBiometrias.NaoInformado, "Não Informado")
             cboTIPO_BIOMETRIA.Enabled = True
         Else
             cboTIPO_BIOMETRIA.Enabled = False
@@ -327,59 +327,59 @@ Partial Public Class frmPESSOA_DIGITAIS
 
         ' A brand is listed only if tipos_scanner contains its number; both tables get the same
         ' row.
-        If Array.IndexOf(tipos_scanner, CType(0, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(0, TiposBiometrias), "Henry 7x")
-            dtTiposBiometria_Outher.Rows.Add(CType(0, TiposBiometrias), "Henry 7x")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Henry7x)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Henry7x, "Henry 7x")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Henry7x, "Henry 7x")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(1, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(1, TiposBiometrias), "Topdata")
-            dtTiposBiometria_Outher.Rows.Add(CType(1, TiposBiometrias), "Topdata")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Topdata)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Topdata, "Topdata")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Topdata, "Topdata")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(2, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(2, TiposBiometrias), "Handkey")
-            dtTiposBiometria_Outher.Rows.Add(CType(2, TiposBiometrias), "Handkey")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.HandKey)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.HandKey, "Handkey")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.HandKey, "Handkey")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(3, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(3, TiposBiometrias), "Digicon/Sagem")
-            dtTiposBiometria_Outher.Rows.Add(CType(3, TiposBiometrias), "Digicon/Sagem")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Digicon_Sagem)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Digicon_Sagem, "Digicon/Sagem")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Digicon_Sagem, "Digicon/Sagem")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(4, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(4, TiposBiometrias), "Tecnibra")
-            dtTiposBiometria_Outher.Rows.Add(CType(4, TiposBiometrias), "Tecnibra")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Tecnibra)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Tecnibra, "Tecnibra")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Tecnibra, "Tecnibra")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(5, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(5, TiposBiometrias), "Trix XTM")
-            dtTiposBiometria_Outher.Rows.Add(CType(5, TiposBiometrias), "Trix XTM")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.TrixTXM)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.TrixTXM, "Trix XTM")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.TrixTXM, "Trix XTM")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(6, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(6, TiposBiometrias), "Primme / Argos")
-            dtTiposBiometria_Outher.Rows.Add(CType(6, TiposBiometrias), "Primme / Argos")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Primme)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Primme, "Primme / Argos")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Primme, "Primme / Argos")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(7, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(7, TiposBiometrias), "Galnelia")
-            dtTiposBiometria_Outher.Rows.Add(CType(7, TiposBiometrias), "Galnelia")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Galnelia)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Galnelia, "Galnelia")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Galnelia, "Galnelia")
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(8, Short)) > -1 Then
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Anviz)) > -1 Then
             nome = "Anviz"
             Boolean.TryParse(DLLSessao.LerConfig("USAR_BIOIT"), usarBioIT)
             ' Only the label changes to BioIT; the stored id stays 8.
             If usarBioIT Then nome = "BioIT"
 
-            dtTiposBiometria.Rows.Add(CType(8, TiposBiometrias), nome)
-            dtTiposBiometria_Outher.Rows.Add(CType(8, TiposBiometrias), nome)
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Anviz, nome)
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Anviz, nome)
         End If
 
-        If Array.IndexOf(tipos_scanner, CType(10, Short)) > -1 Then
-            dtTiposBiometria.Rows.Add(CType(10, TiposBiometrias), "Virdi")
-            dtTiposBiometria_Outher.Rows.Add(CType(10, TiposBiometrias), "Virdi")
+        If Array.IndexOf(tipos_scanner, CShort(TiposBiometrias.Virdi)) > -1 Then
+            dtTiposBiometria.Rows.Add(TiposBiometrias.Virdi, "Virdi")
+            dtTiposBiometria_Outher.Rows.Add(TiposBiometrias.Virdi, "Virdi")
         End If
 
         cboTIPO_BIOMETRIA.DisplayMember = "texto"
