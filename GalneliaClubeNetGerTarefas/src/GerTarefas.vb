@@ -168,8 +168,7 @@ Public Class GerTarefas
             If Not thrINTEGRACAO_EXTERNA Is Nothing Then thrINTEGRACAO_EXTERNA.Join()
             thrINTEGRACAO_EXTERNA = Nothing
             If Not IsNothing(DLLSessao) Then
-                Dim stuUsuario As Usuarios.stuUSUARIOS = DLLSessao.DadosUsuario
-                If stuUsuario.ID <> 0 Then
+                If DLLSessao.DadosUsuario.ID <> 0 Then
                     DLLSessao.FazerLogout()
                 End If
                 DLLSessao = Nothing

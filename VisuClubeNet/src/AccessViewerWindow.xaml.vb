@@ -197,8 +197,7 @@ Partial Public Class AccessViewerWindow
         End If
 
         If System.IO.File.Exists(DLLSessao.CaminhoApp & "jcm.lgt") Then
-            Dim bi As New System.Windows.Media.Imaging.BitmapImage(New System.Uri(DLLSessao.CaminhoApp & "jcm.lgt"))
-            imgICONE.Source = bi
+            imgICONE.Source = New System.Windows.Media.Imaging.BitmapImage(New System.Uri(DLLSessao.CaminhoApp & "jcm.lgt"))
         ElseIf DLLSessao.Idioma <> Idiomas.pt_BR Then
             imgICONE.Source = ConverterBitmapEmBitmapImage(BuscarCuboSistemaTraduzido(DLLSessao))
 
