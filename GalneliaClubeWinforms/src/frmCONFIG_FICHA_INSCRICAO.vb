@@ -1,4 +1,4 @@
-''' <summary>The registration form's RTF template, kept in configs under FichaInscricaoRTF (FORMS.md rule 3).</summary>
+''' <summary>The registration form's RTF template, kept in configs under FichaInscricaoRTF.</summary>
 Public Class frmCONFIG_FICHA_INSCRICAO
     Inherits frmTABELA
 

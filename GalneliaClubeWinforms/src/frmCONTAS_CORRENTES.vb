@@ -1,4 +1,4 @@
-''' <summary>Register of table contas_correntes (FORMS.md rule 3).</summary>
+''' <summary>Register of table contas_correntes.</summary>
 Public Class frmCONTAS_CORRENTES
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table contas_pagar (FORMS.md rule 3).</summary>
+''' <summary>Register of table contas_pagar.</summary>
 Public Class frmCONTAS_PAGAR
     Inherits frmTABELA
 

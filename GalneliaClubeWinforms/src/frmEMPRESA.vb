@@ -1,4 +1,4 @@
-''' <summary>Register of table empresas (FORMS.md rule 3).</summary>
+''' <summary>Register of table empresas.</summary>
 Public Class frmEMPRESA
     Inherits frmTABELA
 

@@ -1,7 +1,7 @@
 Imports Galnelia.Comum
 
 ''' <summary>
-''' The offline jobs of the devices the user checks, through ComunicacaoOffline (FORMS.md rule 2):
+''' The offline jobs of the devices the user checks, through ComunicacaoOffline:
 ''' send date and time, send people, receive records, receive and send fingerprints; what each
 ''' device did is written in the box below. The two options of the people list are the ones the
 ''' scheduled communication reads (EnviarReceber_*).

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The equipment register (table equipamentos, FORMS.md rule 2), without the settings text and the
+''' The equipment register (table equipamentos), without the settings text and the
 ''' communication mark, which only the devices' jobs write. Configurações opens the settings screen
 ''' of the chosen equipment's model: frmCONFIG_DIGICON_MCANET for the Digicon mcaNet models,
 ''' frmCONFIG_PRIMMEACESSO for the Primme.

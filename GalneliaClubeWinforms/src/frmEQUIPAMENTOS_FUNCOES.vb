@@ -1,4 +1,4 @@
-''' <summary>Register of table equipamentos_funcoes (FORMS.md rule 3).</summary>
+''' <summary>Register of table equipamentos_funcoes.</summary>
 Public Class frmEQUIPAMENTOS_FUNCOES
     Inherits frmTABELA
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The generic file-based equipment models (table equipamentos_modelos, FORMS.md rule 1): the programs that
+''' The generic file-based equipment models (table equipamentos_modelos): the programs that
 ''' configure a model and collect its punch file, and the positions of the fields in that file
 ''' (ComunicacaoOffline reads them for an equipment whose tipo is the model's id). Opened from the special settings.
 ''' </summary>

@@ -1,4 +1,4 @@
-''' <summary>Register of table equipamentos_especiais (FORMS.md rule 3).</summary>
+''' <summary>Register of table equipamentos_especiais.</summary>
 Public Class frmEQUIP_ESP
     Inherits frmTABELA
 

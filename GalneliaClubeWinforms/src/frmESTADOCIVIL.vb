@@ -1,4 +1,4 @@
-''' <summary>Register of table estado_civil (FORMS.md rule 3).</summary>
+''' <summary>Register of table estado_civil.</summary>
 Public Class frmESTADOCIVIL
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table feriados (FORMS.md rule 3).</summary>
+''' <summary>Register of table feriados.</summary>
 Public Class frmFERIADO
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table filtro1 (FORMS.md rule 3), titled with its configured name.</summary>
+''' <summary>Register of table filtro1, titled with its configured name.</summary>
 Public Class frmFILTRO1
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table grau_parentesco (FORMS.md rule 3).</summary>
+''' <summary>Register of table grau_parentesco.</summary>
 Public Class frmGRAU_PARENTESCO
     Inherits frmTABELA
 

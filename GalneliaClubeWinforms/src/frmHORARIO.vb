@@ -1,4 +1,4 @@
-''' <summary>Register of table horarios without the reserved pseudo-schedules 1 and 2 (FORMS.md rule 3).</summary>
+''' <summary>Register of table horarios without the reserved pseudo-schedules 1 and 2.</summary>
 Public Class frmHORARIO
     Inherits frmTABELA
 

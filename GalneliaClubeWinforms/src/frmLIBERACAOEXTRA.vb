@@ -1,4 +1,4 @@
-''' <summary>Register of table liberacoes_extras (FORMS.md rule 3).</summary>
+''' <summary>Register of table liberacoes_extras.</summary>
 Public Class frmLIBERACAOEXTRA
     Inherits frmTABELA
 

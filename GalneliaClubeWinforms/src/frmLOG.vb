@@ -1,4 +1,4 @@
-''' <summary>Register of table logs (FORMS.md rule 3).</summary>
+''' <summary>Register of table logs.</summary>
 Public Class frmLOG
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table mensagens_especificas (FORMS.md rule 3).</summary>
+''' <summary>Register of table mensagens_especificas.</summary>
 Public Class frmMENSAGENS_ESPECIFICAS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>The menus barred to each user, by the menu's Name (table usuarios_restricoes_menus; FORMS.md rule 3).</summary>
+''' <summary>The menus barred to each user, by the menu's Name (table usuarios_restricoes_menus).</summary>
 Public Class frmMENUS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table numeros_especiais (FORMS.md rule 3).</summary>
+''' <summary>Register of table numeros_especiais.</summary>
 Public Class frmNUMEROSESPECIAIS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table perguntas_adicionais (FORMS.md rule 3).</summary>
+''' <summary>Register of table perguntas_adicionais.</summary>
 Public Class frmPERGUNTASADICIONAIS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table processos (FORMS.md rule 3).</summary>
+''' <summary>Register of table processos.</summary>
 Public Class frmPROCESSOS
     Inherits frmTABELA
 

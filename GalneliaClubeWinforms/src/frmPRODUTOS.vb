@@ -1,4 +1,4 @@
-''' <summary>Register of table produtos (FORMS.md rule 3).</summary>
+''' <summary>Register of table produtos.</summary>
 Public Class frmPRODUTOS
     Inherits frmTABELA
 

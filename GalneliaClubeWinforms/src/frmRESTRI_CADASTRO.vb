@@ -1,4 +1,4 @@
-''' <summary>What each user may not do on the register screens (table usuarios_restricoes_cadastros; FORMS.md rule 3).</summary>
+''' <summary>What each user may not do on the register screens (table usuarios_restricoes_cadastros).</summary>
 Public Class frmRESTRI_CADASTRO
     Inherits frmTABELA
 

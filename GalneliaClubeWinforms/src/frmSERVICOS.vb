@@ -1,4 +1,4 @@
-''' <summary>Register of table servicos (FORMS.md rule 3).</summary>
+''' <summary>Register of table servicos.</summary>
 Public Class frmSERVICOS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Whether the task service checks for updates (config HabilitaAtAuto; FORMS.md rule 3).</summary>
+''' <summary>Whether the task service checks for updates (config HabilitaAtAuto).</summary>
 Public Class frmSO_AT_AUTOMATICAS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>The remote backup settings the task service reads (configs HabilitaBacRemoto, BacRemoto*; FORMS.md rule 3).</summary>
+''' <summary>The remote backup settings the task service reads (configs HabilitaBacRemoto, BacRemoto*).</summary>
 Public Class frmSO_BACKUP_REMOTO
     Inherits frmTABELA
 

@@ -2,7 +2,7 @@ Imports System.ServiceModel
 Imports Galnelia.Comum
 
 ''' <summary>
-''' The devices' state (FORMS.md rule 2): whether the online server runs, and for each device the
+''' The devices' state: whether the online server runs, and for each device the
 ''' user may see whether it is online in the register, connected to the server (as the server
 ''' reports it), reached through the server (ComunicacaoOffline.ComunicarPeloServidor) and held by
 ''' an offline job (the mark ComunicacaoOffline keeps, with its time).

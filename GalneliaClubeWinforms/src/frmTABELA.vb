@@ -1,7 +1,7 @@
 Imports System.Data.Common
 
 ''' <summary>
-''' The screen of a register kept in one table (FORMS.md rule 3): its rows in a grid, where the
+''' The screen of a register kept in one table: its rows in a grid, where the
 ''' user adds, changes and deletes rows; Salvar writes them with parameterised commands
 ''' (IDBConnection.RetornaAdaptador) and reads the table again. Each register names its table
 ''' (or its SELECT of one table) and its title.

@@ -1,4 +1,4 @@
-''' <summary>Register of table fotos_cadastro (FORMS.md rule 3).</summary>
+''' <summary>Register of table fotos_cadastro.</summary>
 Public Class frmTIPOSFOTOS
     Inherits frmTABELA
 

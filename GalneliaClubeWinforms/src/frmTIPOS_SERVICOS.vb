@@ -1,4 +1,4 @@
-''' <summary>Register of table tipos_servicos (FORMS.md rule 3).</summary>
+''' <summary>Register of table tipos_servicos.</summary>
 Public Class frmTIPOS_SERVICOS
     Inherits frmTABELA
 

@@ -1,4 +1,4 @@
-''' <summary>Register of table turmas (FORMS.md rule 3).</summary>
+''' <summary>Register of table turmas.</summary>
 Public Class frmTURMA
     Inherits frmTABELA
 

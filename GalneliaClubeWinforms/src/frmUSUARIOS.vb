@@ -1,4 +1,4 @@
-''' <summary>Register of table usuarios (FORMS.md rule 3): a password typed in the grid is stored as its hash.</summary>
+''' <summary>Register of table usuarios: a password typed in the grid is stored as its hash.</summary>
 Public Class frmUSUARIOS
     Inherits frmTABELA
 

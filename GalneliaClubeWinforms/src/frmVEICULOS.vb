@@ -1,4 +1,4 @@
-''' <summary>Register of table veiculos (FORMS.md rule 3).</summary>
+''' <summary>Register of table veiculos.</summary>
 Public Class frmVEICULOS
     Inherits frmTABELA
 
