@@ -65,7 +65,7 @@ Partial Public Class ComunicacaoOffline
             ' directly, and every other brand or type does nothing.
             Select Case listaequip.RetornaMarca(STUdados.Tipo, False, True).ToUpper
                 Case "DIGICON"
-                    If STUdados.Tipo = 22 OrElse STUdados.Tipo = 24 Then
+                    If STUdados.Tipo = TipoEquipamento.mcaNet OrElse STUdados.Tipo = TipoEquipamento.mcaNetIDF Then
                         ' The instance shared with online communication is used when set.
                         ' Otherwise the private driver is created once and reused on later calls.
                         If objMCANET_ONLINE IsNot Nothing Then

@@ -73,7 +73,7 @@ Partial Public Class ComunicacaoOffline
 
                 Case "HENRY"
 
-                    If Equipamento.Tipo = 17 Then
+                    If Equipamento.Tipo = TipoHenry.HenryPrimme Then
                         Me.CriarInstanciaHenryPrimme()
                         Retorno = objPRIMME.RecebeDigitais(Equipamento, Lista)
 
@@ -138,12 +138,12 @@ Partial Public Class ComunicacaoOffline
                     objIHM = Nothing
 
                 Case "TRIX"
-                    If Equipamento.Tipo = 11 Then
+                    If Equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIX Then
                         objTRIX = New Comum.TrixXTM(minhaSESSAO)
                         Retorno = objTRIX.RecebeDigitais(Equipamento, Lista)
                         objTRIX = Nothing
 
-                    ElseIf Equipamento.Tipo = 21 Then
+                    ElseIf Equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIXZK Then
                         ' The TrixZK, Control ID and Anviz instances are created once and kept in
                         ' their fields for later calls.
                         If Me.objTRIXZK Is Nothing Then Me.objTRIXZK = New Comum.TrixZK(minhaSESSAO)
@@ -279,7 +279,7 @@ Partial Public Class ComunicacaoOffline
                     Select Case ListaEquipamento.RetornaMarca(Equipamento.Tipo, False, True).ToUpper
 
                         Case "HENRY"
-                            If Equipamento.Tipo = 17 Then
+                            If Equipamento.Tipo = TipoHenry.HenryPrimme Then
                                 Me.CriarInstanciaHenryPrimme()
                                 Retorno = objPRIMME.EnviaDigitais(Equipamento, LISTA_ENVIO)
 
@@ -324,11 +324,11 @@ Partial Public Class ComunicacaoOffline
                         Case "DIGICON"
                             ' Type 8 uses SecMCANet, and types 22 and 24 use DigiconMcaNet. Any
                             ' other Digicon type sends nothing and reports no error.
-                            If Equipamento.Tipo = 8 Then
+                            If Equipamento.Tipo = enumTIPO_EQUIPAMENTO.MCALAN Then
                                 objSECMCANET = New Comum.SecMCANet(minhaSESSAO)
                                 Retorno = objSECMCANET.EnviaDigitais(Equipamento, LISTA_ENVIO)
                                 objSECMCANET = Nothing
-                            ElseIf Equipamento.Tipo = 22 OrElse Equipamento.Tipo = 24 Then
+                            ElseIf Equipamento.Tipo = TipoEquipamento.mcaNet OrElse Equipamento.Tipo = TipoEquipamento.mcaNetIDF Then
 
                                 'Recria o objeto se esta conectando online
                                 If Not Me.objMCANET_ONLINE Is Nothing Then
@@ -352,12 +352,12 @@ Partial Public Class ComunicacaoOffline
                             objIHM = Nothing
 
                         Case "TRIX"
-                            If Equipamento.Tipo = 11 Then
+                            If Equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIX Then
                                 objTRIX = New Comum.TrixXTM(minhaSESSAO)
                                 Retorno = objTRIX.EnviaDigitais(Equipamento, LISTA_ENVIO)
                                 objTRIX = Nothing
 
-                            ElseIf Equipamento.Tipo = 21 Then
+                            ElseIf Equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIXZK Then
                                 If Me.objTRIXZK Is Nothing Then Me.objTRIXZK = New Comum.TrixZK(minhaSESSAO)
                                 Retorno = objTRIXZK.EnviaDigitais(Equipamento, LISTA_ENVIO)
 

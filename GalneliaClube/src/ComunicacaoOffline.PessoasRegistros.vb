@@ -67,7 +67,7 @@ Partial Public Class ComunicacaoOffline
             Select Case objListaEquip.RetornaMarca(stuEquip.Tipo, False, True).ToUpper
                 Case "HENRY"
 
-                    If stuEquip.Tipo = 17 Then
+                    If stuEquip.Tipo = TipoHenry.HenryPrimme Then
                         CriarInstanciaHenryPrimme()
 
                         mRet = objPRIMME.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados, False)
@@ -103,10 +103,10 @@ Partial Public Class ComunicacaoOffline
                 Case "MODELO"
                     mRet = EnviaDadosModelo(stuEquip, SomenteSemDigital, IgnorarBloqueados)
                 Case "TRIX"
-                    If stuEquip.Tipo = 11 Then
+                    If stuEquip.Tipo = enumTIPO_EQUIPAMENTO.TRIX Then
                         objTRIX = New TrixXTM(minhaSESSAO)
                         mRet = objTRIX.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados)
-                    ElseIf stuEquip.Tipo = 21 Then
+                    ElseIf stuEquip.Tipo = enumTIPO_EQUIPAMENTO.TRIXZK Then
                         objTRIXZK = New TrixZK(minhaSESSAO)
                         mRet = objTRIXZK.EnviarPessoas(stuEquip, SomenteSemDigital, IgnorarBloqueados)
                     End If
@@ -118,11 +118,11 @@ Partial Public Class ComunicacaoOffline
                     mRet = objMAXTEL.EnviaPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados)
                     objMAXTEL = Nothing
                 Case "DIGICON"
-                    If stuEquip.Tipo = 8 Then
+                    If stuEquip.Tipo = enumTIPO_EQUIPAMENTO.MCALAN Then
                         objSECMCANET = New SecMCANet(minhaSESSAO)
                         mRet = objSECMCANET.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados)
                         objSECMCANET = Nothing
-                    ElseIf (stuEquip.Tipo = 22 Or stuEquip.Tipo = 24) Then
+                    ElseIf (stuEquip.Tipo = TipoEquipamento.mcaNet Or stuEquip.Tipo = TipoEquipamento.mcaNetIDF) Then
                         If Not objMCANET_ONLINE Is Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else
@@ -242,7 +242,7 @@ Partial Public Class ComunicacaoOffline
         Else
             Select Case objListaEquip.RetornaMarca(stuEquip.Tipo, False, True).ToUpper
                 Case "HENRY"
-                    If stuEquip.Tipo = 13 Then
+                    If stuEquip.Tipo = enumTIPO_EQUIPAMENTO.SF Then
                         objSF = New HenrySF(minhaSESSAO)
                         mRet = objSF.RecebeRegistrosOffline(stuEquip, False)
 
@@ -254,7 +254,7 @@ Partial Public Class ComunicacaoOffline
 
                         objSF = Nothing
 
-                    ElseIf stuEquip.Tipo = 17 Then
+                    ElseIf stuEquip.Tipo = TipoHenry.HenryPrimme Then
                         CriarInstanciaHenryPrimme()
                         mRet = objPRIMME.RecebeRegistrosOffline(stuEquip, False)
 
@@ -342,7 +342,7 @@ Partial Public Class ComunicacaoOffline
                 Case "MODELO"
                     mRet = RecebeDadosCadModelos(stuEquip, dtREJEITADOS)
                 Case "TRIX"
-                    If stuEquip.Tipo = 11 Then
+                    If stuEquip.Tipo = enumTIPO_EQUIPAMENTO.TRIX Then
                         objTRIX = New TrixXTM(minhaSESSAO)
                         mRet = objTRIX.RecebeRegistrosOffline(stuEquip, False)
 
@@ -352,7 +352,7 @@ Partial Public Class ComunicacaoOffline
 
                             objTRIX.ApagaListaDadosOffline()
                         End If
-                    ElseIf stuEquip.Tipo = 21 Then
+                    ElseIf stuEquip.Tipo = enumTIPO_EQUIPAMENTO.TRIXZK Then
                         objTRIXZK = New TrixZK(minhaSESSAO)
                         mRet = objTRIXZK.RecebeRegistrosOffline(stuEquip, False)
 
@@ -397,7 +397,7 @@ Partial Public Class ComunicacaoOffline
 
                     objMAXTEL = Nothing
                 Case "DIGICON"
-                    If stuEquip.Tipo = 8 Then
+                    If stuEquip.Tipo = enumTIPO_EQUIPAMENTO.MCALAN Then
                         objSECMCANET = New SecMCANet(minhaSESSAO)
                         mRet = objSECMCANET.RecebeRegistrosOffline(stuEquip, False)
 
@@ -407,7 +407,7 @@ Partial Public Class ComunicacaoOffline
                         objSECMCANET.ApagaListaDadosOffline()
 
                         objSECMCANET = Nothing
-                    ElseIf (stuEquip.Tipo = 22 Or stuEquip.Tipo = 24) Then
+                    ElseIf (stuEquip.Tipo = TipoEquipamento.mcaNet Or stuEquip.Tipo = TipoEquipamento.mcaNetIDF) Then
                         If Not objMCANET_ONLINE Is Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else

@@ -331,7 +331,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
 
             If Marca = "HENRY" Then
 
-                If DadosEquip.Tipo = 17 Then
+                If DadosEquip.Tipo = TipoHenry.HenryPrimme Then
                     objPRIMME = New HenryPrimmeAcesso(minhaSESSAO)
                     resp = objPRIMME.EnviaConfiguracoes(DadosEquip)
                     objPRIMME = Nothing
@@ -353,11 +353,11 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
                 resp = objTOPDATA.EnviaConfiguracoes(DadosEquip)
                 objTOPDATA = Nothing
             ElseIf Marca = "DIGICON" Then
-                If DadosEquip.Tipo = 8 Then
+                If DadosEquip.Tipo = enumTIPO_EQUIPAMENTO.MCALAN Then
                     objSECMCANET = New SecMCANet(minhaSESSAO)
                     resp = objSECMCANET.EnviaConfiguracoes(DadosEquip)
                     objSECMCANET = Nothing
-                ElseIf DadosEquip.Tipo = 22 OrElse DadosEquip.Tipo = 24 Then
+                ElseIf DadosEquip.Tipo = TipoEquipamento.mcaNet OrElse DadosEquip.Tipo = TipoEquipamento.mcaNetIDF Then
                     ' An existing online MCANet instance is reused. Only objMCANET is cleared
                     ' afterwards, so objMCANET_ONLINE keeps its instance.
                     If objMCANET_ONLINE IsNot Nothing Then
@@ -457,7 +457,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
 
         If Marca = "HENRY" Then
 
-            If DadosEquip.Tipo = 17 Then
+            If DadosEquip.Tipo = TipoHenry.HenryPrimme Then
                 objPRIMME = New HenryPrimmeAcesso(minhaSESSAO)
                 resp = objPRIMME.RecebeConfiguracoes(DadosEquip)
                 objPRIMME = Nothing

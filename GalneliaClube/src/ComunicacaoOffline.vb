@@ -110,7 +110,7 @@ Partial Public Class ComunicacaoOffline
                         objSF = New Galnelia.Comum.HenrySF(minhaSESSAO)
                         objRESPOSTA_OFFLINE = objSF.EnviaDataHora(stuEquip)
                         objSF = Nothing
-                    ElseIf stuEquip.Tipo = 17 Then
+                    ElseIf stuEquip.Tipo = TipoHenry.HenryPrimme Then
                         CriarInstanciaHenryPrimme()
                         objRESPOSTA_OFFLINE = objPRIMME.EnviaDataHora(stuEquip)
                         If objPRIMME_ONLINE IsNot Nothing Then
@@ -143,7 +143,7 @@ Partial Public Class ComunicacaoOffline
                         objSECMCANET = New Galnelia.Comum.SecMCANet(minhaSESSAO)
                         objRESPOSTA_OFFLINE = objSECMCANET.EnviaDataHora(stuEquip)
                         objSECMCANET = Nothing
-                    ElseIf stuEquip.Tipo = 22 OrElse stuEquip.Tipo = 24 Then
+                    ElseIf stuEquip.Tipo = TipoEquipamento.mcaNet OrElse stuEquip.Tipo = TipoEquipamento.mcaNetIDF Then
                         If objMCANET_ONLINE IsNot Nothing Then
                             objMCANET = objMCANET_ONLINE
                         Else

@@ -179,7 +179,7 @@ Partial Public Class ComunicacaoOnline
                         Case "HENRY"
                             ' Relies on arrCONFIGS(i) belonging to lstEQUIPAMENTOS(i).
                             If arrCONFIGS(i).Conectado Then
-                                If lstEQUIPAMENTOS(i).Tipo = 17 Then
+                                If lstEQUIPAMENTOS(i).Tipo = TipoHenry.HenryPrimme Then
 
                                     ' Type 17 goes through the Primme list. Other Henry types
                                     ' need VersaoEpron 7 to release here, and any other
@@ -270,7 +270,7 @@ Partial Public Class ComunicacaoOnline
 
                             ' Only Digicon types 22 and 24 release here. Other Digicon types
                             ' return False.
-                            If lstEQUIPAMENTOS(i).Tipo = 22 OrElse lstEQUIPAMENTOS(i).Tipo = 24 Then
+                            If lstEQUIPAMENTOS(i).Tipo = TipoEquipamento.mcaNet OrElse lstEQUIPAMENTOS(i).Tipo = TipoEquipamento.mcaNetIDF Then
                                 ' Success means the answer carried no communication error.
                                 Acionou = Not objMCANET.LiberarAcesso(lstEQUIPAMENTOS(i)).ErroComunicacao
                             End If
@@ -381,7 +381,7 @@ Partial Public Class ComunicacaoOnline
                     If marcaequip = "Henry" And Not equipamento.Tipo = 10 Then
 
                         'Não é primme
-                        If equipamento.Tipo <> 17 Then
+                        If equipamento.Tipo <> TipoHenry.HenryPrimme Then
 
                             'Checa se eh Paradigma
                             If equipamento.VersaoEpron = 7 Then
@@ -463,7 +463,7 @@ Partial Public Class ComunicacaoOnline
 
                     ElseIf marcaequip.ToUpper() = "DIGICON" Then
 
-                        If equipamento.Tipo = 8 Then
+                        If equipamento.Tipo = enumTIPO_EQUIPAMENTO.MCALAN Then
 
                             For imcn As Int32 = 0 To objSECMCANET.Count - 1
                                 If objSECMCANET(imcn).EquipamentoID = equipamento.ID Then
@@ -481,7 +481,7 @@ Partial Public Class ComunicacaoOnline
                         ' The MCANet handler is stopped only on a full stop. A single-device
                         ' stop of type 22 or 24 does nothing and leaves its Conectado flag
                         ' unchanged.
-                        If equipamento.Tipo = 22 OrElse equipamento.Tipo = 24 Then
+                        If equipamento.Tipo = TipoEquipamento.mcaNet OrElse equipamento.Tipo = TipoEquipamento.mcaNetIDF Then
                             If IDEquipamento = 0 Then
                                 objMCANET.FinalizarOnline()
                             End If
@@ -504,13 +504,13 @@ Partial Public Class ComunicacaoOnline
                         arrCONFIGS(cont).Conectado = False
                         arrCONFIGS(cont).TentouConectar = False
 
-                        If equipamento.Tipo = 11 Then 'TRIX XTM
+                        If equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIX Then 'TRIX XTM
                             If IDEquipamento = 0 Then
                                 objTRIX.FinalizarOnline()
                             Else
                                 objTRIX.FinalizarOnline(IDEquipamento)
                             End If
-                        ElseIf equipamento.Tipo = 21 OrElse equipamento.Tipo = 26 Then
+                        ElseIf equipamento.Tipo = enumTIPO_EQUIPAMENTO.TRIXZK OrElse equipamento.Tipo = 26 Then
                             ' Disconnects every TrixZK device in the list, not only the
                             ' requested one.
                             For itrxzk As Int32 = 0 To objTRIXZK.Count - 1

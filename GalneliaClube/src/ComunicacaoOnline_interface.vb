@@ -41,7 +41,7 @@ Partial Public Class ComunicacaoOnline
                 Select Case objLISTAEQUIPAMENTOS.RetornaMarca(lstEQUIPAMENTOS(N).Tipo, False, False).ToUpper
                     Case "HENRY"
                         If arrCONFIGS(N).Conectado Then
-                            If lstEQUIPAMENTOS(N).Tipo = 17 Then
+                            If lstEQUIPAMENTOS(N).Tipo = TipoHenry.HenryPrimme Then
                                 ' Type 17 devices are found in objPRIMME by ID. If none matches,
                                 ' sessaoOK stays False.
                                 For i As Integer = 0 To objPRIMME.Count - 1
@@ -84,7 +84,7 @@ Partial Public Class ComunicacaoOnline
                         sessaoOK = objTRIX.LiberarAcesso(cfgEQUIP, TrixXTM.TipoLiberacao.AcessoLiberado)
                     Case "DIGICON"
                         ' Only types 22 and 24 are handled; any other Digicon type returns False.
-                        If lstEQUIPAMENTOS(N).Tipo = 22 OrElse lstEQUIPAMENTOS(N).Tipo = 24 Then
+                        If lstEQUIPAMENTOS(N).Tipo = TipoEquipamento.mcaNet OrElse lstEQUIPAMENTOS(N).Tipo = TipoEquipamento.mcaNetIDF Then
                             sessaoOK = Not objMCANET.LiberarAcessoContinuo(lstEQUIPAMENTOS(N)).ErroComunicacao
                         End If
 
@@ -137,7 +137,7 @@ Partial Public Class ComunicacaoOnline
                 Select Case objLISTAEQUIPAMENTOS.RetornaMarca(lstEQUIPAMENTOS(N).Tipo, False, False).ToUpper
                     Case "HENRY"
                         If arrCONFIGS(N).Conectado Then
-                            If lstEQUIPAMENTOS(N).Tipo = 17 Then
+                            If lstEQUIPAMENTOS(N).Tipo = TipoHenry.HenryPrimme Then
                                 For i As Integer = 0 To objPRIMME.Count - 1
                                     If objPRIMME(i).DadosEquipamentoOnline.ID = lstEQUIPAMENTOS(N).ID Then
                                         sessaoOK = objPRIMME(i).CancelarLiberacaoCatracaContinuo()
@@ -172,7 +172,7 @@ Partial Public Class ComunicacaoOnline
                         objEquipamentos.LocalizarEquipamento(IDEquipamento, cfgEQUIP)
                         sessaoOK = objTRIX.LiberarAcesso(cfgEQUIP, TrixXTM.TipoLiberacao.FimAcessoLiberado)
                     Case "DIGICON"
-                        If lstEQUIPAMENTOS(N).Tipo = 22 OrElse lstEQUIPAMENTOS(N).Tipo = 24 Then
+                        If lstEQUIPAMENTOS(N).Tipo = TipoEquipamento.mcaNet OrElse lstEQUIPAMENTOS(N).Tipo = TipoEquipamento.mcaNetIDF Then
                             sessaoOK = Not objMCANET.CancelarAcessoContinuo(lstEQUIPAMENTOS(N)).ErroComunicacao
                         End If
                 End Select
