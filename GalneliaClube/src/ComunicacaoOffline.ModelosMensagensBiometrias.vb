@@ -417,7 +417,7 @@ FimProc:
 
         If IgnorarBloqueados Then
             strLINHA.Append(" AND estado <> ")
-            strLINHA.Append(1)
+            strLINHA.Append(CInt(TipoEstadoPessoa.Bloqueado))
         End If
 
         ' The numeric cast sorts identifiers by value rather than as text.
@@ -438,7 +438,7 @@ FimProc:
             ' State 0 follows the schedule rules, 2 always gets 999, and any other state gets
             ' 998.
             Select Case CType(dtFUN.Rows(intX)("estado"), Byte)
-                Case 0 'Estado normal
+                Case TipoEstadoPessoa.Ativo 'Estado normal
                     ' A schedule id of 1 means the schedule comes from the person's level on
                     ' this equipment. No level row gives 998. A level whose schedule is also 1
                     ' gives 999.
@@ -458,7 +458,7 @@ FimProc:
                     Else
                         intY = dtFUN.Rows(intX)("horario_id")
                     End If
-                Case 2 'Liberado
+                Case TipoEstadoPessoa.Livre 'Liberado
                     intY = 999
                 Case Else
                     intY = 998

@@ -326,9 +326,9 @@ Partial Public Class ComunicacaoOnline
          strSQL.Append("from pessoas_digitais d ")
          strSQL.Append("left join pessoas p on d.pessoa_id = p.id ")
          strSQL.Append("where (p.estado IS NULL OR p.estado <> ")
-         strSQL.Append(3)
+         strSQL.Append(CInt(TipoEstadoPessoa.Desligado))
          strSQL.Append(") and d.tipo_biometria = ")
-         strSQL.Append(4)
+         strSQL.Append(CInt(TiposBiometrias.eDIG_TECNIBRA))
 
          ' Loading is incremental by id. When there are no new ids, a change in the total count
          ' means rows were removed. In that case the readers are cleared and everything is
@@ -393,13 +393,13 @@ Partial Public Class ComunicacaoOnline
             .Append(" FROM pessoas_digitais d")
             .Append(" LEFT JOIN pessoas p ON p.id = d.pessoa_id")
             .Append(" WHERE (p.estado IS NULL OR p.estado <> ")
-            .Append(3)
+            .Append(CInt(TipoEstadoPessoa.Desligado))
             .Append(") ")
             ' A null tipo_biometria, 0 or 6 are read as Henry 7x templates.
             .Append(" and (d.tipo_biometria is null or d.tipo_biometria in (")
-            .Append(0)
+            .Append(CInt(TiposBiometrias.eDIG_HENRY7X_32_BITS_SEM_MASTER))
             .Append(", ")
-            .Append(6)
+            .Append(CInt(TiposBiometrias.eDIG_HENRY_HSC))
             .Append(")) ")
          End With
 

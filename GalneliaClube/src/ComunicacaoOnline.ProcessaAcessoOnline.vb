@@ -386,14 +386,14 @@ Partial Public Class ComunicacaoOnline
                 End If
             End If
 
-            If CByte(sqlTabela.Rows(0)("estado")) = 1 Then 'se estiver marcado o estado como bloqueado
+            If CByte(sqlTabela.Rows(0)("estado")) = TipoEstadoPessoa.Bloqueado Then 'se estiver marcado o estado como bloqueado
                 Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado
                 dtMSG_ONLINE.DefaultView.RowFilter = "nome = 'MSG_Pessoa_Bloq'"
                 Retorno.Mensagem = dtMSG_ONLINE.DefaultView(0)("valor").ToString
                 Retorno.TipoAcessoNegado = TipoAcessoNegado.PessoaBloqueada
             End If
 
-            If CByte(sqlTabela.Rows(0)("estado")) = 3 Then 'se for desligado
+            If CByte(sqlTabela.Rows(0)("estado")) = TipoEstadoPessoa.Desligado Then 'se for desligado
                 Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado
                 dtMSG_ONLINE.DefaultView.RowFilter = "nome = 'MSG_Pessoa_Deslig'"
                 Retorno.Mensagem = dtMSG_ONLINE.DefaultView(0)("valor").ToString
@@ -401,7 +401,7 @@ Partial Public Class ComunicacaoOnline
             End If
 
             ' PularTestaHorario only gates the repeated-direction check further down.
-            If CByte(sqlTabela.Rows(0)("estado")) = 2 Then 'se estiver marcado o estado como liberado
+            If CByte(sqlTabela.Rows(0)("estado")) = TipoEstadoPessoa.Livre Then 'se estiver marcado o estado como liberado
                 PularTestaHorario = True
             End If
 
@@ -503,7 +503,7 @@ Partial Public Class ComunicacaoOnline
 
             ' Validity, schedules, routes, classes and the financial check run only for estado 0
             ' and only if nothing has denied yet. So estado 2 (liberado) bypasses all of them.
-            If CByte(sqlTabela.Rows(0)("estado")) = 0 And Not Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado Then
+            If CByte(sqlTabela.Rows(0)("estado")) = TipoEstadoPessoa.Ativo And Not Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado Then
                 If Not IsDBNull(sqlTabela.Rows(0)("validade_data_ini")) Then
                     If CDate(sqlTabela.Rows(0)("validade_data_ini")) > DataHora.Date Then
                         Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado
