@@ -212,9 +212,9 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
                     ' ignorar_registro set to 1 drops entries and 2 drops exits. Null or any other
                     ' value keeps both.
                     If Not IsDBNull(dtEQUIPAMENTO.Rows(0)("ignorar_registro")) Then
-                        If ListaOff(i).TipoRegistro = TiposRegistroAcesso.Saida And CByte(dtEQUIPAMENTO.Rows(0)("ignorar_registro")) = 2 Then
+                        If ListaOff(i).TipoRegistro = TiposRegistroAcesso.Saida And CByte(dtEQUIPAMENTO.Rows(0)("ignorar_registro")) = Equipamentos.TiposIgnorarRegistro.Saida Then
                             IncluirRegistro = False
-                        ElseIf ListaOff(i).TipoRegistro = TiposRegistroAcesso.Entrada And CByte(dtEQUIPAMENTO.Rows(0)("ignorar_registro")) = 1 Then
+                        ElseIf ListaOff(i).TipoRegistro = TiposRegistroAcesso.Entrada And CByte(dtEQUIPAMENTO.Rows(0)("ignorar_registro")) = Equipamentos.TiposIgnorarRegistro.Entrada Then
                             IncluirRegistro = False
                         End If
                     End If

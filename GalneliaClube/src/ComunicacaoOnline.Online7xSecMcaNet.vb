@@ -36,7 +36,7 @@ Partial Public Class ComunicacaoOnline
 
         ' This is the default deny with "Sem resposta / Tente novamente", so an early exit or an
         ' exception still answers the device.
-        wRESPOSTA_ONLINE.Liberacao = 0
+        wRESPOSTA_ONLINE.Liberacao = TiposRespostaOnline.NaoLiberado
         wRESPOSTA_ONLINE.Mensagem = modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Sem resposta", True, False), 16) & modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Tente novamente", False, False), 16)
         wRESPOSTA_ONLINE.TempoMensagem = 3
 
@@ -92,7 +92,7 @@ Partial Public Class ComunicacaoOnline
                 ' The loop ran to the end without Exit For, so no equipment matched. Setting
                 ' wRealizeiConsulta skips all processing and sends the "not found" deny.
                 If y = lstEQUIPAMENTOS.Count Then
-                    wRESPOSTA_ONLINE.Liberacao = 0
+                    wRESPOSTA_ONLINE.Liberacao = TiposRespostaOnline.NaoLiberado
                     wRESPOSTA_ONLINE.Mensagem = modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Equipamento", False, False), 16) & modPUBLICO.CentralizaTexto(modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("não encontrado", False, False).ToLower), 16)
                     wRESPOSTA_ONLINE.TempoMensagem = 3
 
@@ -117,7 +117,7 @@ Partial Public Class ComunicacaoOnline
                     Next
 
                     If y = lstEQUIPAMENTOS.Count Then
-                        wRESPOSTA_ONLINE.Liberacao = 0
+                        wRESPOSTA_ONLINE.Liberacao = TiposRespostaOnline.NaoLiberado
                         wRESPOSTA_ONLINE.Mensagem = modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Equipamento", False, False), 16) & modPUBLICO.CentralizaTexto(modPUBLICO.Tira_Acentos(minhaSESSAO.TraduzPalavra("não encontrado", False, False).ToLower), 16)
                         wRESPOSTA_ONLINE.TempoMensagem = 3
 
@@ -200,7 +200,7 @@ Partial Public Class ComunicacaoOnline
                             ' gets an answer after its rotation is recorded.
                             If modPUBLICO.ESPECIAL_CYLANEX = True AndAlso wNIdentificador.EndsWith("99999998") Then
                                 wRegistroPassagem = False
-                                wRESPOSTA_ONLINE.Liberacao = 0
+                                wRESPOSTA_ONLINE.Liberacao = TiposRespostaOnline.NaoLiberado
                                 wRESPOSTA_ONLINE.Mensagem = "Resposta Controle de giro"
                                 wRESPOSTA_ONLINE.TempoMensagem = 1
                                 n = SAcessoOnline.LiberadoGiro
@@ -461,7 +461,7 @@ Partial Public Class ComunicacaoOnline
         Dim y As Integer
         Dim wRESPOSTA_ONLINE As stuRESPOSTA_ONLINE
         Dim TipoPeriferico As TiposPerifericos
-        wRESPOSTA_ONLINE.Liberacao = 0
+        wRESPOSTA_ONLINE.Liberacao = TiposRespostaOnline.NaoLiberado
         wRESPOSTA_ONLINE.Mensagem = modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Sem resposta", True, False), 16) & modPUBLICO.CentralizaTexto(minhaSESSAO.TraduzPalavra("Tente novamente", False, False), 16)
         wRESPOSTA_ONLINE.TempoMensagem = 3
 

@@ -193,11 +193,11 @@ Partial Public Class ComunicacaoOnline
 
             If ind = -1 Then Exit Sub
 
-            ' sentido 2 is exit, matching the Select Case below. Non-turnstile devices are
+            ' Sentido.Saida is exit, matching the Select Case below. Non-turnstile devices are
             ' flagged with Not Catraca.
             log_comu.SalvarLinha(matricula, Now.Date, Now.ToString("HH:mm:ss"), _
                                  lstEQUIPAMENTOS(ind).Codigo, False, &HFF, Not semDigital, _
-                                 sentido = 2, Not lstEQUIPAMENTOS(ind).Catraca, _
+                                 sentido = BiometriaGalnelia.Sentido.Saida, Not lstEQUIPAMENTOS(ind).Catraca, _
                                  equipamentoId, 0, periferico, "0")
 
             ' Starts with all fields at their defaults. The without-fingerprint path sets only
@@ -223,11 +223,11 @@ Partial Public Class ComunicacaoOnline
                     .Periferico = periferico
 
                     Select Case sentido
-                        Case 1
+                        Case BiometriaGalnelia.Sentido.Entrada
                             .TipoAcesso = TiposRegistroAcesso.Entrada
-                        Case 2
+                        Case BiometriaGalnelia.Sentido.Saida
                             .TipoAcesso = TiposRegistroAcesso.Saida
-                        ' Any sentido other than 1 or 2 is recorded as Liberado.
+                        ' Any sentido other than Entrada or Saida is recorded as Liberado.
                         Case Else
                             .TipoAcesso = TiposRegistroAcesso.Liberado
                     End Select
@@ -242,7 +242,7 @@ Partial Public Class ComunicacaoOnline
                     aceInc.IncluirAcessos(Acesso)
                 End With
             Else
-                resposta = ProcessaAcessoOnline(matricula, equipamentoId, sentido = 2, &HFF, False, Nothing, periferico, False, False)
+                resposta = ProcessaAcessoOnline(matricula, equipamentoId, sentido = BiometriaGalnelia.Sentido.Saida, &HFF, False, Nothing, periferico, False, False)
             End If
 
             objSECBIO.ResponderOnline(equipamentoId, resposta)

@@ -170,7 +170,7 @@ Partial Public Class ComunicacaoOnline
                     ' A denied answer stops every brand except Galnelia before any device is
                     ' touched. Galnelia receives respostaOnline itself and can show the
                     ' denial.
-                    If marcaequip <> "GALNELIA" AndAlso respostaOnline.Liberacao = 0 Then
+                    If marcaequip <> "GALNELIA" AndAlso respostaOnline.Liberacao = TiposRespostaOnline.NaoAutorizado Then
                         Return False
                     End If
 
@@ -709,8 +709,8 @@ Partial Public Class ComunicacaoOnline
             End Using
 
             respAcessoSum.Resposta = respOn.Mensagem
-            ' Liberacao 0 is treated as a denial.
-            respAcessoSum.Negado = (respOn.Liberacao = 0)
+            ' Only NaoAutorizado is treated as a denial.
+            respAcessoSum.Negado = (respOn.Liberacao = TiposRespostaOnline.NaoAutorizado)
 
         Else
             ' No template match always denies access, and the message says the fingerprint was
