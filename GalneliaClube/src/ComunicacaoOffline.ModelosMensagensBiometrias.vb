@@ -24,19 +24,19 @@ Partial Public Class ComunicacaoOffline
         Dim stRESPOSTA As New stuRESPOSTA_OFFLINE
         Dim linha As DataRow
 
-        Dim Parentese1 As Integer
-        Dim Parentese2 As Integer
-        Dim Barra1 As Integer
-        Dim Barra2 As Integer
-        Dim Hif1 As Integer
-        Dim Hif2 As Integer
+        Dim PosDia1 As Integer
+        Dim PosDia2 As Integer
+        Dim PosAno1 As Integer
+        Dim PosAno2 As Integer
+        Dim PosMes1 As Integer
+        Dim PosMes2 As Integer
 
         Dim strLINHA As String
         Dim strDATA As String
         Dim strMATRICULA As String = ""
         Dim strHORA As String
         Dim strEQUIPAMENTO As String
-        Dim strSENTIDO As String
+        Dim strFUNCAO As String
 
         'Lista de registros inseridos
         Dim lstInseridos As New List(Of stuDADOSOFFLINE)
@@ -63,8 +63,8 @@ Partial Public Class ComunicacaoOffline
         strDIRAPP += linha("prg_rec_dados").ToString
         strDIRENV += linha("rec_nome_arquivo").ToString
 
-        Dim sentido_entrada As String = ""
-        If Not linha.IsNull("rec_sentido_palavra_sai") Then sentido_entrada = linha("rec_sentido_palavra_sai").ToString
+        Dim sentido_saida As String = ""
+        If Not linha.IsNull("rec_sentido_palavra_sai") Then sentido_saida = linha("rec_sentido_palavra_sai").ToString
 
         Dim strFORMATODATA As String = ""
         If Not linha.IsNull("formato_data") Then
@@ -114,7 +114,7 @@ Partial Public Class ComunicacaoOffline
             strMATRICULA = ""
             strEQUIPAMENTO = ""
             ' If no function field can be read, the function stays 255.
-            strSENTIDO = "255"
+            strFUNCAO = "255"
             Dim strSentidoLido As String = ""
 
             'extrai mátricula
@@ -158,7 +158,7 @@ Partial Public Class ComunicacaoOffline
 
             'extrai função
             Try
-                strSENTIDO = strLINHA.Substring(CInt(linha("rec_funcao_ini")) - 1, CInt(linha("rec_funcao_tam"))).Trim
+                strFUNCAO = strLINHA.Substring(CInt(linha("rec_funcao_ini")) - 1, CInt(linha("rec_funcao_tam"))).Trim
             Catch ex As Exception
 
             End Try
@@ -167,22 +167,22 @@ Partial Public Class ComunicacaoOffline
 
                 Try
 
-                    Parentese1 = strFORMATODATA.IndexOf("d"c)
-                    Parentese2 = strFORMATODATA.LastIndexOf("d"c)
+                    PosDia1 = strFORMATODATA.IndexOf("d"c)
+                    PosDia2 = strFORMATODATA.LastIndexOf("d"c)
 
-                    Hif1 = strFORMATODATA.IndexOf("m"c)
-                    Hif2 = strFORMATODATA.LastIndexOf("m"c)
+                    PosMes1 = strFORMATODATA.IndexOf("m"c)
+                    PosMes2 = strFORMATODATA.LastIndexOf("m"c)
 
-                    Barra1 = strFORMATODATA.IndexOf("a"c)
-                    Barra2 = strFORMATODATA.LastIndexOf("a"c)
+                    PosAno1 = strFORMATODATA.IndexOf("a"c)
+                    PosAno2 = strFORMATODATA.LastIndexOf("a"c)
 
                     ' Each part is cut from the read date at the positions its letters hold in
                     ' the format. E.g. format "aaaammdd" on text "AAAAMMDD" gives
                     ' "DD/MM/AAAA". If a letter is missing, or the text is shorter than the
                     ' format, the exception is swallowed and the raw date goes on to the
                     ' IsDate test.
-                    strDATA = strDATA.Substring(Parentese1, Parentese2 - Parentese1 + 1) & "/" & strDATA.Substring(Hif1, Hif2 - Hif1 + 1) &
-                                    "/" & strDATA.Substring(Barra1, Barra2 - Barra1 + 1)
+                    strDATA = strDATA.Substring(PosDia1, PosDia2 - PosDia1 + 1) & "/" & strDATA.Substring(PosMes1, PosMes2 - PosMes1 + 1) &
+                                    "/" & strDATA.Substring(PosAno1, PosAno2 - PosAno1 + 1)
 
                 Catch ex As Exception
                 End Try
@@ -213,7 +213,7 @@ Partial Public Class ComunicacaoOffline
             If Not boolINVALIDA Then
 
                 stOFFLINE.Data = strDATA
-                Integer.TryParse(strSENTIDO, stOFFLINE.Funcao)
+                Integer.TryParse(strFUNCAO, stOFFLINE.Funcao)
                 stOFFLINE.Hora = strHORA
                 stOFFLINE.EquipamentoCodigo = stEQUIP.Codigo
                 stOFFLINE.EquipamentoID = stEQUIP.ID
@@ -231,10 +231,10 @@ Partial Public Class ComunicacaoOffline
                 stOFFLINE.TipoRegistro = TiposRegistroAcesso.Entrada
 
 
-                ' Sentido_entrada holds the word that marks an exit. A record is Saida only
+                ' sentido_saida holds the word that marks an exit. A record is Saida only
                 ' when both it and the read value are non-empty and equal, ignoring case.
-                If Not strSentidoLido.Length = 0 And Not sentido_entrada.Length = 0 Then
-                    If strSentidoLido.Equals(sentido_entrada, StringComparison.CurrentCultureIgnoreCase) Then
+                If Not strSentidoLido.Length = 0 And Not sentido_saida.Length = 0 Then
+                    If strSentidoLido.Equals(sentido_saida, StringComparison.CurrentCultureIgnoreCase) Then
                         stOFFLINE.TipoRegistro = TiposRegistroAcesso.Saida
                     End If
                 End If

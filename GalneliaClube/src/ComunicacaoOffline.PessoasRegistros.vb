@@ -44,15 +44,15 @@ Partial Public Class ComunicacaoOffline
                 bind.SendTimeout = TimeSpan.MaxValue
                 bind.ReceiveTimeout = TimeSpan.MaxValue
 
-                Dim dpf As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
+                Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
                 Try
-                    Dim cliente As IWCFServicoOnline = dpf.CreateChannel
+                    Dim cliente As IWCFServicoOnline = canal.CreateChannel
 
                     mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, False)
 
-                    dpf.Close()
+                    canal.Close()
                 Finally
-                    dpf.Abort()
+                    canal.Abort()
                 End Try
 
             Catch ex1 As EndpointNotFoundException
@@ -220,15 +220,15 @@ Partial Public Class ComunicacaoOffline
                 bind.SendTimeout = TimeSpan.MaxValue
                 bind.ReceiveTimeout = TimeSpan.MaxValue
 
-                Dim dpf As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
+                Dim canal As New System.ServiceModel.ChannelFactory(Of IWCFServicoOnline)(bind, "net.tcp://" & ip_servidor & ":" & porta)
                 Try
-                    Dim cliente As IWCFServicoOnline = dpf.CreateChannel
+                    Dim cliente As IWCFServicoOnline = canal.CreateChannel
 
                     mRet = cliente.RecebeRegistros(IDEquipamento, dtREJEITADOS)
 
-                    dpf.Close()
+                    canal.Close()
                 Finally
-                    dpf.Abort()
+                    canal.Abort()
                 End Try
 
             Catch ex1 As EndpointNotFoundException

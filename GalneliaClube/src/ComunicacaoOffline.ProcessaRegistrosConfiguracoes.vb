@@ -14,7 +14,7 @@ Partial Public Class ComunicacaoOffline
     'Processa as marcações que vieram de equipamentos Offline ou Online caso esteja usando o servidor como intermediador 
     Public Sub ProcessaRegistrosOffline(ByVal ListaOff As List(Of stuDADOSOFFLINE),
 Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
-        Dim inclirCartao As Boolean
+        Dim desativarProvisorio As Boolean
         Dim comando As New Consultas(minhaSESSAO)
         Dim ComandoAcesso As New Acessos(minhaSESSAO, True)
         Dim dtEQUIPAMENTO As DataTable
@@ -22,7 +22,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
         Dim provisorio As DataTable
         Dim BuscaPessoa As New StringBuilder
         Dim naoInseriuCartao As Boolean
-        Dim hora As String
+        Dim matricula As String
         Dim RegistrosDuplicados As Integer = 0
         Dim ComandoFuncao As New EquipamentosFuncoes(minhaSESSAO)
         Dim tipoEquip As Integer
@@ -32,7 +32,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
         Dim REGISTRO As New Acessos.stuACESSO
 
         ' The provisional number is cleared only when the setting is exactly the string "True".
-        If minhaSESSAO.LerConfig("Desativar_Provisorio") = "True" Then inclirCartao = True
+        If minhaSESSAO.LerConfig("Desativar_Provisorio") = "True" Then desativarProvisorio = True
 
         ' The flag is cleared here, so a cancel requested before this call is discarded.
         _cancelarProcessaRegistrosOff = False
@@ -56,7 +56,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
             naoInseriuCartao = False
             confirMatricula = False
 
-            hora = TiraZerosEsquerda(ListaOff(i).Matricula)
+            matricula = TiraZerosEsquerda(ListaOff(i).Matricula)
 
             'Fazer esta verificação para reduzir o tamanho do banco de dados
             tipoEquip = CInt(dtEQUIPAMENTO.Rows(0)("tipo"))
@@ -82,12 +82,12 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
 
 
             ' Single quotes are doubled so that the card number stays inside the SQL literal.
-            dtCONSULTA = comando.RetornaTabela(BuscaPessoa.ToString & " AND n_identificador = '" & Replace(hora, "'", "''") & "'", 0)
+            dtCONSULTA = comando.RetornaTabela(BuscaPessoa.ToString & " AND n_identificador = '" & Replace(matricula, "'", "''") & "'", 0)
 
             ' The card is matched against n_identificador first and only then against
             ' n_provisorio. confirMatricula is set only on a provisional-number match.
             If dtCONSULTA.Rows.Count = 0 Then
-                dtCONSULTA = comando.RetornaTabela(BuscaPessoa.ToString & " AND n_provisorio = '" & Replace(hora, "'", "''") & "'", 0)
+                dtCONSULTA = comando.RetornaTabela(BuscaPessoa.ToString & " AND n_provisorio = '" & Replace(matricula, "'", "''") & "'", 0)
 
                 If dtCONSULTA.Rows.Count = 0 Then
                     naoInseriuCartao = True
@@ -114,7 +114,7 @@ Optional ByRef dtREJEITADOS As DataTableRejeitados = Nothing)
                 ' This runs only when the card matched n_identificador and Desativar_Provisorio is
                 ' on. If the person also holds a provisional number, it is cleared with an empty
                 ' value and midnight start and end.
-                If Not IsDBNull(dtCONSULTA.Rows(0)("n_provisorio")) And inclirCartao Then
+                If Not IsDBNull(dtCONSULTA.Rows(0)("n_provisorio")) And desativarProvisorio Then
                     ComandoPessoa.AlterarNumero(CInt(dtCONSULTA.Rows(0)("id")),
                                 TiposNumero.Provisório, "", #12:00:00 AM#, #12:00:00 AM#, False)
                 End If
