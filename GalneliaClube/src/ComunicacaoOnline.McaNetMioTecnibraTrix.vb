@@ -133,8 +133,8 @@ Partial Public Class ComunicacaoOnline
         Dim objPRC As New Processos(minhaSESSAO)
         ' The process runs on its own thread, so the event handler returns without waiting for it.
         ' This Sub has no Try around the thread's work.
-        Dim thdfrase As New Thread(Sub() objPRC.ExecutaProcesso(processoId, Me))
-        thdfrase.Start()
+        Dim thdProcesso As New Thread(Sub() objPRC.ExecutaProcesso(processoId, Me))
+        thdProcesso.Start()
     End Sub
 #End Region
 

@@ -54,10 +54,10 @@ Partial Public Class ComunicacaoOnline
             Dim FonteEntrada As SFonteEntrada
             Dim bEhEntrada As Boolean
             Dim cEhEntrada As Char
-            Dim bAdimpleciaOk As Boolean
+            Dim bLiberarAmbos As Boolean
             Dim wNIdentificador As String = ""
             Dim TipoNegado As STipoNegado
-            Dim sNumRel As String
+            Dim strFlagRegistro As String
 
             wPeriferico = Nothing
 
@@ -161,11 +161,11 @@ Partial Public Class ComunicacaoOnline
 
                 ' This holds the numeric FlagRegistro, padded to two digits; for example, 5
                 ' becomes "05".
-                sNumRel = CInt(FlagRegistro).ToString("00")
+                strFlagRegistro = CInt(FlagRegistro).ToString("00")
 
                 ' The ninth argument is False only when the equipment has a turnstile and this
                 ' record is not a turnstile rotation.
-                log_comu.SalvarLinha(wNIdentificador, DataRegistro.Date, DataRegistro.ToString("HH:mm:ss"), lstEQUIPAMENTOS(y).Codigo, bIDEntrada, Comando, bMultiCampos, bEhEntrada, Not (lstEQUIPAMENTOS(y).Catraca AndAlso FlagRegistro <> SFlagRegistro.Catraca), lstEQUIPAMENTOS(y).ID, mDeviceID, wPeriferico, sNumRel)
+                log_comu.SalvarLinha(wNIdentificador, DataRegistro.Date, DataRegistro.ToString("HH:mm:ss"), lstEQUIPAMENTOS(y).Codigo, bIDEntrada, Comando, bMultiCampos, bEhEntrada, Not (lstEQUIPAMENTOS(y).Catraca AndAlso FlagRegistro <> SFlagRegistro.Catraca), lstEQUIPAMENTOS(y).ID, mDeviceID, wPeriferico, strFlagRegistro)
 
                 'Processamento do giro
                 If bEhEntrada Then
@@ -288,19 +288,19 @@ Partial Public Class ComunicacaoOnline
                     ' set.
                     If wRESPOSTA_ONLINE.Liberacao <> TiposRespostaOnline.NaoLiberado Then
                         If arrCONFIGS(y).H7xConfig.LiberarAmbos Then
-                            bAdimpleciaOk = True
+                            bLiberarAmbos = True
                             If arrCONFIGS(y).H7xConfig.LeitorasNDigitais And arrCONFIGS(y).H7xConfig.AmbosLadosLeitoras = False Then
                                 If FonteEntrada = SFonteEntrada.Port1 Or FonteEntrada = SFonteEntrada.Port0 Then
-                                    bAdimpleciaOk = False
+                                    bLiberarAmbos = False
                                 End If
                             End If
 
                             If wRESPOSTA_ONLINE.EhVisitante And arrCONFIGS(y).H7xConfig.AmbosLadosExcetoVisitantes Then
-                                bAdimpleciaOk = False
+                                bLiberarAmbos = False
                             End If
                         End If
 
-                        If bAdimpleciaOk Then
+                        If bLiberarAmbos Then
                             n = SAcessoOnline.AllowedLockScreen
                         End If
                     End If

@@ -71,7 +71,7 @@ Partial Public Class ComunicacaoOnline
         Dim Contador As Integer
         Dim linha As DataRow
         Dim TestaTurma As Boolean
-        Dim EquipamentosTurma() As String
+        Dim EquipamentosLiberacao() As String
         Dim Erro As Exception
         Dim Contador2 As Integer
         Dim UsarLote As Boolean
@@ -914,14 +914,14 @@ Partial Public Class ComunicacaoOnline
                                     Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado
                                 End If
                             Else
-                                EquipamentosTurma = New String(0) {}
+                                EquipamentosLiberacao = New String(0) {}
                                 Try
-                                    EquipamentosTurma = dtLiberacaoHoje.Rows(Contador).Item("equipamentos").ToString.Split(CChar(","))
+                                    EquipamentosLiberacao = dtLiberacaoHoje.Rows(Contador).Item("equipamentos").ToString.Split(CChar(","))
                                 Catch ex As Exception
                                     Erro = ex
                                 End Try
 
-                                If Array.IndexOf(EquipamentosTurma, CStr(IDEquipamento)) = (-1) Then
+                                If Array.IndexOf(EquipamentosLiberacao, CStr(IDEquipamento)) = (-1) Then
                                     Retorno.Liberacao = Galnelia.Comum.TiposRespostaOnline.NaoAutorizado
                                 End If
                             End If

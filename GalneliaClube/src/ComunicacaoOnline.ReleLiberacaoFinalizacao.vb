@@ -608,8 +608,8 @@ Partial Public Class ComunicacaoOnline
 
             If Not objEQUIP_ONLINE Is Nothing Then
                 If IDEquipamento = 0 Then
-                    For Each key In objEQUIP_ONLINE.Values
-                        key.Finalizar()
+                    For Each equipOnline In objEQUIP_ONLINE.Values
+                        equipOnline.Finalizar()
                     Next
                     objEQUIP_ONLINE.Clear()
                 ElseIf objEQUIP_ONLINE.ContainsKey(IDEquipamento) Then
