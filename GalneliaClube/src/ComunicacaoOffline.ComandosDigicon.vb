@@ -696,11 +696,8 @@ Partial Public Class ComunicacaoOffline
     ''' </summary>
     Public Function TemDigiconOnline() As Boolean
         Dim objConsulta As New Consultas(minhaSESSAO)
-        Dim tabelaTemp As DataTable
 
         ' The type codes are literals in the SQL and are not taken from TipoEquipamento.
-        tabelaTemp = objConsulta.RetornaTabela("select id from equipamentos where tipo in(22, 24) and on_line = " & objConsulta.BooleanSQL(True), 0, False)
-
-        Return tabelaTemp.Rows.Count > 0
+        Return objConsulta.RetornaTabela("select id from equipamentos where tipo in(22, 24) and on_line = " & objConsulta.BooleanSQL(True), 0, False).Rows.Count > 0
     End Function
 End Class

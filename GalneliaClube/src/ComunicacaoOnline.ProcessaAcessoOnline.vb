@@ -42,7 +42,6 @@ Partial Public Class ComunicacaoOnline
         Dim GravarN_ProvisorioBloqueado As Boolean
         Dim lclNFolha As String
         Dim provisCadastroAtivo As Boolean
-        Dim FotoPessoa As Drawing.Image
 
         Dim TestarNIdentificador As Boolean
         Dim BloquearNIdentificador As Boolean
@@ -1142,8 +1141,7 @@ Partial Public Class ComunicacaoOnline
                 Else
                     DadosOnline.PessoaRG = sqlTabela.Rows(0)("rg")
                 End If
-                FotoPessoa = lclPessoas.AbreFoto(sqlTabela.Rows(0)("id"), 1)
-                DadosOnline.PessoaFoto = FotoPessoa
+                DadosOnline.PessoaFoto = lclPessoas.AbreFoto(sqlTabela.Rows(0)("id"), 1)
                 DadosOnline.Mensagem = Retorno.Mensagem
                 DadosOnline.Resposta = Retorno.Liberacao
                 RaiseEvent RegistroOnline(DadosOnline)

@@ -390,9 +390,7 @@ Partial Public Class ComunicacaoOnline
                                 mKernel.SetConectado(arrCONFIGS(cont).H7xIndice, False)
 
                                 Try
-                                    Dim p As Boolean = mKernel.RemoveCard(arrCONFIGS(cont).H7xIndice)
-
-                                    If p = False Then
+                                    If mKernel.RemoveCard(arrCONFIGS(cont).H7xIndice) = False Then
                                         Finalizar = False
                                     End If
 

@@ -324,8 +324,7 @@ Partial Public Class ComunicacaoOnline
     Public Function EndCapturarUmaDigital(ByVal resultado As IAsyncResult) As ScannersDigitais.TemplateScanner Implements IWCFServicoOnline.EndCapturarUmaDigital
         ' The cast succeeds only for the ResultadoCapturarDigitalAsync that the capture thread
         ' passes to the callback. Any other IAsyncResult throws InvalidCastException.
-        Dim result As ResultadoCapturarDigitalAsync = CType(resultado, ResultadoCapturarDigitalAsync)
-        Return result.ResultadoCaptura
+        Return CType(resultado, ResultadoCapturarDigitalAsync).ResultadoCaptura
     End Function
 
     ''' <summary>
