@@ -250,8 +250,8 @@ Public Class ImportarBancos
 
         Dim xINDICE As Integer
 
-        Dim xCL10 As New Empresas(minhaSESSAO, False, False)
-        Dim xCL13 As New Classificacoes(minhaSESSAO)
+        Dim objEmpresas As New Empresas(minhaSESSAO, False, False)
+        Dim objClassificacoes As New Classificacoes(minhaSESSAO)
         _pessoas = New Pessoas(minhaSESSAO)
 
         ' Cleared at the start so a cancel from an earlier run does not abort this one.
@@ -358,12 +358,12 @@ Public Class ImportarBancos
 
                     ' Companies are matched by name only. Two source companies with the same name
                     ' both update the same local record, and the later row wins.
-                    xStructEMPRESA.ID = xCL10.RetornaID(xStructEMPRESA.Nome)
+                    xStructEMPRESA.ID = objEmpresas.RetornaID(xStructEMPRESA.Nome)
 
                     If xStructEMPRESA.ID = 0 Then
-                        xCL10.IncluirEmpresa(xStructEMPRESA)
+                        objEmpresas.IncluirEmpresa(xStructEMPRESA)
                     Else
-                        xCL10.AlterarEmpresa(xStructEMPRESA.ID, xStructEMPRESA)
+                        objEmpresas.AlterarEmpresa(xStructEMPRESA.ID, xStructEMPRESA)
                     End If
 
                 Next
@@ -397,12 +397,12 @@ Public Class ImportarBancos
                     Dim xStructCLASSIF As Classificacoes.stuCLASSIF = Nothing
 
                     xStructCLASSIF.Descricao = .Rows(xINDICE)("descricao")
-                    xStructCLASSIF.ID = xCL13.RetornaID(xStructCLASSIF.Descricao)
+                    xStructCLASSIF.ID = objClassificacoes.RetornaID(xStructCLASSIF.Descricao)
 
                     If xStructCLASSIF.ID = 0 Then
-                        xCL13.IncluirClassificacao(xStructCLASSIF)
+                        objClassificacoes.IncluirClassificacao(xStructCLASSIF)
                     Else
-                        xCL13.AlterarClassificacao(xStructCLASSIF.ID, xStructCLASSIF)
+                        objClassificacoes.AlterarClassificacao(xStructCLASSIF.ID, xStructCLASSIF)
                     End If
 
                 Next
@@ -462,7 +462,7 @@ Public Class ImportarBancos
                     ' base. If that row is missing, Rows(0) throws and the whole import stops with
                     ' this line number. A name not found locally gives ID 0.
                     xDT_AUX = _bancoDeDadosExterno.RetornaTabela("select nome from empresas where id = " & CStr(.Rows(xINDICE)("empresa_id")), 0)
-                    xStructPESSOA.EmpresaID = xCL10.RetornaID(xDT_AUX.Rows(0)(0))
+                    xStructPESSOA.EmpresaID = objEmpresas.RetornaID(xDT_AUX.Rows(0)(0))
                     xDT_AUX.Dispose()
 
                     ' Every imported person gets HorarioID 1 and NivelID 1, whatever the source
@@ -478,7 +478,7 @@ Public Class ImportarBancos
                     End If
 
                     xDT_AUX = _bancoDeDadosExterno.RetornaTabela("select descricao from departamentos where id = " & CStr(.Rows(xINDICE)("departamento_id")), 0)
-                    xStructPESSOA.ClassificacaoID = xCL13.RetornaID(xDT_AUX.Rows(0)(0))
+                    xStructPESSOA.ClassificacaoID = objClassificacoes.RetornaID(xDT_AUX.Rows(0)(0))
                     xDT_AUX.Dispose()
 
                     If Not IsDBNull(.Rows(xINDICE)("obs")) Then
