@@ -276,7 +276,7 @@ Partial Public Class Relatorios
         Dim Entrada As Integer
         Dim NomeAtual As String
         Dim IDAtual As Integer
-        Dim L, Campos As Integer
+        Dim L, EmpresaID As Integer
         Dim Identificador As String
         Dim oEmpresa As Empresas
         Dim rTabela As New stuRELATORIO
@@ -438,14 +438,13 @@ Partial Public Class Relatorios
         End If
 
         If DadosAcessoDiario.Rows.Count > 0 Then
-            ' Rows(0) is read from the underlying rows, not the sorted view, and Campos holds
-            ' a company id here.
-            Campos = DadosAcessoDiario.Rows(0).Item("empresa_id")
+            ' Rows(0) is read from the underlying rows, not the sorted view.
+            EmpresaID = DadosAcessoDiario.Rows(0).Item("empresa_id")
         Else
-            Campos = 1
+            EmpresaID = 1
         End If
 
-        rTabela.Logo = oEmpresa.RetornaLogo(Campos)
+        rTabela.Logo = oEmpresa.RetornaLogo(EmpresaID)
         rTabela.DT = dtTabPrinc
 
         Return rTabela

@@ -49,9 +49,9 @@ Partial Public Class Relatorios
 
         ' The access id must exist; an empty result makes Rows(0) throw.
         Using dtPessoa As DataTable = Con.RetornaTabela("select pessoa_id, equipamento_id from eventos_acessos where id = " & acesso_id.ToString, 0, False)
-            Dim Mgr As New Comum.MensagensEspecificas(minhaSESSAO)
+            Dim mensagens As New Comum.MensagensEspecificas(minhaSESSAO)
 
-            Return Mgr.RetornaID(CInt(dtPessoa.Rows(0).Item("pessoa_id")), CInt(dtPessoa.Rows(0).Item("equipamento_id")), True)
+            Return mensagens.RetornaID(CInt(dtPessoa.Rows(0).Item("pessoa_id")), CInt(dtPessoa.Rows(0).Item("equipamento_id")), True)
         End Using
     End Function
 

@@ -5,7 +5,7 @@ Imports Stimulsoft.Report
 
 Partial Public Class Relatorios
 
-    Private k As Date
+    Private dataSaida As Date
 
     Public Sub DtRelBloqueiosExtras(TData As TipoDataBloqueiosExtras, DataInicial As Date, DataFinal As Date, ClassificacaoNome As String, _
                                     ClassificacaoID As Integer, PessoaNome As String, PessoaID As Integer, _
@@ -189,7 +189,7 @@ Partial Public Class Relatorios
         Dim N, N2 As Integer
         Dim TempoPessoa As Long
         Dim LogoEmpresaID As Integer
-        Dim Datinha As Date
+        Dim dataEntrada As Date
 
         Dim retorno As stuRELATORIO = New stuRELATORIO
         Dim Filtros As New Text.StringBuilder
@@ -324,10 +324,10 @@ Partial Public Class Relatorios
                 N = 0
                 N2 = 0
                 TempoPessoa = 0
-                Datinha = Nothing
+                dataEntrada = Nothing
 
                 ' Non-denied events are paired in date/hour order. The first of each pair opens a
-                ' visit, with N2 holding its second of the day and Datinha its date. The second
+                ' visit, with N2 holding its second of the day and dataEntrada its date. The second
                 ' closes it. N counts every non-denied event, not every pair.
                 For Each DR2 In DtAcessos.Rows
                     With DR2
@@ -336,26 +336,26 @@ Partial Public Class Relatorios
                             N += 1
                             If N2 = 0 Then
                                 N2 = .Item("hora").ToString
-                                Datinha = .Item("data").ToString
+                                dataEntrada = .Item("data").ToString
                             Else
                                 ' Same-day pairs need no adjustment.
-                                If Datinha < CDate(.Item("Data").ToString) Then
-                                    k = .Item("data").ToString
-                                    If k.Subtract(Datinha).Days < 21 Then
+                                If dataEntrada < CDate(.Item("Data").ToString) Then
+                                    dataSaida = .Item("data").ToString
+                                    If dataSaida.Subtract(dataEntrada).Days < 21 Then
                                         ' Entry and exit on different days: the entry second is
                                         ' moved back one day per day crossed, so exit minus entry
                                         ' spans the gap. With D = Segundos("24:00") = 86400, an
                                         ' entry at 79200 and an exit at 7200 on the next day give
                                         ' N2 = -7200, which adds 14400 seconds. At 21 days or
                                         ' more, only the exit's time of day is added.
-                                        N2 = N2 - (Segundos("24:00") * k.Subtract(Datinha).Days)
+                                        N2 = N2 - (Segundos("24:00") * dataSaida.Subtract(dataEntrada).Days)
                                     Else
                                         N2 = 0
                                     End If
                                 End If
                                 TempoPessoa += CInt(.Item("hora").ToString) - N2
                                 N2 = 0
-                                Datinha = Nothing
+                                dataEntrada = Nothing
                             End If
                         End If
                     End With

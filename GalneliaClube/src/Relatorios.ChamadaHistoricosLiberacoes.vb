@@ -10,7 +10,7 @@ Partial Public Class Relatorios
         ' Each name in this Dim gets its own StringBuilder, so the query and the subtitle never
         ' share text.
         Dim Str, Fil As New StringBuilder, Logo As Image = Nothing
-        Dim Log As String
+        Dim Restricao As String
         Dim EmpresaID As Integer
         Dim Cons As New Consultas(minhaSESSAO)
         Dim DT As DataTable
@@ -52,10 +52,10 @@ Partial Public Class Relatorios
             Str.Append(" and pessoas.classificacao_id = ")
             Str.Append(ClassificacaoID.ToString)
         Else
-            Log = Usu.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
-            If Not String.IsNullOrEmpty(Log) Then
+            Restricao = Usu.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+            If Not String.IsNullOrEmpty(Restricao) Then
                 Str.Append(" and pessoas.classificacao_id in ")
-                Str.Append(Log)
+                Str.Append(Restricao)
             End If
         End If
 
@@ -65,10 +65,10 @@ Partial Public Class Relatorios
         End If
 
         ' The company restriction is applied whether or not a class or classification was chosen.
-        Log = Usu.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-        If Not String.IsNullOrEmpty(Log) Then
+        Restricao = Usu.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+        If Not String.IsNullOrEmpty(Restricao) Then
             Str.Append(" and pessoas.empresa_id in ")
-            Str.Append(Log)
+            Str.Append(Restricao)
         End If
 
         Str.Append(" order by pessoas.nome")
@@ -165,7 +165,7 @@ Partial Public Class Relatorios
 
         Dim EmpresaID As Integer
 
-        Dim Log As String
+        Dim Restricao As String
 
         Dim Filtro As New StringBuilder
         Dim Sql As New StringBuilder
@@ -232,18 +232,18 @@ Partial Public Class Relatorios
             Filtro.Append(". ")
         Else
 
-            Log = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+            Restricao = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
 
             ' A non-zero length counts as True here.
-            If Log.Length Then
+            If Restricao.Length Then
                 Sql.Append(" and p.classificacao_id in ")
-                Sql.Append(Log)
+                Sql.Append(Restricao)
             End If
 
-            Log = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-            If Log.Length Then
+            Restricao = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If Restricao.Length Then
                 Sql.Append(" and p.empresa_id in ")
-                Sql.Append(Log)
+                Sql.Append(Restricao)
             End If
 
         End If
@@ -301,7 +301,7 @@ Partial Public Class Relatorios
     ''' </summary>
     Public Function DtRelHistoricoClassificacao(TipoData As Byte, DataIni As Date, DataFim As Date, PessoaID As Object, PessoaNome As String, ClassificacaoID As Integer, ClassificacaoNome As String) As stuRELATORIO
         Dim Str, Fil As New StringBuilder, Logo As Image = Nothing
-        Dim Log As String
+        Dim Restricao As String
         Dim DataCampo As String
         Dim EmpresaID As Integer
         Dim Cons As New Consultas(minhaSESSAO)
@@ -350,10 +350,10 @@ Partial Public Class Relatorios
             Fil.Append(PessoaNome)
             Fil.Append(". ")
         Else
-            Log = Usu.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-            If Not String.IsNullOrEmpty(Log) Then
+            Restricao = Usu.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If Not String.IsNullOrEmpty(Restricao) Then
                 Str.Append(" and p.empresa_id in ")
-                Str.Append(Log)
+                Str.Append(Restricao)
             End If
         End If
 
@@ -367,10 +367,10 @@ Partial Public Class Relatorios
             Fil.Append(ClassificacaoNome)
             Fil.Append(". ")
         Else
-            Log = Usu.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
-            If Not String.IsNullOrEmpty(Log) Then
+            Restricao = Usu.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+            If Not String.IsNullOrEmpty(Restricao) Then
                 Str.Append(" and p.classificacao_id in ")
-                Str.Append(Log)
+                Str.Append(Restricao)
             End If
         End If
 
@@ -404,7 +404,7 @@ Partial Public Class Relatorios
     ''' </summary>
     Public Function DtRelInconformidades(DataIni As Date, DataFim As Date, Pessoa As Object, PessoaNome As String, Equips As List(Of String), Optional HoraInicio As String = "", Optional HoraFim As String = "") As stuRELATORIO
 
-        Dim Log As String
+        Dim Restricao As String
 
         Dim Conta As Integer
         Dim EmpresaID As Integer
@@ -480,16 +480,16 @@ Partial Public Class Relatorios
             Filtro.Append(". ")
         Else
 
-            Log = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
-            If Log.Length > 0 Then
+            Restricao = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+            If Restricao.Length > 0 Then
                 Sql.Append(" and p.classificacao_id in ")
-                Sql.Append(Log)
+                Sql.Append(Restricao)
             End If
 
-            Log = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-            If Log.Length > 0 Then
+            Restricao = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If Restricao.Length > 0 Then
                 Sql.Append(" and p.empresa_id in ")
-                Sql.Append(Log)
+                Sql.Append(Restricao)
             End If
 
         End If
@@ -552,15 +552,15 @@ Partial Public Class Relatorios
     Public Function DtRelLiberacoesExtras(DataInicial As Date, DataFinal As Date, TData As TipoDataLiberacoesExtras, ClassificacaoID As Integer, PessoaID As Integer, TurmaID As Integer) As stuRELATORIO
         Dim DT As New DataTable
         Dim EmpresaID As Integer
-        Dim Raiz As String
+        Dim Restricao As String
         Dim R As New stuRELATORIO
         Dim Consultas As New Consultas(minhaSESSAO)
         Dim Usuarios As New Usuarios(minhaSESSAO)
         Dim Empresas As New Empresas(minhaSESSAO)
 
-        Dim Relatorio As New StringBuilder
+        Dim Sql As New StringBuilder
 
-        With Relatorio
+        With Sql
             ' The inner query picks the last editor, or the creator if the row was never altered.
             ' The outer inner join drops rows whose user id has no match in usuarios.
             .Append("SELECT t.*, u.nome AS ultima_alteracao_usu_nome FROM (")
@@ -604,10 +604,10 @@ Partial Public Class Relatorios
                 .Append(Consultas.DataSQL(DataFinal))
             End If
 
-            Raiz = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-            If Not String.IsNullOrEmpty(Raiz) Then
+            Restricao = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If Not String.IsNullOrEmpty(Restricao) Then
                 .Append(" and pessoas.empresa_id in ")
-                .Append(Raiz)
+                .Append(Restricao)
             End If
 
             ' As in the roll call, an explicit classification replaces the user's permitted list.
@@ -615,10 +615,10 @@ Partial Public Class Relatorios
                 .Append(" AND pessoas.classificacao_id = ")
                 .Append(ClassificacaoID)
             Else
-                Raiz = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
-                If Raiz.Length Then
+                Restricao = Usuarios.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
+                If Restricao.Length Then
                     .Append(" and pessoas.classificacao_id in ")
-                    .Append(Raiz)
+                    .Append(Restricao)
                 End If
 
             End If
@@ -628,17 +628,17 @@ Partial Public Class Relatorios
                 .Append(PessoaID)
             End If
 
-            Raiz = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
-            If Raiz.Length Then
+            Restricao = Usuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
+            If Restricao.Length Then
                 .Append(" and pessoas.empresa_id in ")
-                .Append(Raiz)
+                .Append(Restricao)
             End If
 
             .Append(") t ")
             .Append("INNER JOIN usuarios u ON u.id = t.ultima_alteracao_usu_id")
         End With
 
-        DT = Consultas.RetornaTabela(Relatorio.ToString)
+        DT = Consultas.RetornaTabela(Sql.ToString)
 
         ' The n_identificador column is passed to OcultaColuna only when the config reads exactly
         ' "True".

@@ -31,8 +31,8 @@ Partial Public Class Relatorios
                                              Optional listaAdicionalPessoasId As Integer() = Nothing) As StringBuilder
 
         Dim ArqTXT As New StringBuilder
-        Dim IndiceDataColunas As Integer = -1
-        Dim IndiceDataLinhas As Integer = -1
+        Dim IndicePrimeiraLinha As Integer = -1
+        Dim IndiceUltimaLinha As Integer = -1
 
         Dim oEquipamentos As New Galnelia.Comum.Equipamentos(minhaSESSAO)
 
@@ -69,23 +69,23 @@ Partial Public Class Relatorios
 
         Dim i As Integer, j As Integer
 
-        Const FILTRO_TIPO As Integer = 0
-        Const TAMANHO_MAX As Integer = 1
+        Const PRIMEIRA_LINHA As Integer = 0
+        Const ULTIMA_LINHA As Integer = 1
 
-        'Identifica os ïndices de linhas de filtro e tamanho máximo
+        'Identifica os índices da primeira e da última linha
         For i = 0 To Layout.Rows.Count - 1
-            If CInt(Layout.Rows(i)("campo")) = FILTRO_TIPO Then
-                IndiceDataColunas = i
-            ElseIf CInt(Layout.Rows(i)("campo")) = TAMANHO_MAX Then
-                IndiceDataLinhas = i
+            If CInt(Layout.Rows(i)("campo")) = PRIMEIRA_LINHA Then
+                IndicePrimeiraLinha = i
+            ElseIf CInt(Layout.Rows(i)("campo")) = ULTIMA_LINHA Then
+                IndiceUltimaLinha = i
             End If
         Next
 
         'Adiciona informções da primeira linha
-        If IndiceDataColunas <> -1 Then
+        If IndicePrimeiraLinha <> -1 Then
 
-            If Not IsDBNull(Layout.Rows(IndiceDataColunas)("valor")) Then
-                ArqTXT.Append(Layout.Rows(IndiceDataColunas)("valor"))
+            If Not IsDBNull(Layout.Rows(IndicePrimeiraLinha)("valor")) Then
+                ArqTXT.Append(Layout.Rows(IndicePrimeiraLinha)("valor"))
             End If
 
         End If
@@ -256,10 +256,10 @@ Partial Public Class Relatorios
 
         dtExportar = Nothing
 
-        If IndiceDataLinhas <> -1 Then
-            If Not IsDBNull(Layout.Rows(IndiceDataLinhas)("valor")) Then
+        If IndiceUltimaLinha <> -1 Then
+            If Not IsDBNull(Layout.Rows(IndiceUltimaLinha)("valor")) Then
                 ArqTXT.AppendLine()
-                ArqTXT.Append(Layout.Rows(IndiceDataLinhas)("valor"))
+                ArqTXT.Append(Layout.Rows(IndiceUltimaLinha)("valor"))
             End If
         End If
 

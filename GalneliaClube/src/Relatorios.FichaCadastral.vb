@@ -27,7 +27,7 @@ Partial Public Class Relatorios
         Dim F3 As New Filtro3(minhaSESSAO)
         Dim F4 As New Filtro4(minhaSESSAO)
         Dim F5 As New Filtro5(minhaSESSAO)
-        Dim pesId As Integer
+        Dim empresaId As Integer
         Dim restricao_classificacoes As String
 
         ' On any date error the method returns early with dt set to Nothing, so callers must check
@@ -214,11 +214,11 @@ Partial Public Class Relatorios
         ' Only the first member's company supplies the logo, even when the list spans several
         ' companies. With no rows, company 1 is used.
         If Ret.dt.Rows.Count > 0 Then
-            pesId = Ret.dt.Rows(0)("empresa_id")
+            empresaId = Ret.dt.Rows(0)("empresa_id")
         Else
-            pesId = 1
+            empresaId = 1
         End If
-        Ret.logo = EMP.RetornaLogo(pesId)
+        Ret.logo = EMP.RetornaLogo(empresaId)
         Dim U2 As New System.Text.StringBuilder
         Dim dt2 As New DataTable
         Dim dtPerg As DataTable

@@ -25,7 +25,7 @@ Partial Public Class Relatorios
         Dim RTF As String
         Dim Consultas As New Consultas(minhaSESSAO)
         Dim sql As New Text.StringBuilder
-        Dim rtfFORMULA As Text.StringBuilder
+        Dim Filtro As Text.StringBuilder
         Dim FICHA As Galnelia.Comum.FichaInscricao
         Dim USUARIO As Usuarios
         Dim Restricoes As String
@@ -35,7 +35,7 @@ Partial Public Class Relatorios
         Dim sMES As String
         Dim sANO As String
 
-        rtfFORMULA = New Text.StringBuilder
+        Filtro = New Text.StringBuilder
         FICHA = New Galnelia.Comum.FichaInscricao(minhaSESSAO)
         USUARIO = New Usuarios(minhaSESSAO)
 
@@ -83,116 +83,116 @@ Partial Public Class Relatorios
 
         sql.Append("from pessoas p ")
 
-        ' Joins go into sql and conditions into rtfFORMULA. Every join must therefore be appended
+        ' Joins go into sql and conditions into Filtro. Every join must therefore be appended
         ' before the where clause at the end of this branch, and every condition must start with "
         ' and", because it follows "where p.estado <> ...".
         If PessoaID = -1 Then
 
             If Dados.n_identificador.Trim.Length Then
-                rtfFORMULA.Append(" and ucase(p.n_identificador) like '")
-                rtfFORMULA.Append(Dados.n_identificador.ToUpper.Replace("'", "''"))
-                rtfFORMULA.Append("'")
+                Filtro.Append(" and ucase(p.n_identificador) like '")
+                Filtro.Append(Dados.n_identificador.ToUpper.Replace("'", "''"))
+                Filtro.Append("'")
             End If
 
             If Dados.nome.Trim.Length Then
-                rtfFORMULA.Append(" and ucase(p.nome) like '")
-                rtfFORMULA.Append(Dados.nome.ToUpper.Replace("'", "''"))
-                rtfFORMULA.Append("%'")
+                Filtro.Append(" and ucase(p.nome) like '")
+                Filtro.Append(Dados.nome.ToUpper.Replace("'", "''"))
+                Filtro.Append("%'")
             End If
 
             If Dados.empresa_id Then
-                rtfFORMULA.Append(" and p.empresa_id = ")
-                rtfFORMULA.Append(Dados.empresa_id)
+                Filtro.Append(" and p.empresa_id = ")
+                Filtro.Append(Dados.empresa_id)
             End If
 
             If Dados.classificacao_id Then
-                rtfFORMULA.Append(" and p.classificacao_id = ")
-                rtfFORMULA.Append(Dados.classificacao_id)
+                Filtro.Append(" and p.classificacao_id = ")
+                Filtro.Append(Dados.classificacao_id)
             End If
 
             If Dados.filtro1_id > 0 Then
-                rtfFORMULA.Append(" and p.filtro1_id = ")
-                rtfFORMULA.Append(Dados.filtro1_id)
+                Filtro.Append(" and p.filtro1_id = ")
+                Filtro.Append(Dados.filtro1_id)
             End If
 
             If Dados.filtro2_id > 0 Then
-                rtfFORMULA.Append(" and p.filtro2_id = ")
-                rtfFORMULA.Append(Dados.filtro2_id)
+                Filtro.Append(" and p.filtro2_id = ")
+                Filtro.Append(Dados.filtro2_id)
             End If
 
             If Dados.filtro3_id > 0 Then
-                rtfFORMULA.Append(" and p.filtro3_id = ")
-                rtfFORMULA.Append(Dados.filtro3_id)
+                Filtro.Append(" and p.filtro3_id = ")
+                Filtro.Append(Dados.filtro3_id)
             End If
 
             If Dados.filtro4_id > 0 Then
-                rtfFORMULA.Append(" and p.filtro4_id = ")
-                rtfFORMULA.Append(Dados.filtro4_id)
+                Filtro.Append(" and p.filtro4_id = ")
+                Filtro.Append(Dados.filtro4_id)
             End If
 
             If Dados.filtro5_id > 0 Then
-                rtfFORMULA.Append(" and p.filtro5_id = ")
-                rtfFORMULA.Append(Dados.filtro5_id)
+                Filtro.Append(" and p.filtro5_id = ")
+                Filtro.Append(Dados.filtro5_id)
             End If
 
             If Dados.situacao <> -1 Then
-                rtfFORMULA.Append(" and p.estado = ")
-                rtfFORMULA.Append(Dados.situacao)
+                Filtro.Append(" and p.estado = ")
+                Filtro.Append(Dados.situacao)
             End If
 
             If Dados.horarios_id Then
-                rtfFORMULA.Append(" and p.horario_id = ")
-                rtfFORMULA.Append(Dados.horarios_id)
+                Filtro.Append(" and p.horario_id = ")
+                Filtro.Append(Dados.horarios_id)
             End If
 
             If Dados.nivel_id Then
-                rtfFORMULA.Append(" and p.nivel_id = ")
-                rtfFORMULA.Append(Dados.nivel_id)
+                Filtro.Append(" and p.nivel_id = ")
+                Filtro.Append(Dados.nivel_id)
             End If
 
             If Dados.TurmaID <> 0 Then
                 sql.Append("inner join pessoas_turmas pt on pt.pessoa_id = p.id ")
-                rtfFORMULA.Append(" and pt.turma_id = ")
-                rtfFORMULA.Append(Dados.TurmaID)
+                Filtro.Append(" and pt.turma_id = ")
+                Filtro.Append(Dados.TurmaID)
             End If
 
             ' "__/__/____" is the empty input mask. The range applies only when both ends are
             ' filled; if one end is left blank, the whole range is ignored. DateTime.Parse expects
             ' complete dates here.
             If Dados.validade_ini <> "__/__/____" And Dados.validade_fim <> "__/__/____" Then
-                rtfFORMULA.Append(" and p.validade_data_ini >= ")
-                rtfFORMULA.Append(Consultas.DataSQL(DateTime.Parse(Dados.validade_ini)))
-                rtfFORMULA.Append(" and p.validade_data_fim <= ")
-                rtfFORMULA.Append(Consultas.DataSQL(DateTime.Parse(Dados.validade_fim)))
+                Filtro.Append(" and p.validade_data_ini >= ")
+                Filtro.Append(Consultas.DataSQL(DateTime.Parse(Dados.validade_ini)))
+                Filtro.Append(" and p.validade_data_fim <= ")
+                Filtro.Append(Consultas.DataSQL(DateTime.Parse(Dados.validade_fim)))
             End If
 
             ' The mask here is dd/MM. Characters 0-1 are the day and 3-4 the month, so "05/03"
             ' gives day 5 and month 3. Month and day are compared together as month * 100 + day.
             If Dados.aniversario_ini <> "__/__" And Dados.aniversario_fim <> "__/__" Then
-                rtfFORMULA.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) >= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_ini.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_ini.Substring(0, 2)))
-                rtfFORMULA.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) <= ")
-                rtfFORMULA.Append(Integer.Parse(Dados.aniversario_fim.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_fim.Substring(0, 2)))
+                Filtro.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) >= ")
+                Filtro.Append(Integer.Parse(Dados.aniversario_ini.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_ini.Substring(0, 2)))
+                Filtro.Append(" and (month(p.nascimento) * 100 + day(p.nascimento)) <= ")
+                Filtro.Append(Integer.Parse(Dados.aniversario_fim.Substring(3, 2)) * 100 + Integer.Parse(Dados.aniversario_fim.Substring(0, 2)))
             End If
 
             If Dados.inclusao_inicio <> "__/__/____" And Dados.inclusao_fim <> "__/__/____" Then
-                rtfFORMULA.Append(" AND p.criacao_data >= ")
-                rtfFORMULA.Append(Consultas.DataSQL(DateTime.Parse(Dados.inclusao_inicio)))
-                rtfFORMULA.Append(" AND p.criacao_data <= ")
-                rtfFORMULA.Append(Consultas.DataSQL(DateTime.Parse(Dados.inclusao_fim)))
+                Filtro.Append(" AND p.criacao_data >= ")
+                Filtro.Append(Consultas.DataSQL(DateTime.Parse(Dados.inclusao_inicio)))
+                Filtro.Append(" AND p.criacao_data <= ")
+                Filtro.Append(Consultas.DataSQL(DateTime.Parse(Dados.inclusao_fim)))
             End If
 
             If Dados.obs.Trim.Length > 0 Then
-                rtfFORMULA.Append(" and ucase(p.obs) like '%")
-                rtfFORMULA.Append(Dados.obs.ToUpper.Replace("'", "''"))
-                rtfFORMULA.Append("%'")
+                Filtro.Append(" and ucase(p.obs) like '%")
+                Filtro.Append(Dados.obs.ToUpper.Replace("'", "''"))
+                Filtro.Append("%'")
             End If
 
             ' The plate filter refers to alias v, so it needs the two vehicle joins added here.
             If Dados.placa.Trim.Length > 0 Then
-                rtfFORMULA.Append(" and ucase(v.placa) like '%")
-                rtfFORMULA.Append(Dados.placa.ToUpper.Replace("'", "''"))
-                rtfFORMULA.Append("%'")
+                Filtro.Append(" and ucase(v.placa) like '%")
+                Filtro.Append(Dados.placa.ToUpper.Replace("'", "''"))
+                Filtro.Append("%'")
                 sql.Append("inner join pessoas_veiculos pv on pv.pessoa_id = p.id ")
                 sql.Append("inner join veiculos v on pv.veiculo_id = v.id ")
             End If
@@ -203,57 +203,57 @@ Partial Public Class Relatorios
             Restricoes = USUARIO.RetornaRestricoesClassif(minhaSESSAO.DadosUsuario.ID)
 
             If Restricoes.Length <> 0 And Dados.classificacao_id = 0 Then
-                rtfFORMULA.Append(" and p.classificacao_id in ")
-                rtfFORMULA.Append(Restricoes)
+                Filtro.Append(" and p.classificacao_id in ")
+                Filtro.Append(Restricoes)
             End If
 
             Restricoes = USUARIO.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
 
             If Restricoes.Length <> 0 And Dados.empresa_id = 0 Then
-                rtfFORMULA.Append(" and p.empresa_id in ")
-                rtfFORMULA.Append(Restricoes)
+                Filtro.Append(" and p.empresa_id in ")
+                Filtro.Append(Restricoes)
             End If
 
             ' In filter mode, classification 1 is always excluded.
-            rtfFORMULA.Append(" and p.classificacao_id <> 1 ")
+            Filtro.Append(" and p.classificacao_id <> 1 ")
 
-            ' ORDER BY is the last part of rtfFORMULA. Any condition appended after this point
+            ' ORDER BY is the last part of Filtro. Any condition appended after this point
             ' would land inside the sort clause.
-            rtfFORMULA.Append(" order by ")
+            Filtro.Append(" order by ")
 
             Select Case Dados.ordem
 
                 Case 1
-                    rtfFORMULA.Append("p.n_identificador")
+                    Filtro.Append("p.n_identificador")
 
                 ' Sorting by horario, classification, level or company uses an inner join. Only
                 ' members who have a matching row in that table are listed.
                 Case 2
-                    rtfFORMULA.Append("ho.nome")
+                    Filtro.Append("ho.nome")
                     sql.Append("inner join horarios ho on p.horario_id = ho.id ")
 
                 Case 3
-                    rtfFORMULA.Append("c.descricao")
+                    Filtro.Append("c.descricao")
                     sql.Append("inner join classificacoes c on p.classificacao_id = c.id ")
 
                 Case 4
-                    rtfFORMULA.Append("n.descricao")
+                    Filtro.Append("n.descricao")
                     sql.Append("inner join niveis n on p.nivel_id = n.id ")
 
                 Case 5
-                    rtfFORMULA.Append("p.estado")
+                    Filtro.Append("p.estado")
 
                 Case 6
-                    rtfFORMULA.Append("p.validade_data_fim")
+                    Filtro.Append("p.validade_data_fim")
 
                 Case 7
-                    rtfFORMULA.Append("e.nome")
+                    Filtro.Append("e.nome")
                     sql.Append("inner join empresas e on p.empresa_id = e.id ")
 
                 Case 8
-                    rtfFORMULA.Append("month(p.nascimento), day(p.nascimento)")
+                    Filtro.Append("month(p.nascimento), day(p.nascimento)")
                 Case Else
-                    rtfFORMULA.Append("p.nome")
+                    Filtro.Append("p.nome")
             End Select
 
             ' This where clause is written after every join and before the collected conditions.
@@ -265,12 +265,12 @@ Partial Public Class Relatorios
 
             ' Single-member mode has no estado filter and no classification exclusion. The
             ' unqualified id works because no join is added in this branch.
-            rtfFORMULA.Append(" where id = ")
-            rtfFORMULA.Append(PessoaID.ToString)
+            Filtro.Append(" where id = ")
+            Filtro.Append(PessoaID.ToString)
 
         End If
 
-        sql.Append(rtfFORMULA.ToString)
+        sql.Append(Filtro.ToString)
 
         Retorno.dt = New DataTable
         Retorno.dt.Columns.Add("texto", GetType(String))

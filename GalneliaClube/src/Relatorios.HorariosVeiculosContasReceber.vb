@@ -53,14 +53,14 @@ Partial Public Class Relatorios
         ' Walks backwards because rows are removed by index. A forward loop would skip the row
         ' after each removal.
         For i As Integer = dt.Rows.Count - 1 To 0 Step -1
-            Dim demitido As Boolean = CInt(dt.Rows(i)("estado")) = 2
+            Dim livre As Boolean = CInt(dt.Rows(i)("estado")) = 2
             ' AndAlso skips CInt when nivel_id is null, so a null level counts as no level.
             Dim niveisTemp As Boolean = (Not dt.Rows(i)("nivel_id") Is DBNull.Value AndAlso CInt(dt.Rows(i)("nivel_id")) > 1)
 
-            ' Dismissed people (estado 2) and people with a level above 1 share one label instead
+            ' Released people (estado 2) and people with a level above 1 share one label instead
             ' of a schedule. They are kept when HorarioID is 0 (all) or 1 (this group only), and
             ' removed when a specific schedule is asked for.
-            If demitido Or niveisTemp Then
+            If livre Or niveisTemp Then
                 '' Remove caso seja solicitado algum horario especifico.
                 If HorarioID < 2 Then
                     dt.Rows(i)("horario") = niveisLivres
