@@ -529,12 +529,12 @@ Partial Public Class Relatorios
                     strString = strString & Dados.ServicoVectoValor(i).Vencimento.ToString
                 End If
 
-                Dim VlrD As Double, VlrStr As String = Dados.ServicoVectoValor(i).ValorPago
+                Dim VlrD As Double
 
                 ' Only values that parse as numbers in the current culture are added to the total
                 ' and printed with two decimals. Any other text is printed as given and left out
                 ' of the sum.
-                If Double.TryParse(VlrStr, VlrD) Then
+                If Double.TryParse(Dados.ServicoVectoValor(i).ValorPago, VlrD) Then
                     strValor = StrDup(11, " ") & CDbl(Dados.ServicoVectoValor(i).ValorPago).ToString("0.00")
                     VlrPago += CDbl(Dados.ServicoVectoValor(i).ValorPago)
                 Else
