@@ -134,7 +134,7 @@ Public Class LimpezaBanco
         ' Estado 3 is the value this class writes, so people already switched off are not
         ' picked up again.
         strSQL.Append("select id from pessoas where estado <> ")
-        strSQL.Append(3)
+        strSQL.Append(CInt(TipoEstadoPessoa.Desligado))
         strSQL.Append(" and not id in (")
         strSQL.Append("select p.id from pessoas p, eventos_acessos a where p.id = a.pessoa_id and a.data >= ")
         ' Cutoff is midnight today minus DesligarPessoasDias. With 30, any access event dated
@@ -164,7 +164,7 @@ Public Class LimpezaBanco
                 End If
 
                 dataBase.Inicia_Update("pessoas")
-                dataBase.Insere_Campo("estado", 3, TiposCampos.Inteiro)
+                dataBase.Insere_Campo("estado", CInt(TipoEstadoPessoa.Desligado), TiposCampos.Inteiro)
                 dataBase.Insere_Where("id", CInt(dtPessoas.Rows(count)("id")), TiposCampos.Inteiro, "=")
                 dataBase.Atualiza()
             Next
@@ -196,7 +196,7 @@ Public Class LimpezaBanco
             End If
 
             dataBase.Inicia_Update("pessoas")
-            dataBase.Insere_Campo("estado", 3, TiposCampos.Inteiro)
+            dataBase.Insere_Campo("estado", CInt(TipoEstadoPessoa.Desligado), TiposCampos.Inteiro)
             dataBase.Insere_Where("id", CInt(lstIdsDebitos.Item(count)), TiposCampos.Inteiro, "=")
             dataBase.Atualiza()
         Next

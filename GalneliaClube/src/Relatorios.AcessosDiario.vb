@@ -50,7 +50,7 @@ Partial Public Class Relatorios
             .Append("FROM eventos_acessos ea ")
             .Append("INNER JOIN pessoas p ON p.id = ea.pessoa_id ")
             .Append("INNER JOIN equipamentos e ON e.id = ea.equipamento_id ")
-            .Append("WHERE p.estado <> " & CStr(3))
+            .Append("WHERE p.estado <> " & CInt(TipoEstadoPessoa.Desligado).ToString)
 
             ' There is no leading AND because this text follows "WHERE " in the subquery. The
             ' other branch adds " AND " itself.

@@ -44,7 +44,7 @@ Partial Public Class Relatorios
         End If
 
         Str.Append(" where pessoas.estado <> ")
-        Str.Append((3).ToString)
+        Str.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
 
         ' An explicit classification replaces the user's permitted-classification list instead of
         ' being combined with it.
@@ -198,7 +198,7 @@ Partial Public Class Relatorios
         ' Dismissed people, estado 3, are shown only when IncluirDesligados is set.
         If Not IncluirDesligados Then
             Sql.Append(" and p.estado <> ")
-            Sql.Append((3).ToString)
+            Sql.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
         End If
 
         Sql.Append(" and ")
@@ -319,7 +319,7 @@ Partial Public Class Relatorios
         Str.Append("select p.nome, c.descricao as classificacao, h.data_inicio, h.hora_inicio, h.data_fim, h.hora_fim, p.empresa_id ")
         Str.Append("from pessoas p, classificacoes c, classificacao_historico h ")
         Str.Append("where h.classificacao_id = c.id and h.pessoa_id = p.id and p.estado <> ")
-        Str.Append((3).ToString)
+        Str.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
         Str.Append(" and ")
         Str.Append(DataCampo)
         Str.Append(" >= ")
@@ -435,7 +435,7 @@ Partial Public Class Relatorios
         Sql.Append(" and a.pessoa_id = p.id")
         Sql.Append(" and a.equipamento_id = e.id")
         Sql.Append(" and p.estado <> ")
-        Sql.Append((3).ToString)
+        Sql.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
         Sql.Append(" and a.data >= ")
         Sql.Append(Consultas.DataSQL(DataIni))
         Sql.Append(" and a.data <= ")
@@ -581,7 +581,7 @@ Partial Public Class Relatorios
             End If
             .Append("WHERE liberacoes_extras.pessoa_id = pessoas.id AND pessoas.classificacao_id = classificacoes.id ")
             .Append("AND pessoas.estado <> ")
-            .Append((3).ToString)
+            .Append(CInt(TipoEstadoPessoa.Desligado).ToString)
             If TurmaID > 0 Then
                 .Append(" and pessoas_turmas.pessoa_id = pessoas.id ")
                 .Append(" and pessoas_turmas.turma_id = ")

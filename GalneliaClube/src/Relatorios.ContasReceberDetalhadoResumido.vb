@@ -210,7 +210,7 @@ Partial Public Class Relatorios
         If PessoasDesligadas = False Then
             ' Persons with estado 3 are left out unless PessoasDesligadas is True.
             asSQL.Append(" AND p.estado <> ")
-            asSQL.Append(3)
+            asSQL.Append(CInt(TipoEstadoPessoa.Desligado))
         End If
 
         asSQL.Append(" order by ")
@@ -535,7 +535,7 @@ Partial Public Class Relatorios
 
         If PessoasDesligadas = False Then
             asSQL2.Append(" AND p.estado <> ")
-            asSQL2.Append(3)
+            asSQL2.Append(CInt(TipoEstadoPessoa.Desligado))
         End If
 
         ' Every fragment in asSQL2 must begin with a five-character " and " (or " AND "), because

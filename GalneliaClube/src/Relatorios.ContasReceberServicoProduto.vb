@@ -224,7 +224,7 @@ Partial Public Class Relatorios
         ' People with estado 3 are left out unless PessoasDesligadas is True.
         If PessoasDesligadas = False Then
             comandoDiv.Append(" AND p.estado <> ")
-            comandoDiv.Append(3)
+            comandoDiv.Append(CInt(Comum.TipoEstadoPessoa.Desligado))
         End If
 
         ' Substring(5) removes the leading " and " of the first condition. For example, " and p.id
@@ -493,7 +493,7 @@ Partial Public Class Relatorios
 
         If PessoasDesligadas = False Then
             comandoDiv.Append(" AND p.estado <> ")
-            comandoDiv.Append(3)
+            comandoDiv.Append(CInt(Comum.TipoEstadoPessoa.Desligado))
         End If
 
         ' The WHERE has to be appended before the group by that closes the totais subquery, since
@@ -712,7 +712,7 @@ Partial Public Class Relatorios
         ' People with estado 3 are left out unless PessoasDesligadas is True.
         If PessoasDesligadas = False Then
             comandoDiv.Append(" AND p.estado <> ")
-            comandoDiv.Append(3)
+            comandoDiv.Append(CInt(Comum.TipoEstadoPessoa.Desligado))
         End If
 
         If comandoDiv.Length > 0 Then comando.Append(" WHERE " & comandoDiv.ToString.Substring(5))

@@ -311,7 +311,7 @@ Partial Public Class Relatorios
             .Append(" AND pessoas.classificacao_id = classificacoes.id ")
             .Append(" AND pessoas.id = eventos_acessos.pessoa_id ")
             .Append(" and pessoas.estado <> ")
-            .Append("3")
+            .Append(CInt(TipoEstadoPessoa.Desligado).ToString)
             .Append(" AND (eventos_acessos.data between ")
             .Append(Consultas.DataSQL(DataInicio))
             .Append(" AND ")

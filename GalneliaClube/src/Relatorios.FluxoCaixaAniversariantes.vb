@@ -461,7 +461,7 @@ Partial Public Class Relatorios
         ' Rows without a birth date are excluded because age and the dd/MM text are computed from
         ' it. State 3 is never listed.
         sql.Append("AND pessoas.horario_id = horarios.id AND pessoas.nivel_id = niveis.id and pessoas.nascimento is not null and pessoas.estado <> ")
-        sql.Append("3")
+        sql.Append(CInt(Galnelia.Comum.TipoEstadoPessoa.Desligado).ToString)
         sql.Append(CondicaoSQL.ToString())
 
         stuRet.dt = cConsultas.RetornaTabela(sql.ToString(), 0, True)
@@ -559,7 +559,7 @@ Partial Public Class Relatorios
         sql.Append("inner join classificacoes c on c.id = p.classificacao_id ")
         sql.Append("inner join empresas e on e.id = p.empresa_id ")
         sql.Append("where p.estado <> ")
-        sql.Append(3)
+        sql.Append(CInt(Galnelia.Comum.TipoEstadoPessoa.Desligado))
 
         ' The subtitle names only filters chosen explicitly; user restrictions narrow the query
         ' without appearing in it.

@@ -31,7 +31,7 @@ Partial Public Class Relatorios
         sql.Append("from pessoas p, empresas e ")
         ' People in state 3 are never listed.
         sql.Append("where e.id = p.empresa_id and p.estado <> ")
-        sql.Append("3")
+        sql.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
         ' The restriction comes back as a ready SQL list and is appended as is. An empty value
         ' means no restriction.
         restricoesEmpresa = oUsuarios.RetornaRestricoesEmpresas(minhaSESSAO.DadosUsuario.ID)
@@ -147,7 +147,7 @@ Partial Public Class Relatorios
         If juntar_pessoa Then
             sql.Append(", pessoas p, pessoas_veiculos pv")
             sql.Append(" where p.id = pv.pessoa_id and v.id = pv.veiculo_id and p.estado <> ")
-            sql.Append("3")
+            sql.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
         End If
 
         If String.IsNullOrEmpty(Filtros.Placa) = False Then
@@ -271,7 +271,7 @@ Partial Public Class Relatorios
         sql.Append("select v.placa, v.marca, v.modelo, v.cor, p.id, p.nome, p.n_folha, e.nome as empresa, c.descricao as classificacao, p.empresa_id")
         sql.Append(" from veiculos v, pessoas p, empresas e, classificacoes c, pessoas_veiculos pv")
         sql.Append(" where p.empresa_id = e.id and p.classificacao_id = c.id and pv.pessoa_id = p.id and pv.veiculo_id = v.id and p.estado <> ")
-        sql.Append("3")
+        sql.Append(CInt(TipoEstadoPessoa.Desligado).ToString)
 
         If String.IsNullOrEmpty(Filtros.Placa) = False Then
             sql.Append(" and v.placa like '")

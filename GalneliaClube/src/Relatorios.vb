@@ -104,7 +104,7 @@ Partial Public Class Relatorios
 		' estado 3 from the result.
 		If Not stuFILTRO.PessoasDesligadas Then
 			strSQL.Append(" AND p.estado <> ")
-			strSQL.Append(3)	' estado = 3 ->pessoa desligada no clube
+			strSQL.Append(CInt(TipoEstadoPessoa.Desligado))	' estado = 3 ->pessoa desligada no clube
 		End If
 
 		If stuFILTRO.Pessoa > 0 Then
