@@ -734,14 +734,14 @@ Partial Public Class Relatorios
         WHERE.Append(" ORDER BY ")
         ' Any ordem outside 1 to 8 sorts by name.
         Select Case (DADOS.ordem)
-            Case 1 : WHERE.Append("pessoas.n_identificador")
-            Case 2 : WHERE.Append("horarios.nome")
-            Case 3 : WHERE.Append("classificacoes.descricao")
-            Case 4 : WHERE.Append("niveis.descricao")
-            Case 5 : WHERE.Append("pessoas.estado")
-            Case 6 : WHERE.Append("pessoas.validade_data_fim")
-            Case 7 : WHERE.Append("empresas.nome")
-            Case 8 : WHERE.Append("month(pessoas.nascimento), day(pessoas.nascimento)")
+            Case OrdenacaoListagemPessoas.Matricula : WHERE.Append("pessoas.n_identificador")
+            Case OrdenacaoListagemPessoas.Horario : WHERE.Append("horarios.nome")
+            Case OrdenacaoListagemPessoas.Classificacao : WHERE.Append("classificacoes.descricao")
+            Case OrdenacaoListagemPessoas.Nivel : WHERE.Append("niveis.descricao")
+            Case OrdenacaoListagemPessoas.Situacao : WHERE.Append("pessoas.estado")
+            Case OrdenacaoListagemPessoas.Vencimento : WHERE.Append("pessoas.validade_data_fim")
+            Case OrdenacaoListagemPessoas.Empresa : WHERE.Append("empresas.nome")
+            Case OrdenacaoListagemPessoas.Aniversario : WHERE.Append("month(pessoas.nascimento), day(pessoas.nascimento)")
             Case Else : WHERE.Append("pessoas.nome")
         End Select
 

@@ -156,19 +156,19 @@ Partial Public Class Relatorios
         ' Any filter added after this point would land after ORDER BY.
         t.Append(" ORDER BY ")
         Select Case DADOS.ordem
-            Case 1
+            Case OrdenacaoListagemPessoas.Matricula
                 t.Append("pessoas.n_identificador")
-            Case 2
+            Case OrdenacaoListagemPessoas.Horario
                 t.Append("horarios.nome")
-            Case 3
+            Case OrdenacaoListagemPessoas.Classificacao
                 t.Append("classificacoes.descricao")
-            Case 4
+            Case OrdenacaoListagemPessoas.Nivel
                 t.Append("niveis.descricao")
-            Case 5
+            Case OrdenacaoListagemPessoas.Situacao
                 t.Append("pessoas.estado")
-            Case 6
+            Case OrdenacaoListagemPessoas.Vencimento
                 t.Append("pessoas.validade_data_fim")
-            Case 7
+            Case OrdenacaoListagemPessoas.Empresa
                 t.Append("empresas.nome")
             Case Else
                 t.Append("pessoas.nome")

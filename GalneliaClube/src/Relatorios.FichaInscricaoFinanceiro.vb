@@ -223,34 +223,34 @@ Partial Public Class Relatorios
 
             Select Case Dados.ordem
 
-                Case 1
+                Case OrdenacaoListagemPessoas.Matricula
                     Filtro.Append("p.n_identificador")
 
                 ' Sorting by horario, classification, level or company uses an inner join. Only
                 ' members who have a matching row in that table are listed.
-                Case 2
+                Case OrdenacaoListagemPessoas.Horario
                     Filtro.Append("ho.nome")
                     sql.Append("inner join horarios ho on p.horario_id = ho.id ")
 
-                Case 3
+                Case OrdenacaoListagemPessoas.Classificacao
                     Filtro.Append("c.descricao")
                     sql.Append("inner join classificacoes c on p.classificacao_id = c.id ")
 
-                Case 4
+                Case OrdenacaoListagemPessoas.Nivel
                     Filtro.Append("n.descricao")
                     sql.Append("inner join niveis n on p.nivel_id = n.id ")
 
-                Case 5
+                Case OrdenacaoListagemPessoas.Situacao
                     Filtro.Append("p.estado")
 
-                Case 6
+                Case OrdenacaoListagemPessoas.Vencimento
                     Filtro.Append("p.validade_data_fim")
 
-                Case 7
+                Case OrdenacaoListagemPessoas.Empresa
                     Filtro.Append("e.nome")
                     sql.Append("inner join empresas e on p.empresa_id = e.id ")
 
-                Case 8
+                Case OrdenacaoListagemPessoas.Aniversario
                     Filtro.Append("month(p.nascimento), day(p.nascimento)")
                 Case Else
                     Filtro.Append("p.nome")

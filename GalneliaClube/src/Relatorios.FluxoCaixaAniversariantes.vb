@@ -404,28 +404,28 @@ Partial Public Class Relatorios
         CondicaoSQL.Append(" ORDER BY ")
 
         Select Case Dados.ordem
-            Case 1
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Matricula
                 CondicaoSQL.Append("pessoas.n_identificador")
 
-            Case 2
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Horario
                 CondicaoSQL.Append("horarios.nome")
 
-            Case 3
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Classificacao
                 CondicaoSQL.Append("classificacoes.descricao")
 
-            Case 4
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Nivel
                 CondicaoSQL.Append("niveis.descricao")
 
-            Case 5
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Situacao
                 CondicaoSQL.Append("pessoas.estado")
 
-            Case 6
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Vencimento
                 CondicaoSQL.Append("pessoas.validade_data_fim")
 
-            Case 7
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Empresa
                 CondicaoSQL.Append("empresas.nome")
 
-            Case 8
+            Case Galnelia.Comum.OrdenacaoListagemPessoas.Aniversario
                 ' Orders by calendar birthday, ignoring the year.
                 CondicaoSQL.Append("month(pessoas.nascimento), day(pessoas.nascimento)")
 
