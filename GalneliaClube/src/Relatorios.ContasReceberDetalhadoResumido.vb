@@ -57,7 +57,7 @@ Partial Public Class Relatorios
             asSQL.Append(" and ")
         End If
 
-        If TipoData = 0 Then
+        If TipoData = CInt(TpData.vencimento_conta) Then
             asSQL.Append(" cr.vencimento >= ")
             asSQL.Append(objCONSULTAS.DataSQL(DataIni))
             asSQL.Append(" and cr.vencimento <= ")
@@ -347,7 +347,7 @@ Partial Public Class Relatorios
         ' When any filter depends on payments (payment type, payment date, or the paying user),
         ' the inner join drops charges with no matching payment. Otherwise the left join keeps
         ' them, with null pagto_data and pagto_valor.
-        If TipoPagamentoID > 0 Or TipoData = 1 Or (UsuarioID > 0 And UsuarioPagamento = True) Then
+        If TipoPagamentoID > 0 Or TipoData = CInt(TpData.pagto_data) Or (UsuarioID > 0 And UsuarioPagamento = True) Then
             asSQL.Append(" inner join ")
         Else
             asSQL.Append(" left join ")
@@ -366,7 +366,7 @@ Partial Public Class Relatorios
 
         ' With due-date filtering, only payments on charges that fall due in the range are
         ' aggregated. The outer query applies the same range to cr.vencimento through asSQL2.
-        If TipoData = 0 Then
+        If TipoData = CInt(TpData.vencimento_conta) Then
             asSQL.Append(" crp.conta_receber_id in ( ")
             asSQL.Append(" SELECT i.id FROM contas_receber i WHERE  ")
             asSQL.Append(" i.vencimento >= ")
@@ -399,7 +399,7 @@ Partial Public Class Relatorios
 
         ' asSQL2 collects the outer WHERE conditions, each starting with " and "; see the note on
         ' the WHERE assembly below.
-        If TipoData = 0 Then
+        If TipoData = CInt(TpData.vencimento_conta) Then
             asSQL2.Append(" and cr.vencimento >= ")
             asSQL2.Append(objCONSULTAS.DataSQL(DataIni))
             asSQL2.Append(" and cr.vencimento <= ")

@@ -32,7 +32,7 @@ Partial Public Class Relatorios
         ' Filtering by payment type, payment date or the user who recorded the payment only makes
         ' sense for paid accounts, so the join drops accounts with no matching payment. Otherwise
         ' a left join keeps unpaid accounts, with null payment columns.
-        If TipoPagamentoID > 0 Or TipoData = 1 Or (UsuarioID > 0 And UsuarioPagamento) Then
+        If TipoPagamentoID > 0 Or TipoData = CInt(Comum.TpData.pagto_data) Or (UsuarioID > 0 And UsuarioPagamento) Then
             comando.Append(" inner join ")
         Else
             comando.Append(" left join ")
@@ -54,7 +54,7 @@ Partial Public Class Relatorios
 
         ' TipoData 0 limits payments to accounts due in the period. Any other value limits by the
         ' payment date itself.
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comando.Append(" crp.conta_receber_id in ( ")
             comando.Append(" SELECT i.id FROM contas_receber i WHERE  ")
             comando.Append(" i.vencimento >= ")
@@ -93,7 +93,7 @@ Partial Public Class Relatorios
         ' because the first one is cut off when the WHERE is built. With a payment-date period,
         ' the outer query has no date condition, and the period is enforced only through the inner
         ' join on payments.
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comandoDiv.Append(" and cr.vencimento >= ")
             comandoDiv.Append(cons.DataSQL(DataIni))
             comandoDiv.Append(" and cr.vencimento <= ")
@@ -320,7 +320,7 @@ Partial Public Class Relatorios
         comando.Append(" then 1 else 0 end) as quitados, sum(crp.pagto_valor) as pagto_valor ")
         comando.Append("from contas_receber cr ")
 
-        If TipoPagamentoID > 0 Or TipoData = 1 Or (UsuarioID > 0 And UsuarioPagamento) Then
+        If TipoPagamentoID > 0 Or TipoData = CInt(Comum.TpData.pagto_data) Or (UsuarioID > 0 And UsuarioPagamento) Then
             comando.Append(" inner join ")
         Else
             comando.Append(" left join ")
@@ -335,7 +335,7 @@ Partial Public Class Relatorios
             comando.Append(" and ")
         End If
 
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comando.Append(" crp.conta_receber_id in ( ")
             comando.Append(" SELECT i.id FROM contas_receber i WHERE  ")
             comando.Append(" i.vencimento >= ")
@@ -367,7 +367,7 @@ Partial Public Class Relatorios
 
         ' All of comandoDiv ends up inside the totais subquery, so the filters act on accounts
         ' before they are grouped per service.
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comandoDiv.Append(" and cr.vencimento >= ")
             comandoDiv.Append(cons.DataSQL(DataIni))
             comandoDiv.Append(" and cr.vencimento <= ")
@@ -545,7 +545,7 @@ Partial Public Class Relatorios
 
         ' As in the service report, payment-based filters turn the join into an inner join so
         ' accounts with no matching payment drop out.
-        If TipoPagamentoID > 0 Or TipoData = 1 Or (UsuarioID > 0 And UsuarioPagamento) Then
+        If TipoPagamentoID > 0 Or TipoData = CInt(Comum.TpData.pagto_data) Or (UsuarioID > 0 And UsuarioPagamento) Then
             comando.Append(" inner join ")
         Else
             comando.Append(" left join ")
@@ -563,7 +563,7 @@ Partial Public Class Relatorios
 
         ' TipoData 0 limits payments to accounts due in the period. Any other value limits by the
         ' payment date itself.
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comando.Append(" crp.conta_receber_id in ( ")
             comando.Append(" SELECT i.id FROM contas_receber i WHERE  ")
             comando.Append(" i.vencimento >= ")
@@ -593,7 +593,7 @@ Partial Public Class Relatorios
 
         ' Conditions must start with a five-character " and " because the first one is cut off
         ' when the WHERE is built.
-        If TipoData = 0 Then
+        If TipoData = CInt(Comum.TpData.vencimento_conta) Then
             comandoDiv.Append(" and cr.vencimento >= ")
             comandoDiv.Append(cons.DataSQL(DataIni))
             comandoDiv.Append(" and cr.vencimento <= ")
