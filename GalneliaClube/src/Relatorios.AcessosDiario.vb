@@ -117,11 +117,11 @@ Partial Public Class Relatorios
             ' 0: Todos, 1: Somente entrada, 2: Somente saida, 3: Sem acesso
             Select Case FiltroSentido
                 Case 1
-                    sSQLWhere.Append(" AND ea.tipo_acesso = " & 1)
+                    sSQLWhere.Append(" AND ea.tipo_acesso = " & CInt(TiposRegistroAcesso.Entrada))
                 Case 2
-                    sSQLWhere.Append(" AND ea.tipo_acesso = " & 2)
+                    sSQLWhere.Append(" AND ea.tipo_acesso = " & CInt(TiposRegistroAcesso.Saida))
                 Case 3
-                    sSQLWhere.Append(" AND ea.tipo_acesso = " & 0)
+                    sSQLWhere.Append(" AND ea.tipo_acesso = " & CInt(TiposRegistroAcesso.Nulo))
             End Select
 
             ' 255 means no peripheral filter.

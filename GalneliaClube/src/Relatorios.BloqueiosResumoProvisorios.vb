@@ -22,7 +22,7 @@ Partial Public Class Relatorios
 
         ' Due-date mode shows a single date. The end, time and separator columns get zero width,
         ' and the name takes over their space.
-        If TData = 0 Then
+        If TData = TipoDataBloqueiosExtras.Vencimento Then
 
             For Each pg As StiPage In report.Pages
 
@@ -75,12 +75,12 @@ Partial Public Class Relatorios
 
             ' TData 0 selects tipo 1 rows by data_inicio. Any other value selects tipo 0 rows, by
             ' data_inicio when TData is 1 and by data_fim otherwise.
-            If TData = 0 Then
+            If TData = TipoDataBloqueiosExtras.Vencimento Then
                 .Append(" and be.tipo = 1 and be.data_inicio between " & Consultas.DataSQL(DataInicial) & " and " & Consultas.DataSQL(DataFinal))
                 SBFiltros.Append(minhaSESSAO.TraduzPalavra("Vencimento"))
             Else
                 .Append(" and be.tipo = 0 and ")
-                If TData = 1 Then
+                If TData = TipoDataBloqueiosExtras.DataInicial Then
                     .Append("be.data_inicio")
                     SBFiltros.Append(minhaSESSAO.TraduzPalavra("Data Inicial"))
                 Else

@@ -53,7 +53,7 @@ Partial Public Class Relatorios
         ' Walks backwards because rows are removed by index. A forward loop would skip the row
         ' after each removal.
         For i As Integer = dt.Rows.Count - 1 To 0 Step -1
-            Dim livre As Boolean = CInt(dt.Rows(i)("estado")) = 2
+            Dim livre As Boolean = CInt(dt.Rows(i)("estado")) = CInt(TipoEstadoPessoa.Livre)
             ' AndAlso skips CInt when nivel_id is null, so a null level counts as no level.
             Dim niveisTemp As Boolean = (Not dt.Rows(i)("nivel_id") Is DBNull.Value AndAlso CInt(dt.Rows(i)("nivel_id")) > 1)
 
@@ -74,7 +74,7 @@ Partial Public Class Relatorios
             ' other remaining state is dropped. AndAlso stops before CInt when horario_id is null.
             ' With HorarioID 1 the requested id never matches here, so only the levels-and-free
             ' group survives.
-            If CInt(dt.Rows(i)("estado")) = 0 And Not dt.Rows(i)("horario_id") Is DBNull.Value AndAlso CInt(dt.Rows(i)("horario_id")) > 2 Then
+            If CInt(dt.Rows(i)("estado")) = CInt(TipoEstadoPessoa.Ativo) And Not dt.Rows(i)("horario_id") Is DBNull.Value AndAlso CInt(dt.Rows(i)("horario_id")) > 2 Then
                 '' Remove caso seja solicitado algum horario especifico.
                 If HorarioID = 0 Or CInt(dt.Rows(i)("horario_id")) = HorarioID Then
                     dt.Rows(i)("horario") = objHorarios.RetornaNome(CInt(dt.Rows(i)("horario_id")))
