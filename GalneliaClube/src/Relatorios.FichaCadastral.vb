@@ -17,7 +17,7 @@ Partial Public Class Relatorios
         Dim EMP As New Empresas(minhaSESSAO, False, False)
         Dim P As New Pessoas(minhaSESSAO)
         Dim PE As New Pessoas.stuPESSOA
-        Dim T1 As New Classificacoes(minhaSESSAO)
+        Dim CLASSIF As New Classificacoes(minhaSESSAO)
         Dim HOR As New Horarios(minhaSESSAO)
         Dim EMPNOME As New Empresas(minhaSESSAO, False, False)
         Dim NI As New Niveis(minhaSESSAO)
@@ -219,7 +219,7 @@ Partial Public Class Relatorios
             empresaId = 1
         End If
         Ret.logo = EMP.RetornaLogo(empresaId)
-        Dim U2 As New System.Text.StringBuilder
+        Dim linha As New System.Text.StringBuilder
         Dim dt2 As New DataTable
         Dim dtPerg As DataTable
         Dim grupoAtual As String
@@ -230,7 +230,7 @@ Partial Public Class Relatorios
             PE = New Pessoas.stuPESSOA
             ' A member that LocalizarPessoa can't load is skipped and produces no lines.
             If P.LocalizarPessoa(CInt(r("id")), PE) Then
-                With U2
+                With linha
                     dt2.Rows.Add(PE.ID, minhaSESSAO.TraduzPalavra("DADOS DE IDENTIFICAÇÃO", False, False))
                     .Clear()
                     .Append("  ")
@@ -260,7 +260,7 @@ Partial Public Class Relatorios
                     .Clear()
                     .Append("  ")
                     .Append(minhaSESSAO.TraduzPalavra("CLASSIFICAÇÃO", False, False).PadRight(20))
-                    .Append(T1.RetornaDescricao(PE.ClassificacaoID))
+                    .Append(CLASSIF.RetornaDescricao(PE.ClassificacaoID))
                     dt2.Rows.Add(PE.ID, ArrumarLinhaWeb(.ToString))
 
                     .Clear()
