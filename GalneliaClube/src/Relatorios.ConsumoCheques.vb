@@ -166,8 +166,8 @@ Partial Public Class Relatorios
         DT.Columns("hora").AllowDBNull = True
 
         ' Assumes all rows of one product are adjacent, so a change of id marks the product's
-        ' first movement. The order by product column and then c.data, c.hora is what keeps them
-        ' together.
+        ' first movement. The order by product column, then p.id, then c.data, c.hora is what keeps
+        ' them together.
         For i = 0 To DT.Rows.Count - 1
             If CInt(DT.Rows(i)("id")) <> ProdutoID Then
 

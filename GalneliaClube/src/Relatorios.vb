@@ -196,7 +196,6 @@ Partial Public Class Relatorios
 		strSQL.Append(cnnBanco.DataSQL(Date.Now.Date))
 		strSQL.Append(" and quitado = ")
 		strSQL.Append(cnnBanco.BooleanSQL(False))
-		strSQL.Append(" and crp.conta_receber_id = cr.id ")
 		If stuFILTRO.Servico > 0 Then strSQL.Append(" and cr.servico_id = " & stuFILTRO.Servico.ToString)
 		If stuFILTRO.ProdutoID > 0 Then strSQL.Append(" and cr.produto_id = " & stuFILTRO.ProdutoID.ToString)
 		strSQL.Append(" group by cr.pessoa_id ")
@@ -318,15 +317,15 @@ Partial Public Class Relatorios
 		' In payables mode the company slot shows NomeAluno instead of NomeEmpresa.
 		If ModoContasPagar = False Then strTexto(6) = Dados.NomeEmpresa Else strTexto(6) = Dados.NomeAluno
 
-		If (ModoContasPagar = False And Dados.CnpjCPF.Trim.Length > 0) Or (ModoContasPagar And Dados.CnpjCredor.Trim.Length > 0) Then
+		If If(ModoContasPagar, Dados.CnpjCredor, Dados.CnpjCPF).Trim.Length > 0 Then
 			If ModoContasPagar = False Then strTexto(7) = Dados.CnpjCPF & vbNewLine Else strTexto(7) = Dados.CnpjCredor & vbNewLine
 		End If
 
-		If (ModoContasPagar = False And Dados.Endereco.Trim.Length > 0) Or (ModoContasPagar And Dados.EnderecoCredor.Trim.Length > 0) Then
+		If If(ModoContasPagar, Dados.EnderecoCredor, Dados.Endereco).Trim.Length > 0 Then
 			If ModoContasPagar = False Then strTexto(7) += Dados.Endereco & vbNewLine Else strTexto(7) += Dados.EnderecoCredor & vbNewLine
 		End If
 
-		If (ModoContasPagar = False And Dados.Fone.Trim.Length > 0) Or (ModoContasPagar And Dados.FoneCredor.Trim.Length > 0) Then
+		If If(ModoContasPagar, Dados.FoneCredor, Dados.Fone).Trim.Length > 0 Then
 			If ModoContasPagar = False Then
 				strTexto(7) += Dados.Fone
 				If Dados.Cidade.Trim.Length > 0 Then strTexto(7) += " - "
