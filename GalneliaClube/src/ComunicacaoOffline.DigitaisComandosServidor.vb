@@ -468,10 +468,9 @@ Partial Public Class ComunicacaoOffline
             Return Retorno
 
         Catch ex As Exception
+            If canal IsNot Nothing Then canal.Abort()
             Return False
 
-        Finally
-            If canal IsNot Nothing Then canal.Abort()
         End Try
     End Function
 
@@ -512,10 +511,9 @@ Partial Public Class ComunicacaoOffline
             Return Retorno
 
         Catch ex As Exception
+            If canal IsNot Nothing Then canal.Abort()
             Return False
 
-        Finally
-            If canal IsNot Nothing Then canal.Abort()
         End Try
     End Function
 

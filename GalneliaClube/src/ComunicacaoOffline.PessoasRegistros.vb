@@ -51,8 +51,9 @@ Partial Public Class ComunicacaoOffline
                     mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, False)
 
                     canal.Close()
-                Finally
+                Catch
                     canal.Abort()
+                    Throw
                 End Try
 
             Catch ex1 As EndpointNotFoundException
@@ -227,8 +228,9 @@ Partial Public Class ComunicacaoOffline
                     mRet = cliente.RecebeRegistros(IDEquipamento, dtREJEITADOS)
 
                     canal.Close()
-                Finally
+                Catch
                     canal.Abort()
+                    Throw
                 End Try
 
             Catch ex1 As EndpointNotFoundException

@@ -100,7 +100,7 @@ Partial Public Class ComunicacaoOffline
                 objRESPOSTA_OFFLINE.ErroComunicacao = True
                 objRESPOSTA_OFFLINE.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro ao conectar com o servidor")
             Finally
-                If fact IsNot Nothing AndAlso fact.State <> CommunicationState.Closed Then fact.Abort()
+                If fact IsNot Nothing Then fact.Abort()
             End Try
         Else
 

@@ -193,8 +193,7 @@ Partial Public Class ComunicacaoOnline
 
             If ind = -1 Then Exit Sub
 
-            ' Sentido.Saida is exit, matching the Select Case below. Non-turnstile devices are
-            ' flagged with Not Catraca.
+            ' Non-turnstile devices are flagged with Not Catraca.
             log_comu.SalvarLinha(matricula, Now.Date, Now.ToString("HH:mm:ss"), _
                                  lstEQUIPAMENTOS(ind).Codigo, False, &HFF, Not semDigital, _
                                  sentido = BiometriaGalnelia.Sentido.Saida, Not lstEQUIPAMENTOS(ind).Catraca, _

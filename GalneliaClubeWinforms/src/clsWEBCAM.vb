@@ -80,10 +80,7 @@ Public Class clsWEBCAM
         If iRunning = True Then
             closeCam()
             Application.DoEvents()
-            hHwnd = capCreateCaptureWindowA(iDevice, WS_VISIBLE Or WS_CHILD, 0, 0, OutputWidth, CShort(OutputHeight), parentHwnd, 0)
-            If setCam() = False Then
-                DestroyWindow(hHwnd)
-            End If
+            initCam(parentHwnd)
         End If
 
     End Sub

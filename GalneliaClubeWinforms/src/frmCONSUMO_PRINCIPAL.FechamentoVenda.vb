@@ -347,7 +347,7 @@ Partial Public Class frmCONSUMO_PRINCIPAL
                 lnkMENSAGENS.Text += " (" & xQuantMSG.ToString & ")"
                 ' A new Font is built from the current one, because a font's style cannot be
                 ' changed in place.
-                If Not lnkMENSAGENS.Font.Bold Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
+                If lnkMENSAGENS.Font.Style <> FontStyle.Bold Then lnkMENSAGENS.Font = New Font(lnkMENSAGENS.Font, FontStyle.Bold)
             Else
                 imgMensagemAviso.Visible = False
                 lnkMENSAGENS.Text = DLLSessao.TraduzPalavra("Mensagens", False, False)

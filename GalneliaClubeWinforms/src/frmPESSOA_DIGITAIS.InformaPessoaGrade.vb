@@ -127,7 +127,7 @@ Partial Public Class frmPESSOA_DIGITAIS
         ' only for fingerprint, iris or no type (-1), and is otherwise cleared and disabled.
         If tipos_scanner.Length = 1 Then
             tipo_biometria_selecionada = tipos_scanner(0)
-            If tipo_biometria_selecionada = TiposBiometrias.FingerPrint Or tipo_biometria_selecionada = TiposBiometrias.Iris Or tipo_biometria_selecionada = -1 Then
+            If tipo_biometria_selecionada = TiposBiometrias.FingerPrint Or tipo_biometria_selecionada = TiposBiometrias.Iris Or tipo_biometria_selecionada = TiposBiometrias.NaoInformado Then
                 chkMASTER.Enabled = True
             Else
                 chkMASTER.Checked = False

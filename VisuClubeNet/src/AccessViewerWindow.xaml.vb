@@ -350,7 +350,6 @@ Partial Public Class AccessViewerWindow
                     resposta = xCanal.ProcuraPessoaServidor(N_identificador, permissao)
                     LiberarAcesso(xCanal, permissao, resposta)
 
-                    CType(xCanal, IClientChannel).Close()
                     xFabrica.Close()
                 Catch
                     xFabrica.Abort()
