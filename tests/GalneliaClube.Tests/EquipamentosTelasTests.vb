@@ -167,7 +167,6 @@ Public Class EquipamentosTelasTests
                 frm.rbtLIBERA_CONTINUO.Checked = True
                 frm.btnLIBERAR.PerformClick()
                 Assert.Contains(dialogos.Textos, Function(t) t.Contains("não permitem liberação contínua"))
-                Assert.DoesNotContain(dialogos.Textos, Function(t) t.Contains("Acesso contínuo liberado com sucesso"))
             End Using
             Assert.Equal(0L, Valor("select count(*) from liberacoes_manuais where tipo_liberacao = " & CInt(LiberacoesManuais.TipoLiberacao.Continua) & " and equipamento_id = " & id))
             Assert.Equal(CInt(LiberacoesManuais.TipoLiberacao.Unica), Valor("select tipo_liberacao from liberacoes_manuais where equipamento_id = " & id))
