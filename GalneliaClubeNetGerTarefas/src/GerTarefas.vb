@@ -251,8 +251,13 @@ Public Class GerTarefas
         Dim stuAvisoComunicacao As New AgendaComunicacao.stuAVISOTAREFA
         Dim stuAvisoSeta As New AgendaTarefas.stuAVISOTAREFA
         Dim atualizarExecucao As Boolean = True
+        ' A task is due when its hora lies between the previous pass and this one, so a pass longer
+        ' than a minute does not skip it.
+        Dim desde As String = Date.Now.ToString("HH:mm")
 
         Do
+            Dim agora As String = Date.Now.ToString("HH:mm")
+            If agora < desde Then desde = "00:00"
             Try
                 If fechando Then Exit Sub
                 Dim dtAgendaComunicacao As DataTable = DLLAgendaComunicacao.RetornaComunicacoesAgendadas(Date.Now.Date)
@@ -261,14 +266,14 @@ Public Class GerTarefas
 
                     Dim tipoComunicaoTarefa As Integer = CInt(dtAgendaComunicacao.Rows(dtC).Item("Tarefa"))
                     If tipoComunicaoTarefa = 0 Then ' Inicia diariamente
-                        enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")))
+                        enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
                     ElseIf tipoComunicaoTarefa = 1 Then ' Inicia semanalmente
                         If Date.Now.DayOfWeek = CDate(dtAgendaComunicacao.Rows(dtC).Item("data")).DayOfWeek Then
-                            enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")))
+                            enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
                         End If
                     ElseIf tipoComunicaoTarefa = 2 Then ' Inicia mensalmente
                         If Date.Now.Day = CDate(dtAgendaComunicacao.Rows(dtC).Item("data")).Day Then
-                            enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")))
+                            enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
                         End If
                     End If
 
@@ -417,6 +422,7 @@ Public Class GerTarefas
                         End Using
 
                         DLLAgendaComunicacao.AtualizaUltimaExecucao(stuAvisoComunicacao)
+                        stuAvisoComunicacao.ID = 0
 
                         objCOMU.Dispose()
                         objCOMU = Nothing
@@ -427,7 +433,11 @@ Public Class GerTarefas
             Catch ex As Exception
 
                 stuAvisoComunicacao.ResultadoExecucao = DLLSessao.TraduzPalavra("Houve um erro inesperado: " & ex.Message)
-                DLLAgendaComunicacao.AtualizaUltimaExecucao(stuAvisoComunicacao)
+                Try
+                    If stuAvisoComunicacao.ID <> 0 Then DLLAgendaComunicacao.AtualizaUltimaExecucao(stuAvisoComunicacao)
+                Catch exAtualiza As Exception
+                    GravaErro(exAtualiza)
+                End Try
                 GravaLog(DLLSessao.TraduzPalavra("Houve um erro inesperado"))
                 GravaLog(DLLSessao.TraduzPalavra("Fim da tarefa"))
                 GravaErro(ex)
@@ -443,14 +453,14 @@ Public Class GerTarefas
                     Dim tipoCriterioTarefa As Integer = CInt(dtAgendaSeta.Rows(dtS).Item("tipo_momento"))
 
                     If tipoCriterioTarefa = 0 Then ' Inicia diariamente
-                        enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaSeta.Rows(dtS).Item("hora")))
+                        enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
                     ElseIf tipoCriterioTarefa = 1 Then ' Inicia semanalmente
                         If Date.Now.DayOfWeek = CDate(dtAgendaSeta.Rows(dtS).Item("data")).DayOfWeek Then
-                            enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaSeta.Rows(dtS).Item("hora")))
+                            enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
                         End If
                     ElseIf tipoCriterioTarefa = 2 Then ' Inicia mensalmente
                         If Date.Now.Day = CDate(dtAgendaSeta.Rows(dtS).Item("data")).Day Then
-                            enviarTarefa = (Date.Now.ToString("HH:mm") = CStr(dtAgendaSeta.Rows(dtS).Item("hora")))
+                            enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
                         End If
                     End If
 
@@ -712,6 +722,7 @@ Public Class GerTarefas
                         End If
 
                         If atualizarExecucao Then DLLSeta.AtualizaUltimaExecucao(stuAvisoSeta)
+                        stuAvisoSeta.ID = 0
                     End If
                 Next
 
@@ -719,11 +730,17 @@ Public Class GerTarefas
 
             Catch ex As Exception
                 stuAvisoSeta.ResultadoExecucao = DLLSessao.TraduzPalavra("Houve um erro inesperado") & ": " & ex.Message
-                DLLSeta.AtualizaUltimaExecucao(stuAvisoSeta)
+                Try
+                    If stuAvisoSeta.ID <> 0 Then DLLSeta.AtualizaUltimaExecucao(stuAvisoSeta)
+                Catch exAtualiza As Exception
+                    GravaErro(exAtualiza)
+                End Try
                 GravaLog(DLLSessao.TraduzPalavra("Houve um erro inesperado"))
                 GravaLog(DLLSessao.TraduzPalavra("Fim da tarefa"))
                 GravaErro(ex)
             End Try
+
+            desde = agora
 
             ' Segura o processo por 30 segundos
             For t As Integer = 1 To 30

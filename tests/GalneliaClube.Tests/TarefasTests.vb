@@ -12,20 +12,28 @@ Imports Galnelia.ClubeWinforms
 Public Class TarefasTests
     Private Const HENRY7X As Integer = 3
 
-    ''' <summary>One pass of the loop (communications, then tasks), ended once each given row of Tabela (agenda_tarefas, agenda_comunicacao) has run (ultima_execucao set since Desde).</summary>
+    ''' <summary>One pass of the loop (communications, then tasks), ended once each given row of Tabela (agenda_tarefas, agenda_comunicacao) has run (ultima_execucao set since Desde), or after 3 seconds with no row given; the loop must not have ended by an error.</summary>
     Private Shared Sub Passada(ByVal Sessao As Sessao, ByVal Desde As Date, ByVal Tabela As String, ByVal ParamArray IDs() As Integer)
         Dim servico As New GerTarefas
         Dim campo = Function(nome As String) GetType(GerTarefas).GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance)
         campo("DLLSessao").SetValue(servico, Sessao)
         campo("servico_online").SetValue(servico, New ServicosOnline(Sessao))
-        Dim laco As New Threading.Thread(Sub() GetType(GerTarefas).GetMethod("GerenciadorTarefas", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(servico, Nothing))
+        Dim erro As Exception = Nothing
+        Dim laco As New Threading.Thread(Sub()
+                                             Try
+                                                 GetType(GerTarefas).GetMethod("GerenciadorTarefas", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(servico, Nothing)
+                                             Catch ex As Exception
+                                                 erro = ex
+                                             End Try
+                                         End Sub)
         laco.Start()
-        Dim limite As Date = Now.AddSeconds(60)
-        While Now < limite AndAlso CLng(Valor("select count(*) from " & Tabela & " where id in (" & String.Join(",", IDs) & ") and ultima_execucao >= " & Cenario.L(Desde))) < IDs.Length
+        Dim limite As Date = Now.AddSeconds(If(IDs.Length = 0, 3, 60))
+        While Now < limite AndAlso (IDs.Length = 0 OrElse CLng(Valor("select count(*) from " & Tabela & " where id in (" & String.Join(",", IDs) & ") and ultima_execucao >= " & Cenario.L(Desde))) < IDs.Length)
             Threading.Thread.Sleep(200)
         End While
         campo("fechando").SetValue(servico, True)
         laco.Join()
+        Assert.Null(erro)
     End Sub
 
     <Fact>
@@ -125,6 +133,27 @@ Public Class TarefasTests
 
             Passada(d.Sessao, inicio, "agenda_comunicacao", agenda)
             Assert.Equal({True, False, True}, equips.Select(Function(e) MemoriaEquipamento.DoEquipamento(e).DataHora >= inicio.AddMinutes(-1)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ErroAoLerAAgendaNaoParaOServicoNemMarcaATarefaJaConcluida()
+        Using d As New Cenario
+            If Now.Second > 40 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+            Dim inicio As Date = Now.AddSeconds(-1), hora As String = Now.ToString("HH:mm")
+            Dim equip = d.Equipamento("tipo", HENRY7X, "versao_epron", 7)
+            Dim concluida = d.Novo("agenda_comunicacao", "tarefa, hora, enviar_data", 0, hora, True)
+            d.Liga("agenda_comunicacao_equips", "agenda_id, equipamento_id", concluida, equip)
+            ' a weekly row saved without its date fails the reading after the first has run
+            d.Novo("agenda_comunicacao", "tarefa, hora", 1, hora)
+
+            Passada(d.Sessao, inicio, "agenda_comunicacao", concluida)
+            Assert.Equal("OK", Valor("select resultado_execucao from agenda_comunicacao where id = " & concluida))
+
+            ' the database out of reach: the loop logs and waits for it
+            Dim foraDoAr As Sessao = NovaSessao()
+            foraDoAr.ConexaoBancoDeDados = StringConexao.Replace("Database=" & NomeBanco, "Database=" & NomeBanco & "_inexistente")
+            Passada(foraDoAr, inicio, "agenda_comunicacao")
         End Using
     End Sub
 End Class
