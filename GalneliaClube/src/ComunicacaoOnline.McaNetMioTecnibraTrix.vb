@@ -132,8 +132,14 @@ Partial Public Class ComunicacaoOnline
 
         Dim objPRC As New Processos(minhaSESSAO)
         ' The process runs on its own thread, so the event handler returns without waiting for it.
-        ' This Sub has no Try around the thread's work.
-        Dim thdProcesso As New Thread(Sub() objPRC.ExecutaProcesso(processoId, Me))
+        ' Its errors are logged, as the sensor processes' thread does, instead of ending the service.
+        Dim thdProcesso As New Thread(Sub()
+                                          Try
+                                              objPRC.ExecutaProcesso(processoId, Me)
+                                          Catch ex As Exception
+                                              modPUBLICO.GravaErro(minhaSESSAO, ex)
+                                          End Try
+                                      End Sub)
         thdProcesso.Start()
     End Sub
 #End Region
