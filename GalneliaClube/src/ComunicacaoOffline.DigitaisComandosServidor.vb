@@ -186,7 +186,7 @@ Partial Public Class ComunicacaoOffline
 
     ''' <summary>
     ''' Writes templates to a device. An empty list returns a default answer without marking the
-    ''' device. Any exception is logged, and whatever Retorno holds at that point is returned.
+    ''' device. Any exception is logged and answered as a communication error.
     ''' </summary>
     Public Function EnviaDigitais(ByVal IDEquipamento As Integer, _
                                   ByRef Lista As DataTableListaDigitais, _
@@ -414,6 +414,8 @@ Partial Public Class ComunicacaoOffline
 
         Catch ex As Exception
             Comum.modPUBLICO.GravaErro(minhaSESSAO, ex)
+            Retorno.ErroComunicacao = True
+            Retorno.MensagemErro = minhaSESSAO.TraduzPalavra("Houve um erro na comunicação", False, False)
             If Pausado Then EnviaComandoConectar(Equipamento.ID, True)
             If Marcado Then objEQUIP.MarcaComunicando(IDEquipamento, False)
 
