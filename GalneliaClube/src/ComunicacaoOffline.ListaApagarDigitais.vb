@@ -180,6 +180,7 @@ Partial Public Class ComunicacaoOffline
             End If
         End If
 
+        Try
         If (ComunicarPeloServidor(infoEQUIPAMENTO) And (ComunicandoServidor = False)) Then
             Try
                 Dim WCFConexao As New NetTcpBinding
@@ -289,6 +290,14 @@ Partial Public Class ComunicacaoOffline
                     resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação", False, False)
             End Select
         End If
+        Catch When ComunicandoServidor = False
+            ' A driver that throws still leaves the equipment reconnected and free.
+            If infoEQUIPAMENTO.Online = True Then
+                EnviaComandoConectar(infoEQUIPAMENTO.ID, True)
+            End If
+            objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
+            Throw
+        End Try
 
         If ComunicandoServidor = False Then
             If resposta.ErroComunicacao = False Then
@@ -331,6 +340,7 @@ Partial Public Class ComunicacaoOffline
             End If
         End If
 
+        Try
         If (ComunicarPeloServidor(infoEQUIPAMENTO) And (ComunicandoServidor = False)) Then
             Try
                 Dim WCFConexao As New NetTcpBinding
@@ -450,6 +460,14 @@ Partial Public Class ComunicacaoOffline
                     resposta.MensagemErro = minhaSESSAO.TraduzPalavra("Equipamento não suporta este tipo de comunicação", False, False)
             End Select
         End If
+        Catch When ComunicandoServidor = False
+            ' A driver that throws still leaves the equipment reconnected and free.
+            If infoEQUIPAMENTO.Online = True Then
+                EnviaComandoConectar(infoEQUIPAMENTO.ID, True)
+            End If
+            objEQUIPAMENTOS.MarcaComunicando(IDEquipamento, False)
+            Throw
+        End Try
 
         If ComunicandoServidor = False Then
             If resposta.ErroComunicacao = False Then
