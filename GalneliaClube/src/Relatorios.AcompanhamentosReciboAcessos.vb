@@ -59,7 +59,7 @@ Partial Public Class Relatorios
     ''' Merges new accesses and events into the grid with the newest on top and caps it at
     ''' NroRegistros rows, raising GeraAviso and UltimoRegistroID along the way.
     ''' </summary>
-    Public Function AcompanhamentosDtAvisos(ByVal dtGrade As DataTable, ByVal DT As DataTable, ByVal UsarMascaraNIdentificador As Boolean, ByVal UltimoRegEvento As Integer, ByVal NroRegistros As Integer) As DataTable
+    Public Function AcompanhamentosDtAvisos(ByVal dtGrade As DataTable, ByVal DT As DataTable, ByVal UsarMascaraNIdentificador As Boolean, ByVal UltimoRegEvento As Integer, ByVal NroRegistros As Integer, Optional ByVal filtroEquipamentos As String = "") As DataTable
         Dim i As Integer
         Dim drN As DataRow
 
@@ -131,8 +131,19 @@ Partial Public Class Relatorios
 
         Dim Cons As New Comum.Consultas(minhaSESSAO)
         Dim dtEventos As DataTable
+        Dim strSQL As New StringBuilder
 
-        dtEventos = Cons.RetornaTabela("SELECT er.*, e.descricao AS equipamento FROM eventos_registros er LEFT JOIN equipamentos e ON e.id = er.equipamento_id WHERE er.id > " & UltimoRegEvento.ToString & " ORDER BY er.id", 0, False)
+        strSQL.Append("SELECT er.*, e.descricao AS equipamento FROM eventos_registros er LEFT JOIN equipamentos e ON e.id = er.equipamento_id WHERE er.id > " & UltimoRegEvento.ToString)
+
+        ' New events keep the device filter, or the user's device restrictions, of the first load.
+        If filtroEquipamentos <> "" Then
+            strSQL.Append(" AND e.id IN (" & Regex.Replace(filtroEquipamentos, "[^0-9,]", "") & ")")
+        Else
+            Dim r As String = New Usuarios(minhaSESSAO).RetornaRestricoesEquipamentos(minhaSESSAO.DadosUsuario.ID)
+            If r.Length <> 0 Then strSQL.Append(" AND e.id IN " & r)
+        End If
+
+        dtEventos = Cons.RetornaTabela(strSQL.ToString & " ORDER BY er.id", 0, False)
 
         If dtEventos.Rows.Count <> 0 And dtGrade.Columns.Count = 0 Then
             ' When the grid has no columns, DT becomes the grid. This gives the event rows the

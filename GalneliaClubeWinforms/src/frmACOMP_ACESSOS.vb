@@ -56,7 +56,7 @@ Public Class frmACOMP_ACESSOS
         ' Timer rows come in ascending id: the last one is the newest access.
         If DT.Rows.Count > 0 Then UltimoAcesso = CInt(DT.Rows(DT.Rows.Count - 1)("id"))
 
-        dtGRADE = objRELATORIOS.AcompanhamentosDtAvisos(dtGRADE, DT, UsarMascaraNIdentificador, UltimoRegEvento, CInt(numREGISTROS.Value))
+        dtGRADE = objRELATORIOS.AcompanhamentosDtAvisos(dtGRADE, DT, UsarMascaraNIdentificador, UltimoRegEvento, CInt(numREGISTROS.Value), Marcados(clbEQUIPAMENTOS))
         MostraGrade()
 
         tmrACESSOS.Start()

@@ -77,9 +77,11 @@ Public Class AcompanhamentosTests
     <Fact>
     Public Sub EventoDoEquipamentoAbreSeuRegistro()
         Using d As New Cenario
-            Dim p = d.Pessoa(), e = d.Equipamento()
+            Dim p = d.Pessoa(), e = d.Equipamento(), outro = d.Equipamento()
             Using frm = Monitor(d, e)
                 d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo, equipamento_id, pessoa_id", Dia, Galnelia.Comum.Segundos("08:30"), "777", "Cartão bloqueado", 0, e, p)
+                ' one of a device not checked stays out, as on the first load
+                d.Novo("eventos_registros", "data, hora, n_identificador, descricao, tipo, equipamento_id, pessoa_id", Dia, Galnelia.Comum.Segundos("08:31"), "778", "Porta aberta", 0, outro, p)
 
                 Janelas.Invoca(frm, "tmrACESSOS_Tick", frm, EventArgs.Empty)
                 Assert.Equal({"Cartão bloqueado"}, Cenario.Coluna(Grade(frm), "tipo"))
