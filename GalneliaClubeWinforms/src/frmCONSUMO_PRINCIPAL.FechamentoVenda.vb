@@ -275,8 +275,14 @@ Partial Public Class frmCONSUMO_PRINCIPAL
                         MsgBox(DLLSessao.TraduzPalavra("Registro não encontrado", False, False), MsgBoxStyle.Exclamation)
                     Case ContasReceber.ResultadoGravacaoContaReceber.OK
                         'pega codigo novo da conta receber
+                        ' The newest of this person, product and user, not one another terminal has just added.
                         Dim xID As Integer
-                        Using dtRET As DataTable = New Consultas(DLLSessao).RetornaTabela("select id from contas_receber order by id desc", 1, False)
+                        Dim dRET As New Consultas(DLLSessao)
+                        dRET.PreparaSelectComando("select id from contas_receber where pessoa_id = @pessoa and produto_id = @produto and criacao_usu_id = @usuario order by id desc", 1)
+                        dRET.Insere_Parametro("@pessoa", xCREC.PessoaID, DBA.TiposCampos.Inteiro)
+                        dRET.Insere_Parametro("@produto", xCREC.ProdutoID, DBA.TiposCampos.Inteiro)
+                        dRET.Insere_Parametro("@usuario", DLLSessao.DadosUsuario.ID, DBA.TiposCampos.Inteiro)
+                        Using dtRET As DataTable = dRET.RetornaSelectComando()
                             xID = CInt(dtRET.Rows(0)("id"))
                         End Using
 
