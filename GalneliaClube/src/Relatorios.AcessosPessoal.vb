@@ -26,6 +26,9 @@ Partial Public Class Relatorios
         Dim rowREGISTROS As DataRow
         Dim strRestricao As String
 
+        ' The rows of blank days carry the person's data, so they bring the additional fields.
+        CamposAdicionais = CamposAdicionais OrElse MostrarDiasEmBranco
+
         With SQL
 
 
@@ -333,8 +336,7 @@ Partial Public Class Relatorios
                   
                     rowREGISTROS.Item("pessoa_id") = pessoaRow.Item("id")
                     ' nome, classificacao, empresa, rg, telefone, n_folha and n_identificador are
-                    ' selected only when CamposAdicionais is True, so blank-day rows need that
-                    ' flag.
+                    ' selected only when CamposAdicionais is True, which blank days turn on.
                     rowREGISTROS.Item("nome") = pessoaRow.Item("nome")
                     rowREGISTROS.Item("empresa_id") = pessoaRow.Item("empresa_id")
                     rowREGISTROS.Item("classificacao") = pessoaRow.Item("classificacao")

@@ -76,7 +76,8 @@ Public Class RelatoriosAcessosTests
             Dim p = d.Pessoa(), e = d.Equipamento()
             d.Acesso(p, e, Dia, "08:00")
             d.Acesso(p, e, Dia.AddDays(2), "09:00")
-            Dim dt = New Relatorios(d.Sessao).DtAcessosPessoal(Dia, Dia.AddDays(2), p, CamposAdicionais:=True, MostrarDiasEmBranco:=True).DT
+            ' blank days alone, the additional fields left at their default
+            Dim dt = New Relatorios(d.Sessao).DtAcessosPessoal(Dia, Dia.AddDays(2), p, MostrarDiasEmBranco:=True).DT
             Assert.Equal({"08:00:00", "-1", "09:00:00"}, dt.Rows.Cast(Of DataRow).Select(Function(r) If(CInt(r("hora")) < 0, "-1", r("hora_c").ToString)))
             Assert.Equal({Dia, Dia.AddDays(1), Dia.AddDays(2)}, dt.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("data"))))
             Assert.All(Cenario.Coluna(dt, "nome"), Sub(n) Assert.Equal(d.Nome(p), n))
