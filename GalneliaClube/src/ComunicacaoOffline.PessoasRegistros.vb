@@ -13,7 +13,8 @@ Partial Public Class ComunicacaoOffline
     ''' </summary>
     ''' <param name="IDEquipamento">ID do equipamento cadastrado no verde</param>
     ''' <param name="SomenteSemDigital">Se envia somente as pessoas que nao possuem digital</param>
-    Public Function EnviarPessoas(ByVal IDEquipamento As Integer, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean, Optional ByVal ComunicandoServidor As Boolean = False) As stuRESPOSTA_OFFLINE
+    ''' <param name="SomenteMasters">Se envia somente os usuarios master (equipamentos Henry)</param>
+    Public Function EnviarPessoas(ByVal IDEquipamento As Integer, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean, Optional ByVal ComunicandoServidor As Boolean = False, Optional ByVal SomenteMasters As Boolean = False) As stuRESPOSTA_OFFLINE
         Dim mRet As New stuRESPOSTA_OFFLINE
         Dim objEquip As New Equipamentos(minhaSESSAO)
         Dim stuEquip As New Equipamentos.stuEQUIPAMENTO
@@ -48,7 +49,7 @@ Partial Public Class ComunicacaoOffline
                 Try
                     Dim cliente As IWCFServicoOnline = canal.CreateChannel
 
-                    mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, False)
+                    mRet = cliente.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, SomenteMasters)
 
                     canal.Close()
                 Catch
@@ -71,7 +72,7 @@ Partial Public Class ComunicacaoOffline
                     If stuEquip.Tipo = TipoHenry.HenryPrimme Then
                         CriarInstanciaHenryPrimme()
 
-                        mRet = objPRIMME.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados, False)
+                        mRet = objPRIMME.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados, SomenteMasters)
 
 
                         If Not objPRIMME_ONLINE Is Nothing Then
@@ -80,7 +81,7 @@ Partial Public Class ComunicacaoOffline
                     Else
                         If stuEquip.VersaoEpron = 6 Then
                             objHENRY6x = New Henry6x(minhaSESSAO)
-                            mRet = objHENRY6x.EnviaListaAcesso(stuEquip, SomenteSemDigital, IgnorarBloqueados, False)
+                            mRet = objHENRY6x.EnviaListaAcesso(stuEquip, SomenteSemDigital, IgnorarBloqueados, SomenteMasters)
                             objHENRY6x = Nothing
                         Else
                             If Not objHENRY7X_ONLINE Is Nothing Then
@@ -89,7 +90,7 @@ Partial Public Class ComunicacaoOffline
                             End If
                             If objHENRY7x Is Nothing Then objHENRY7x = New Henry7x(minhaSESSAO)
 
-                            mRet = objHENRY7x.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados, False)
+                            mRet = objHENRY7x.EnviarPessoasHorarios(stuEquip, SomenteSemDigital, IgnorarBloqueados, SomenteMasters)
 
                         End If
                     End If

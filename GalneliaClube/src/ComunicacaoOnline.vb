@@ -179,9 +179,6 @@ Partial Public Class ComunicacaoOnline
 
     End Function
 
-    ''' <summary>
-    ''' SomenteMasters is accepted by the contract but is not passed to ComunicacaoOffline.
-    ''' </summary>
     Public Function EnviarPessoas(ByVal IDEquipamento As Integer, ByVal SomenteSemDigital As Boolean, ByVal IgnorarBloqueados As Boolean, ByVal SomenteMasters As Boolean) As Galnelia.Comum.stuRESPOSTA_OFFLINE Implements Galnelia.Comum.IWCFServicoOnline.EnviarPessoas
         'Direciona processo para o projeto de Comunicação Offline
         Dim objCOMU_OFF As ComunicacaoOffline
@@ -195,7 +192,7 @@ Partial Public Class ComunicacaoOnline
 
         log_comu.SalvarLinha(TipoPacoteRegistro.pctComando, minhaSESSAO.TraduzPalavra("Enviar pessoas", False, False) & " ID: " & IDEquipamento.ToString("00000"))
 
-        Return objCOMU_OFF.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, True)
+        Return objCOMU_OFF.EnviarPessoas(IDEquipamento, SomenteSemDigital, IgnorarBloqueados, True, SomenteMasters)
     End Function
 
     Public Function RecebeDigitais(ByVal IDEquipamento As Integer, ByRef Lista As DataTableListaDigitais) As Galnelia.Comum.stuRESPOSTA_OFFLINE Implements Galnelia.Comum.IWCFServicoOnline.RecebeDigitais

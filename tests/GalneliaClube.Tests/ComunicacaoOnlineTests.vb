@@ -31,7 +31,13 @@ Public Class ComunicacaoOnlineTests
                 proxy.ProcuraPessoaServidor(naEscala, equip)}
             Dim liberou As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Liberar})
             Dim negado As Boolean = proxy.LiberarAcesso(equip, New stuRESPOSTA_ONLINE With {.Liberacao = TiposRespostaOnline.Negar})
+            ' people sent to a Henry: the masters only, when so asked
+            Dim henry7x = d.Equipamento("tipo", HENRY, "versao_epron", 7), master = Numero()
+            d.Pessoa("n_identificador", master, "master", True)
+            Assert.False(proxy.EnviarPessoas(henry7x, False, False, True).ErroComunicacao)
             fabrica.Close()
+            Assert.Contains(master, MemoriaEquipamento.DoEquipamento(henry7x).Pessoas.Keys)
+            Assert.DoesNotContain(ativo, MemoriaEquipamento.DoEquipamento(henry7x).Pessoas.Keys)
 
             Assert.Equal(TiposRespostaOnline.Entrada, respostas(0).Liberacao)
             Assert.StartsWith("Liberado", respostas(0).Mensagem)
