@@ -258,6 +258,7 @@ Public Class GerTarefas
         Do
             Dim agora As String = Date.Now.ToString("HH:mm")
             If agora < desde Then desde = "00:00"
+            Dim chegouHora As Func(Of Object, Boolean) = Function(hora) CStr(hora) >= desde AndAlso CStr(hora) <= agora
             Try
                 If fechando Then Exit Sub
                 Dim dtAgendaComunicacao As DataTable = DLLAgendaComunicacao.RetornaComunicacoesAgendadas(Date.Now.Date)
@@ -266,14 +267,14 @@ Public Class GerTarefas
 
                     Dim tipoComunicaoTarefa As Integer = CInt(dtAgendaComunicacao.Rows(dtC).Item("Tarefa"))
                     If tipoComunicaoTarefa = 0 Then ' Inicia diariamente
-                        enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
+                        enviarTarefa = chegouHora(dtAgendaComunicacao.Rows(dtC).Item("hora"))
                     ElseIf tipoComunicaoTarefa = 1 Then ' Inicia semanalmente
                         If Date.Now.DayOfWeek = CDate(dtAgendaComunicacao.Rows(dtC).Item("data")).DayOfWeek Then
-                            enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
+                            enviarTarefa = chegouHora(dtAgendaComunicacao.Rows(dtC).Item("hora"))
                         End If
                     ElseIf tipoComunicaoTarefa = 2 Then ' Inicia mensalmente
                         If Date.Now.Day = CDate(dtAgendaComunicacao.Rows(dtC).Item("data")).Day Then
-                            enviarTarefa = (CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) >= desde AndAlso CStr(dtAgendaComunicacao.Rows(dtC).Item("hora")) <= agora)
+                            enviarTarefa = chegouHora(dtAgendaComunicacao.Rows(dtC).Item("hora"))
                         End If
                     End If
 
@@ -453,14 +454,14 @@ Public Class GerTarefas
                     Dim tipoCriterioTarefa As Integer = CInt(dtAgendaSeta.Rows(dtS).Item("tipo_momento"))
 
                     If tipoCriterioTarefa = 0 Then ' Inicia diariamente
-                        enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
+                        enviarTarefa = chegouHora(dtAgendaSeta.Rows(dtS).Item("hora"))
                     ElseIf tipoCriterioTarefa = 1 Then ' Inicia semanalmente
                         If Date.Now.DayOfWeek = CDate(dtAgendaSeta.Rows(dtS).Item("data")).DayOfWeek Then
-                            enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
+                            enviarTarefa = chegouHora(dtAgendaSeta.Rows(dtS).Item("hora"))
                         End If
                     ElseIf tipoCriterioTarefa = 2 Then ' Inicia mensalmente
                         If Date.Now.Day = CDate(dtAgendaSeta.Rows(dtS).Item("data")).Day Then
-                            enviarTarefa = (CStr(dtAgendaSeta.Rows(dtS).Item("hora")) >= desde AndAlso CStr(dtAgendaSeta.Rows(dtS).Item("hora")) <= agora)
+                            enviarTarefa = chegouHora(dtAgendaSeta.Rows(dtS).Item("hora"))
                         End If
                     End If
 
